@@ -2,6 +2,7 @@ using ExcelDiff.Models;
 using ExcelDiff.Properties;
 using ExcelDiffCmn.Enums;
 using ExcelDiffCmn.Extentions;
+using Microsoft.VisualBasic;
 using NetOffice.ExcelApi;
 using NetOffice.ExcelApi.Enums;
 using System;
@@ -227,9 +228,12 @@ namespace ExcelDiff
             {
                 try
                 {
-                    foreach (var component in open(fileName).VBProject.VBComponents)
+                    // マクロの部品（VBComponent）は遅延バインディングで名前・種類・書き出しを呼ぶ
+                    foreach (object component in open(fileName).VBProject.VBComponents)
                     {
-                        component.Export(Path.Combine(exportFolder, component.Name + "." + getExportExtension((int)component.Type)));
+                        var name = Convert.ToString(Interaction.CallByName(component, "Name", CallType.Get));
+                        var type = Convert.ToInt32(Interaction.CallByName(component, "Type", CallType.Get));
+                        Interaction.CallByName(component, "Export", CallType.Method, Path.Combine(exportFolder, name + "." + getExportExtension(type)));
                     }
                 }
                 catch (Exception ex)
@@ -250,7 +254,12 @@ namespace ExcelDiff
                 try
                 {
                     excel.Visible = true;
-                    excel.Dialogs[XlBuiltInDialog.xlDialogOpen].Show(fileName);
+                    // 1 は xlDialogOpen
+                    excel.Dialogs[1].Show(fileName);
+                }
+                catch (Exception ex)
+                {
+                    throw new ApplicationException(string.Format(Resources.msg_FailedReadFileArg1, fileName), ex);
                 }
                 finally
                 {
@@ -673,7 +682,8 @@ namespace ExcelDiff
             {
                 return "A1";
             }
-            var found = ws.Cells.Find(What: value, LookIn: XlFindLookIn.xlValues, LookAt: XlLookAt.xlWhole, SearchOrder: XlSearchOrder.xlByColumns, MatchCase: false);
+            // 値(-4163)で、完全一致(1)、列方向(2)に、大文字小文字を区別せず探す
+            var found = ws.Cells.Find(What: value, LookIn: -4163, LookAt: 1, SearchOrder: 2, MatchCase: false);
             if (found == null)
             {
                 throw new ApplicationException(string.Format(Resources.err_ValueIsNotFound, value));
