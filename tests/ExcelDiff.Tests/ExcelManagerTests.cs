@@ -1,0 +1,148 @@
+using ClosedXML.Excel;
+using ExcelDiff;
+using ExcelDiff.Models;
+using ExcelDiffCmn.Enums;
+using NetOffice.ExcelApi;
+using System;
+using System.IO;
+using Xunit;
+
+namespace ExcelDiff.Tests
+{
+    /// <summary>
+    /// ExcelManager over the Excel stand-in, on workbooks written to a temporary folder.
+    /// </summary>
+    public class ExcelManagerTests : IDisposable
+    {
+        private readonly string dir = Path.Combine(Path.GetTempPath(), "ExcelManagerTests_" + Guid.NewGuid().ToString("N"));
+        private readonly string book;
+        private readonly ExcelManager man = ExcelManager.GetInstance();
+
+        public ExcelManagerTests()
+        {
+            Directory.CreateDirectory(dir);
+            book = Path.Combine(dir, "book.xlsx");
+            writeBook("x");
+        }
+
+        public void Dispose()
+        {
+            man.Close(new[] { book });
+            Directory.Delete(dir, true);
+        }
+
+        private void writeBook(string b2)
+        {
+            using (var wb = new XLWorkbook())
+            {
+                var s1 = wb.AddWorksheet("S1");
+                s1.Cell("A1").Value = "key";
+                s1.Cell("B2").Value = b2;
+                s1.Cell("C2").Value = "start";
+                s1.Cell("C5").Value = "end";
+                s1.Cell("D5").Value = 5;
+                wb.AddWorksheet("Hidden").Hide();
+                wb.AddWorksheet("S3");
+                wb.DefinedNames.Add("MyName", "S1!$B$2:$D$5");
+                s1.DefinedNames.Add("Local", "S1!$A$1");
+                wb.SaveAs(book);
+            }
+        }
+
+        [Fact]
+        public void SheetNamesFollowSkipHideSheetAndDefinedNamesAreWorkbookLevel()
+        {
+            var option = OptionListModel.GetInstance().CurrentItem;
+            var old = option.SkipHideSheet;
+            try
+            {
+                option.SkipHideSheet = false;
+                Assert.Equal(new[] { "S1", "Hidden", "S3" }, man.GetWorksheetNames(book, true));
+                option.SkipHideSheet = true;
+                Assert.Equal(new[] { "S1", "S3" }, man.GetWorksheetNames(book, true));
+                Assert.Equal(new[] { "S1", "Hidden", "S3" }, man.GetWorksheetNames(book, false));
+            }
+            finally
+            {
+                option.SkipHideSheet = old;
+            }
+            // The sheet-scoped name "S1!Local" is left out.
+            Assert.Equal(new[] { "MyName" }, man.GetAreaNames(book, AreaType.CellName, true));
+        }
+
+        [Fact]
+        public void CsvIsOneSheetNamedAfterTheFile()
+        {
+            var csv = Path.Combine(dir, "data.csv");
+            File.WriteAllText(csv, "a,b\r\n1,2\r\n");
+            try
+            {
+                Assert.Equal(new[] { "data" }, man.GetAreaNames(csv, AreaType.SheetName, true));
+                var range = man.GetRange(csv, AreaType.SheetName, "data", RangeType.All, null, null, true);
+                Assert.Equal("$A$1:$B$2", range.Address);
+                Assert.Equal("b", Convert.ToString(((object[,])range.Value)[1, 2]));
+            }
+            finally
+            {
+                man.Close(new[] { csv });
+            }
+        }
+
+        [Fact]
+        public void RangeByUsedRangeAddressValueAndName()
+        {
+            Assert.Equal("$A$1:$D$5", man.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true).Address);
+            // A single cell is widened with the cell below, so Value stays a two-dimensional array.
+            var one = man.GetRange(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "B2", true);
+            Assert.Equal("$B$2:$B$3", one.Address);
+            Assert.Equal("x", ((object[,])one.Value)[1, 1]);
+            // The range runs from the row below the start value to the row above the end value.
+            Assert.Equal("$C$3:$C$4", man.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "start", "end", true).Address);
+            Assert.Equal("$B$2:$D$5", man.GetRange(book, AreaType.CellName, "MyName", RangeType.All, null, null, true).Address);
+
+            var used = man.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true);
+            Assert.Equal("$C$1:$C$5", man.Intersect(used, man.GetRangeAddress(book, AreaType.SheetName, "S1", "C:C")).Address);
+            Assert.Null(man.Intersect(used, man.GetRangeAddress(book, AreaType.SheetName, "S1", "Z:Z")));
+        }
+
+        [Fact]
+        public void MissingSheetOrValueIsReported()
+        {
+            Assert.Throws<ApplicationException>(() => man.GetRange(book, AreaType.SheetName, "NoSheet", RangeType.All, null, null, true));
+            Assert.Throws<ApplicationException>(() => man.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "no such value", "end", true));
+            Assert.Throws<ApplicationException>(() => man.GetWorksheetNames(Path.Combine(dir, "missing.xlsx"), true));
+        }
+
+        [Fact]
+        public void ValueWrittenColouredAndSavedIsReadBackAndSourceStaysUnchanged()
+        {
+            var saved = Path.Combine(dir, "saved.xlsx");
+            var cell = man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2");
+            cell.Value = "new";
+            cell.Interior.Color = 255; // red, as an Excel colour number
+            (cell.Worksheet.Parent as Workbook).SaveAs(saved);
+            try
+            {
+                var back = man.GetRangeAddress(saved, AreaType.SheetName, "S1", "B2");
+                Assert.Equal("new", back.Value);
+                Assert.Equal(255, Convert.ToInt32(back.Interior.Color));
+            }
+            finally
+            {
+                man.Close(new[] { saved });
+            }
+            // Books are opened from a copy, so the source file keeps its value.
+            man.Close(new[] { book });
+            Assert.Equal("x", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+        }
+
+        [Fact]
+        public void ChangedFileIsOpenedAgain()
+        {
+            Assert.Equal("x", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+            writeBook("y");
+            File.SetLastWriteTimeUtc(book, DateTime.UtcNow.AddMinutes(1));
+            Assert.Equal("y", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+        }
+    }
+}
