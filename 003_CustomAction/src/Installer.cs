@@ -84,7 +84,7 @@ namespace CustomAction
             // uninstall still completes offline or on error.
             try
             {
-                string accessBaseURL = "http://serv.vendor.example/cgi-bin/accessV4Uninstall.cgi";
+                string accessBaseURL = MySettings.Default.AccessBaseURL;
                 string accessGetParameters;
                 if (My.MyProject.Computer.Network.IsAvailable)
                 {
@@ -94,11 +94,11 @@ namespace CustomAction
                     // other culture gets the default one.
                     if (Strings.StrComp(System.Threading.Thread.CurrentThread.CurrentCulture.ToString().ToLower(), "ja-jp", CompareMethod.Binary) == 0)
                     {
-                        pageURL = "http://kwiksurveys.com?u=ExcelDiff-J";
+                        pageURL = MySettings.Default.SurveyBaseURL + "?u=ExcelDiff-J";
                     }
                     else
                     {
-                        pageURL = "http://kwiksurveys.com?u=ExcelDiff";
+                        pageURL = MySettings.Default.SurveyBaseURL + "?u=ExcelDiff";
                     }
                     Process.Start(pageURL);
 

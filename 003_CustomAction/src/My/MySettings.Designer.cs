@@ -42,6 +42,30 @@ namespace CustomAction.My
 			}
 		}
 
+		/// <summary>Address of the uninstall notice; a host's config can point it at this machine.</summary>
+		[ System.Configuration.ApplicationScopedSettingAttribute()]
+		[ System.Diagnostics.DebuggerNonUserCodeAttribute()]
+		[ System.Configuration.DefaultSettingValueAttribute( "http://serv.vendor.example/cgi-bin/accessV4Uninstall.cgi" )]
+		public string AccessBaseURL
+		{
+			get
+			{
+				return (( string )( this["AccessBaseURL"] ));
+			}
+		}
+
+		/// <summary>Address of the survey page opened on uninstall; a host's config can point it at this machine.</summary>
+		[ System.Configuration.ApplicationScopedSettingAttribute()]
+		[ System.Diagnostics.DebuggerNonUserCodeAttribute()]
+		[ System.Configuration.DefaultSettingValueAttribute( "http://kwiksurveys.com" )]
+		public string SurveyBaseURL
+		{
+			get
+			{
+				return (( string )( this["SurveyBaseURL"] ));
+			}
+		}
+
 		#endregion
 		#endregion
 	}
