@@ -1,4 +1,6 @@
 using ExcelDiffCmn.Enums;
+using ExcelDiffCmn.Extentions;
+using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
@@ -27,6 +29,28 @@ namespace ExcelDiffCmn
 
         public CommandLineArgs()
         {
+        }
+
+        /// <summary>
+        /// コマンドライン引数(getArgsStringの書式)を読み込みます
+        /// </summary>
+        /// <param name="args">プログラムパスを除いた引数</param>
+        public CommandLineArgs(string[] args)
+        {
+            int targetIndex = 0;
+            foreach (var arg in args)
+            {
+                // Switches are matched without regard to case; every other argument is a path.
+                if (arg.Equals("/P", StringComparison.OrdinalIgnoreCase)) ProcessType = ProcessType.MakeProject;
+                else if (arg.Equals("/E", StringComparison.OrdinalIgnoreCase)) ProcessType = ProcessType.ExeDiff;
+                else if (arg.Equals("/C", StringComparison.OrdinalIgnoreCase)) ExitOnFinishProcess = true;
+                else if (arg.Equals("/V", StringComparison.OrdinalIgnoreCase)) ResultFileOpenOption = false;
+                else if (arg.StartsWith("/O:", StringComparison.OrdinalIgnoreCase)) OptionName = arg.Substring(3);
+                else if (arg.StartsWith("/F:", StringComparison.OrdinalIgnoreCase)) ResultFileName = arg.Substring(3);
+                else if (arg.IsEdf()) ProjectFileName = arg;
+                // Paths past the third are ignored, as when files are dropped on the main window.
+                else if (arg.Length > 0 && targetIndex < TargetFile.Length) TargetFile[targetIndex++] = arg;
+            }
         }
 
         /// <summary>実行</summary>

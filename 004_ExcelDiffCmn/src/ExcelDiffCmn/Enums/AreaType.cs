@@ -45,7 +45,7 @@ namespace ExcelDiffCmn.Enums
         /// <typeparam name="T">enum型</typeparam>
         /// <param name="target">表示名</param>
         /// <returns>enum値</returns>
-        public static T ToEnum<T>(string target)
+        public static T ToEnum<T>(this string target)
         {
             // T must be an enum type; otherwise Enum.GetValues throws ArgumentException. The first
             // member whose text matches wins, so two members with the same display name resolve to
