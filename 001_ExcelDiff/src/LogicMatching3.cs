@@ -320,7 +320,7 @@ Func<int, string> getRowColumnJoin23_3)
                 return diff23.DiffReport();
             });
 
-            foreach (var item in diffResult.Result)
+            foreach (DiffResultSpan item in diffResult.Result)
             {
                 switch (item.Status)
                 {
@@ -365,7 +365,7 @@ Func<int, string> getRowColumnJoin23_3)
                         }
                 }
             }
-            foreach (var item in diffResult23.Result)
+            foreach (DiffResultSpan item in diffResult23.Result)
             {
                 switch (item.Status)
                 {

@@ -688,7 +688,7 @@ namespace ExcelDiff.Views
 			try {
 				// Skip(1) drops the program path.
 				var cmdParam = new CommandLineArgs(args.Skip(1).ToArray());
-				if (cmdParam.ProcessType == ProcessType.EXEC_AND_CLOSE) {
+				if (cmdParam.ProcessType == ProcessType.ExeDiff) {
 					this.WindowState = FormWindowState.Minimized;
 				}
 				if (!string.IsNullOrEmpty(cmdParam.OptionName)) {
@@ -710,9 +710,9 @@ namespace ExcelDiff.Views
 					projForm.MdiParent = this;
 					projForm.Show();
 
-					// OPEN and EXEC end here with the project shown; only other process types go
+					// SetOpen and MakeProject end here with the project shown; only other process types go
 					// on to the comparison below.
-					if (cmdParam.ProcessType == ProcessType.OPEN || cmdParam.ProcessType == ProcessType.EXEC) {
+					if (cmdParam.ProcessType == ProcessType.SetOpen || cmdParam.ProcessType == ProcessType.MakeProject) {
 						mruMenu.AddFile(cmdParam.ProjectFileName);
 						return;
 					}
@@ -725,7 +725,7 @@ namespace ExcelDiff.Views
 					}
 
 					//openで開く
-					if(cmdParam.ProcessType == ProcessType.OPEN) {
+					if(cmdParam.ProcessType == ProcessType.SetOpen) {
 						new OpenForm { Model = model, MdiParent = this }.Show();
 						return;
 
@@ -735,9 +735,9 @@ namespace ExcelDiff.Views
 						var form = await model.ExeShowForm(this);
 						projForm = form as ProjectForm;
 
-						// EXEC ends once the form is shown; only other process types go on to the
+						// MakeProject ends once the form is shown; only other process types go on to the
 						// comparison below.
-						if (cmdParam.ProcessType == ProcessType.EXEC) {
+						if (cmdParam.ProcessType == ProcessType.MakeProject) {
 							return;
 						}
 					}
