@@ -12,18 +12,14 @@ class Program
     static void Main(string[] args)
     {
         string dir = Path.GetFullPath(args[0]);
-        string[] parameters =
-        {
-            "Args=" + Path.Combine(dir, "ExcelDiff.exe") + ";" + Path.Combine(dir, "ExcelDiffCmn.dll"),
-            "dir=" + dir,
-            "LogToConsole=true",
-        };
+        string ngenArgs = Path.Combine(dir, "ExcelDiff.exe") + ";" + Path.Combine(dir, "ExcelDiffCmn.dll");
+        string[] parameters = { "Args=" + ngenArgs, "dir=" + dir, "LogToConsole=true" };
         string userDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SYSALIO SYSTEMS", "ExcelDiff");
         Show("before", dir, userDir);
 
         // A successful install: Install, then Commit; the state is kept for the uninstall.
         var state = new Hashtable();
-        var installer = new CustomAction.Installer { Context = new InstallContext(null, parameters) };
+        var installer = new CustomAction.Installer { Context = Context(parameters, ngenArgs, dir) };
         Console.WriteLine("== Install");
         installer.Install(state);
         Console.WriteLine("== Commit");
@@ -36,11 +32,20 @@ class Program
 
         // A failed install: Install, then Rollback with its own state.
         var failed = new Hashtable();
-        var again = new CustomAction.Installer { Context = new InstallContext(null, parameters) };
+        var again = new CustomAction.Installer { Context = Context(parameters, ngenArgs, dir) };
         Console.WriteLine("== Install (a later step fails)");
         again.Install(failed);
         Console.WriteLine("== Rollback");
         again.Rollback(failed);
+    }
+
+    static InstallContext Context(string[] parameters, string ngenArgs, string dir)
+    {
+        // Mono's InstallContext lowers the parameter values; the Windows installer hands them over as given.
+        var context = new InstallContext(null, parameters);
+        context.Parameters["Args"] = ngenArgs;
+        context.Parameters["dir"] = dir;
+        return context;
     }
 
     static void Show(string when, string dir, string userDir)

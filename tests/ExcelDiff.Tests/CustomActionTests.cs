@@ -9,7 +9,6 @@ namespace ExcelDiff.Tests
     /// <summary>CustomAction.Installer run as the Windows installer runs it: Context with Args and dir, saved state in between.</summary>
     public class CustomActionTests : IDisposable
     {
-        // Lower case only: Mono's InstallContext lowers parameter values.
         readonly string dir = Path.Combine(Path.GetTempPath(), "ca" + Guid.NewGuid().ToString("N"));
         // The per-user folder: ApplicationData (under the test host's own HOME) plus the custom action's company and product.
         static readonly string userDir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SYSALIO SYSTEMS", "ExcelDiff");
@@ -27,8 +26,12 @@ namespace ExcelDiff.Tests
             Directory.Delete(dir, true);
         }
 
-        CustomAction.Installer Make(string args) =>
-            new CustomAction.Installer { Context = new InstallContext(null, new[] { "Args=" + args, "dir=" + dir, "LogToConsole=true" }) };
+        CustomAction.Installer Make(string args)
+        {
+            var context = new InstallContext(null, new[] { "Args=" + args, "dir=" + dir, "LogToConsole=true" });
+            context.Parameters["dir"] = dir; // Mono's InstallContext lowers parameter values; the installer keeps them.
+            return new CustomAction.Installer { Context = context };
+        }
 
         static string Logged(Action run)
         {
@@ -42,7 +45,7 @@ namespace ExcelDiff.Tests
         [Fact]
         public void Install_DeletesLeftoversAndMovesTopLevelOptionFiles()
         {
-            foreach (var f in new[] { "Err.log", "readme.txt", "ExcelDiff.opt", "Old.xml", "My.opt", "Dup.opt", "Keep.dll", @"sub/Sub.xml" })
+            foreach (var f in new[] { "Err.log", "readme.txt", "ExcelDiff.opt", "Old.xml", "My.opt", "Dup.opt", "Keep.dll", "sub/Sub.xml" })
                 File.WriteAllText(Path.Combine(dir, f), "install");
             Directory.CreateDirectory(userDir);
             File.WriteAllText(Path.Combine(userDir, "Dup.opt"), "user");
