@@ -83,15 +83,37 @@ namespace ExcelDiff.Tests
         }
 
         [Fact]
-        public void Uninstall_AfterInstall_RemovesImagesAndCompletesWhenTheNoticeFails()
+        public void Uninstall_AfterInstall_RemovesImagesAndSendsTheNoticeToTheLocalServer()
         {
             var state = new Hashtable();
             var installer = Make("/x/a.dll");
             installer.Install(state);
+            int port = FreePort();
+            using (var server = new UpdateServer.UpdateServer(port, "530"))
+            {
+                CustomAction.My.MySettings.Default["AccessBaseURL"] = $"http://127.0.0.1:{port}/cgi-bin/accessV4Uninstall.cgi";
+                // No browser here: the survey "page" is a script that Process.Start can run.
+                CustomAction.My.MySettings.Default["SurveyBaseURL"] = Path.Combine(dir, "survey");
+                foreach (var page in new[] { "survey?u=ExcelDiff", "survey?u=ExcelDiff-J" })
+                {
+                    File.WriteAllText(Path.Combine(dir, page), "#!/bin/sh\n");
+                    System.Diagnostics.Process.Start("chmod", $"+x \"{Path.Combine(dir, page)}\"").WaitForExit();
+                }
 
-            string log = Logged(() => installer.Uninstall(state));
+                string log = Logged(() => installer.Uninstall(state));
 
-            Assert.Contains("ngen.exe uninstall \"/x/a.dll\"", log);
+                Assert.Contains("ngen.exe uninstall \"/x/a.dll\"", log);
+                Assert.Contains(server.Queries, q => q.StartsWith("/cgi-bin/accessV4Uninstall.cgi?PCName=" + Environment.MachineName));
+            }
+        }
+
+        internal static int FreePort()
+        {
+            var l = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
+            l.Start();
+            int port = ((System.Net.IPEndPoint)l.LocalEndpoint).Port;
+            l.Stop();
+            return port;
         }
     }
 }
