@@ -226,7 +226,7 @@ namespace NetOffice.ExcelApi
             if (Path.GetExtension(path).Equals(".csv", StringComparison.OrdinalIgnoreCase))
                 xl = Csv.Read(path);
             else
-                using (var ms = new MemoryStream(File.ReadAllBytes(path))) xl = new XLWorkbook(ms);
+                xl = new XLWorkbook(new MemoryStream(File.ReadAllBytes(path))); // ClosedXML keeps the stream for saving
             return Add(new Workbook(app, xl, path));
         }
 
@@ -549,8 +549,10 @@ namespace NetOffice.ExcelApi
             {
                 var c = ws.xl.Cell(cell.Row, cell.Column);
                 string sub = SubAddress as string;
-                var link = string.IsNullOrEmpty(Address) ? new XLHyperlink(sub)
-                    : new XLHyperlink(new Uri(Address + (string.IsNullOrEmpty(sub) ? "" : "#" + sub), UriKind.RelativeOrAbsolute));
+                var uri = string.IsNullOrEmpty(Address) ? null : new Uri(Address, UriKind.RelativeOrAbsolute);
+                if (uri != null && !string.IsNullOrEmpty(sub))
+                    uri = uri.IsAbsoluteUri ? new UriBuilder(uri) { Fragment = sub }.Uri : new Uri(Address + "#" + sub, UriKind.Relative);
+                var link = uri == null ? new XLHyperlink(sub) : new XLHyperlink(uri);
                 if (ScreenTip != null) link.Tooltip = Convert.ToString(ScreenTip);
                 c.SetHyperlink(link);
                 if (TextToDisplay != null) c.Value = Convert.ToString(TextToDisplay);
@@ -610,7 +612,8 @@ namespace NetOffice.ExcelApi
         public Style this[object Index] => new Style(wb, Convert.ToString(Index));
     }
 
-    /// <summary>A named style. "Normal" is the workbook's default style; the Include* flags are kept only.</summary>
+    /// <summary>A named style. "Normal" is the workbook's default style; other styles and the Include* flags are
+    /// accepted and not stored.</summary>
     public class Style
     {
         private readonly Workbook wb;
@@ -623,7 +626,7 @@ namespace NetOffice.ExcelApi
         public bool IncludeBorder { get; set; } = true;
         public bool IncludePatterns { get; set; } = true;
         public bool IncludeProtection { get; set; } = true;
-        public Font Font => name == "Normal" ? new Font(() => new[] { wb.xl.Style }) : new Font(() => new[] { XLWorkbook.DefaultStyle });
+        public Font Font => name == "Normal" ? new Font(() => new[] { wb.xl.Style }) : new Font(Enumerable.Empty<IXLStyle>, () => wb.xl.Style);
     }
 
     public class VBProject

@@ -152,6 +152,22 @@ namespace NetOffice.ExcelApi
         private IEnumerable<IXLRange> XlRanges => areas.Select(a => Xl.Range(a.R1, a.C1, a.R2, a.C2));
         private Range Make(IEnumerable<Area> a, RangeMode m = RangeMode.Cells) => new Range(Worksheet, a, m);
 
+        /// <summary>The styles of the areas; whole rows, whole columns and the whole sheet go through their row,
+        /// column or sheet style, so formatting them does not touch every cell.</summary>
+        internal IEnumerable<IXLStyle> Styles => areas.Select(a => Style(a.R1, a.C1, a.R2, a.C2));
+
+        private IXLStyle Style(int r1, int c1, int r2, int c2)
+        {
+            bool rows = c1 == 1 && c2 == ExcelApi.Address.MaxCol, cols = r1 == 1 && r2 == ExcelApi.Address.MaxRow;
+            return rows && cols ? Xl.Style : rows ? Xl.Rows(r1, r2).Style : cols ? Xl.Columns(c1, c2).Style : Xl.Range(r1, c1, r2, c2).Style;
+        }
+
+        private void SetStyle(int r1, int c1, int r2, int c2, IXLStyle style)
+        {
+            bool rows = c1 == 1 && c2 == ExcelApi.Address.MaxCol, cols = r1 == 1 && r2 == ExcelApi.Address.MaxRow;
+            if (rows && cols) Xl.Style = style; else if (rows) Xl.Rows(r1, r2).Style = style; else if (cols) Xl.Columns(c1, c2).Style = style; else Xl.Range(r1, c1, r2, c2).Style = style;
+        }
+
         /// <summary>Cells(row, column) relative to the top-left of the first area; one index counts cells row by row,
         /// or rows / columns for Rows and Columns; a string names columns ("B:B") or rows.</summary>
         public Range this[object RowIndex, object ColumnIndex = null]
@@ -249,7 +265,7 @@ namespace NetOffice.ExcelApi
         public object NumberFormat
         {
             get { lock (Application.Sync) { var f = FirstCell.Style.NumberFormat.Format; return string.IsNullOrEmpty(f) ? "General" : f; } }
-            set { lock (Application.Sync) foreach (var r in XlRanges) r.Style.NumberFormat.Format = Convert.ToString(value); }
+            set { lock (Application.Sync) foreach (var st in Styles) st.NumberFormat.Format = Convert.ToString(value); }
         }
 
         public object ColumnWidth
@@ -371,7 +387,7 @@ namespace NetOffice.ExcelApi
         }
 
         public Interior Interior => new Interior(this);
-        public Font Font => new Font(() => XlRanges.Select(r => r.Style), () => FirstCell.Style);
+        public Font Font => new Font(() => Styles, () => FirstCell.Style);
         public Borders Borders => new Borders(this);
 
         public object BorderAround(object LineStyle = null, XlBorderWeight Weight = XlBorderWeight.xlThin, object ColorIndex = null, object Color = null)
@@ -426,6 +442,7 @@ namespace NetOffice.ExcelApi
                 {
                     bool tile = a.Rows >= s.Rows && a.Cols >= s.Cols;
                     var dest = tile ? a : new Area(a.R1, a.C1, a.R1 + s.Rows - 1, a.C1 + s.Cols - 1);
+                    if (!values && s.Rows == 1 && s.Cols == 1) { SetStyle(dest.R1, dest.C1, dest.R2, dest.C2, src.Xl.Cell(s.R1, s.C1).Style); continue; }
                     for (int i = 0; i < s.Rows; i++)
                         for (int j = 0; j < s.Cols; j++)
                         {
@@ -433,7 +450,7 @@ namespace NetOffice.ExcelApi
                             // A source of one row or column is applied to whole spans at once.
                             for (int r = dest.R1 + i; r <= dest.R2; r += s.Rows)
                             {
-                                if (s.Cols == 1 && !values) { Xl.Range(r, dest.C1 + j, r, dest.C2).Style = from.Style; continue; }
+                                if (s.Cols == 1 && !values) { SetStyle(r, dest.C1, r, dest.C2, from.Style); continue; }
                                 for (int c = dest.C1 + j; c <= dest.C2; c += s.Cols)
                                 {
                                     var to = Xl.Cell(r, c);
@@ -470,7 +487,7 @@ namespace NetOffice.ExcelApi
         private readonly Range range;
         internal Interior(Range range) { this.range = range; }
         private IXLStyle First => range.Worksheet.xl.Cell(range.Row, range.Column).Style;
-        private void Set(Action<IXLFill> a) { lock (Application.Sync) foreach (var ar in range.areas) a(range.Worksheet.xl.Range(ar.R1, ar.C1, ar.R2, ar.C2).Style.Fill); }
+        private void Set(Action<IXLFill> a) { lock (Application.Sync) foreach (var st in range.Styles) a(st.Fill); }
         private bool None => First.Fill.PatternType == XLFillPatternValues.None;
 
         /// <summary>16777215 (white) when the cell has no fill.</summary>
