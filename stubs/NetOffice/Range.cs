@@ -123,7 +123,7 @@ namespace NetOffice.ExcelApi
         }
     }
 
-    public class Range : IEnumerable, IDisposable
+    public class Range : IEnumerable<Range>, IDisposable
     {
         internal readonly List<Area> areas;
         internal readonly RangeMode mode;
@@ -205,7 +205,9 @@ namespace NetOffice.ExcelApi
             }
         }
 
-        public IEnumerator GetEnumerator()
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+
+        public IEnumerator<Range> GetEnumerator()
         {
             int n = mode == RangeMode.Cells ? 0 : Count;
             if (mode != RangeMode.Cells) for (int i = 1; i <= n; i++) yield return this[i];
@@ -473,13 +475,14 @@ namespace NetOffice.ExcelApi
         public object Calculate() => true;
     }
 
-    public class Areas : IEnumerable
+    public class Areas : IEnumerable<Range>
     {
         private readonly Range range;
         internal Areas(Range range) { this.range = range; }
         public int Count => range.areas.Count;
         public Range this[int Index] => new Range(range.Worksheet, new[] { range.areas[Index - 1] });
-        public IEnumerator GetEnumerator() { for (int i = 1; i <= Count; i++) yield return this[i]; }
+        IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
+        public IEnumerator<Range> GetEnumerator() { for (int i = 1; i <= Count; i++) yield return this[i]; }
     }
 
     public class Interior
