@@ -175,7 +175,7 @@ namespace NetOffice.ExcelApi
             get
             {
                 var f = First;
-                if (RowIndex is string s) return Make(new[] { ExcelApi.Address.Parse(s.Contains(":") || mode != RangeMode.Columns ? s : s + ":" + s) }, mode);
+                if (RowIndex is string s && !int.TryParse(s, out _)) return Make(new[] { ExcelApi.Address.Parse(s.Contains(":") || mode != RangeMode.Columns ? s : s + ":" + s) }, mode);
                 int i = Convert.ToInt32(RowIndex);
                 if (ColumnIndex != null) { int r = f.R1 + i - 1, c = f.C1 + Convert.ToInt32(ColumnIndex) - 1; return Make(new[] { new Area(r, c, r, c) }); }
                 switch (mode)
