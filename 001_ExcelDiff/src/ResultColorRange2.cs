@@ -23,20 +23,20 @@ namespace ExcelDiff
         {
             switch (diffType)
             {
-                case DiffCellType.None:
+                case DiffCellType.Same:
                     break;
                 // File2Add cells go to file1Add and File1Add cells go to file2Add. Each kind is
                 // collected in the field named after the other file.
-                case DiffCellType.File2Add:
+                case DiffCellType.Add_NoExist:
                     file1Add = excel.UnionEx(file1Add, targetRange);
                     break;
-                case DiffCellType.File1Add:
+                case DiffCellType.NoExist_Add:
                     file2Add = excel.UnionEx(file2Add, targetRange);
                     break;
-                case DiffCellType.Change:
+                case DiffCellType.Change_Change:
                     Change = excel.UnionEx(Change, targetRange);
                     break;
-                case DiffCellType.Del:
+                case DiffCellType.NoExist_NoExist:
                     DelDel = excel.UnionEx(DelDel, targetRange);
                     break;
                 default:

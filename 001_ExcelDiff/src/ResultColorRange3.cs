@@ -32,110 +32,110 @@ namespace ExcelDiff
             // File2Add followed by Del goes to AddDel_DelDel.
             switch (diffType)
             {
-                case DiffCellType.File2Add:
+                case DiffCellType.Add_NoExist:
                     switch (diffType2)
                     {
-                        case DiffCellType.File2Add:
+                        case DiffCellType.Add_NoExist:
                             //KEYエラー
                             throw new ApplicationException();
-                        case DiffCellType.File1Add:
+                        case DiffCellType.NoExist_Add:
                             AddDel_DelAdd = excel.UnionEx(AddDel_DelAdd, targetRange);
                             break;
-                        case DiffCellType.Change:
+                        case DiffCellType.Change_Change:
                             //KEYエラー
                             throw new ApplicationException();
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_NoExist:
                             AddDel_DelDel = excel.UnionEx(AddDel_DelDel, targetRange);
                             break;
-                        case DiffCellType.None:
+                        case DiffCellType.Same:
                             //KEYエラー
                             throw new ApplicationException();
                         default:
                             throw new ApplicationException();
                     }
                     break;
-                case DiffCellType.File1Add:
+                case DiffCellType.NoExist_Add:
                     switch (diffType2)
                     {
-                        case DiffCellType.File2Add:
+                        case DiffCellType.Add_NoExist:
                             DelAdd_AddDel = excel.UnionEx(DelAdd_AddDel, targetRange);
                             break;
-                        case DiffCellType.File1Add:
+                        case DiffCellType.NoExist_Add:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.Change:
+                        case DiffCellType.Change_Change:
                             DelAdd_ChgChg = excel.UnionEx(DelAdd_ChgChg, targetRange);
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_NoExist:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.None:
+                        case DiffCellType.Same:
                             DelAdd_SameSame = excel.UnionEx(DelAdd_SameSame, targetRange);
                             break;
                         default:
                             throw new ApplicationException();
                     }
                     break;
-                case DiffCellType.Change:
+                case DiffCellType.Change_Change:
                     switch (diffType2)
                     {
-                        case DiffCellType.File2Add:
+                        case DiffCellType.Add_NoExist:
                             ChgChg_AddDel = excel.UnionEx(ChgChg_AddDel, targetRange);
                             break;
-                        case DiffCellType.File1Add:
+                        case DiffCellType.NoExist_Add:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.Change:
+                        case DiffCellType.Change_Change:
                             ChgChg_ChgChg = excel.UnionEx(ChgChg_ChgChg, targetRange);
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_NoExist:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.None:
+                        case DiffCellType.Same:
                             ChgChg_SameSame = excel.UnionEx(ChgChg_SameSame, targetRange);
                             break;
                         default:
                             throw new ApplicationException();
                     }
                     break;
-                case DiffCellType.Del:
+                case DiffCellType.NoExist_NoExist:
                     switch (diffType2)
                     {
-                        case DiffCellType.File2Add:
+                        case DiffCellType.Add_NoExist:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.File1Add:
+                        case DiffCellType.NoExist_Add:
                             DelDel_DelAdd = excel.UnionEx(DelDel_DelAdd, targetRange);
                             break;
-                        case DiffCellType.Change:
+                        case DiffCellType.Change_Change:
                             //キー相違
                             throw new ApplicationException();
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_NoExist:
                             DelDel_DelDel = excel.UnionEx(DelDel_DelDel, targetRange);
                             break;
-                        case DiffCellType.None:
+                        case DiffCellType.Same:
                             //KEYエラー
                             throw new ApplicationException();
                         default:
                             throw new ApplicationException();
                     }
                     break;
-                case DiffCellType.None:
+                case DiffCellType.Same:
                     switch (diffType2)
                     {
-                        case DiffCellType.File2Add:
+                        case DiffCellType.Add_NoExist:
                             SameSame_AddDel = excel.UnionEx(SameSame_AddDel, targetRange);
                             break;
-                        case DiffCellType.File1Add:
+                        case DiffCellType.NoExist_Add:
                             //KEYエラー
                             throw new ApplicationException();
-                        case DiffCellType.Change:
+                        case DiffCellType.Change_Change:
                             SameSame_ChgChg = excel.UnionEx(SameSame_ChgChg, targetRange);
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_NoExist:
                             //KEYエラー
                             throw new ApplicationException();
-                        case DiffCellType.None:
+                        case DiffCellType.Same:
                             // Cells unchanged in both comparisons are not collected here.
                             // ResultColor3.SetSame formats them directly.
                             break;

@@ -83,7 +83,7 @@ namespace ExcelDiff
 
             // Text format is applied to the templates as well, so values written later into the
             // copied sheets are stored as text.
-            if (option.CellFormats == CellFormats.AllText)
+            if (option.CellFormats == CellFormats.Text)
             {
                 resultWb.Worksheets.Cast<Worksheet>().ToList().ForEach(a =>
                 {
@@ -126,8 +126,8 @@ namespace ExcelDiff
 
                 switch (option.ResultFileNameType)
                 {
-                    case ResultFileName.Date2:
-                    case ResultFileName.Specific:
+                    case ResultFileName.FixedResult:
+                    case ResultFileName.DependResult:
                         // When no page differs under these naming modes, the file is prefixed with
                         // "=", so unchanged results can be told apart by name.
                         if (bookChangeFlag == false)
@@ -210,7 +210,7 @@ namespace ExcelDiff
         {
             // Unchanged pages produce no sheet under NoWrite, but their share of progress is still
             // added, so the total still reaches its end.
-            if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.NoWrite))
+            if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.NotDiffWrite))
             {
                 progInfo.AddValue(asignValue);
                 return;
@@ -237,7 +237,7 @@ namespace ExcelDiff
 
                 // In Normal mode an unchanged page gets a sheet whose data cell says that no
                 // difference was found.
-                if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.Normal))
+                if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.AllWrite))
                 {
                     dataRootCell.Value = Resources.msg_NotFoundDiff;
                 }
@@ -331,19 +331,19 @@ namespace ExcelDiff
 
                     for (int c = 1; c < maxC; c++)
                     {
-                        if (diffCell[r, c].DiffType != DiffCellType.Nothing
-                            || diffCell[r, c].DiffType23 != DiffCellType.Nothing)
+                        if (diffCell[r, c].DiffType != DiffCellType.Same
+                            || diffCell[r, c].DiffType23 != DiffCellType.Same)
                         {
                             // The listed pairs of (1→2, 2→3) types are already painted by the row
                             // and column band pass, so they are skipped here. The exception is a
                             // cell inside both a row band and a column band, where the two bands
                             // cross and the cell must be painted on its own.
-                            if (!(diffCell[r, c].CheckDiffType23(DiffCellType.Del, DiffCellType.Nothing)
-                                || diffCell[r, c].CheckDiffType23(DiffCellType.Change1, DiffCellType.Del)
-                                || diffCell[r, c].CheckDiffType23(DiffCellType.Del, DiffCellType.Add)
-                                || diffCell[r, c].CheckDiffType23(DiffCellType.Add, DiffCellType.Change1)
-                                || diffCell[r, c].CheckDiffType23(DiffCellType.Add, DiffCellType.Del)
-                                || diffCell[r, c].CheckDiffType23(DiffCellType.Nothing, DiffCellType.Add))
+                            if (!(diffCell[r, c].CheckDiffType23(DiffCellType.NoExist_Add, DiffCellType.Same)
+                                || diffCell[r, c].CheckDiffType23(DiffCellType.NoExist_NoExist, DiffCellType.NoExist_Add)
+                                || diffCell[r, c].CheckDiffType23(DiffCellType.NoExist_Add, DiffCellType.Add_NoExist)
+                                || diffCell[r, c].CheckDiffType23(DiffCellType.Add_NoExist, DiffCellType.NoExist_NoExist)
+                                || diffCell[r, c].CheckDiffType23(DiffCellType.Add_NoExist, DiffCellType.NoExist_Add)
+                                || diffCell[r, c].CheckDiffType23(DiffCellType.Same, DiffCellType.Add_NoExist))
                                 || (rowAddsDels.Any(a => a.Item1 <= r && r <= a.Item2)
                                     && columnAddsDels.Any(a => a.Item1 <= c && c <= a.Item2)))
                             {
@@ -370,7 +370,7 @@ namespace ExcelDiff
                                 {
                                     // A note is added to each of the three result rows, so the
                                     // comment is visible on every file's line.
-                                    if ((diffCell[r, point].DiffType == DiffCellType.Note) || (diffCell[r, point].DiffType23 == DiffCellType.Note))
+                                    if ((diffCell[r, point].DiffType == DiffCellType.Change_Change) || (diffCell[r, point].DiffType23 == DiffCellType.Change_Change))
                                     {
                                         if (!String.IsNullOrEmpty(diffCell[r, point].Comment))
                                         {
@@ -407,15 +407,15 @@ namespace ExcelDiff
                     // the template width.
                     switch (diffCell[1, c].DiffType)
                     {
-                        case DiffCellType.Nothing:
-                        case DiffCellType.Note:
-                        case DiffCellType.Add:
+                        case DiffCellType.Same:
+                        case DiffCellType.Change_Change:
+                        case DiffCellType.Add_NoExist:
                             list.Enqueue(Tuple.Create((double)diffCell[1, c].Data1.ColumnWidth, getRange(1, c)));
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_Add:
                             list.Enqueue(Tuple.Create((double)diffCell[1, c].Data2.ColumnWidth, getRange(1, c)));
                             break;
-                        case DiffCellType.Change1:
+                        case DiffCellType.NoExist_NoExist:
                             break;
                         default:
                             throw new ApplicationException();
@@ -455,27 +455,27 @@ namespace ExcelDiff
                     // sets the third row from Data3 unless 2→3 is Change1 or Add.
                     switch (diffCell[r, 1].DiffType)
                     {
-                        case DiffCellType.Nothing:
-                        case DiffCellType.Note:
+                        case DiffCellType.Same:
+                        case DiffCellType.Change_Change:
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data1.RowHeight, getRange(3 * r - 2, 1)));
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data2.RowHeight, getRange(3 * r - 1, 1)));
-                            goto case DiffCellType.Change1;
-                        case DiffCellType.Add:
+                            goto case DiffCellType.NoExist_NoExist;
+                        case DiffCellType.Add_NoExist:
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data1.RowHeight, getRange(3 * r - 2, 1)));
-                            goto case DiffCellType.Change1;
-                        case DiffCellType.Del:
+                            goto case DiffCellType.NoExist_NoExist;
+                        case DiffCellType.NoExist_Add:
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data2.RowHeight, getRange(3 * r - 1, 1)));
-                            goto case DiffCellType.Change1;
-                        case DiffCellType.Change1:
+                            goto case DiffCellType.NoExist_NoExist;
+                        case DiffCellType.NoExist_NoExist:
                             switch (diffCell[r, 1].DiffType23)
                             {
-                                case DiffCellType.Nothing:
-                                case DiffCellType.Del:
-                                case DiffCellType.Note:
+                                case DiffCellType.Same:
+                                case DiffCellType.NoExist_Add:
+                                case DiffCellType.Change_Change:
                                     list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data3.RowHeight, getRange(3 * r - 0, 1)));
                                     break;
-                                case DiffCellType.Change1:
-                                case DiffCellType.Add:
+                                case DiffCellType.NoExist_NoExist:
+                                case DiffCellType.Add_NoExist:
                                     break;
                             }
                             break;
@@ -514,9 +514,9 @@ namespace ExcelDiff
                         progInfo.AddValue(asignValue2 / (double)2 / (double)maxC);
                         switch (diffCell[1, c].DiffType)
                         {
-                            case DiffCellType.Nothing:
-                            case DiffCellType.Note:
-                            case DiffCellType.Add:
+                            case DiffCellType.Same:
+                            case DiffCellType.Change_Change:
+                            case DiffCellType.Add_NoExist:
                                 // The column's hidden state is read from the same file that its
                                 // width would come from.
                                 if ((bool)diffCell[1, c].Data1.ColumnHidden)
@@ -524,13 +524,13 @@ namespace ExcelDiff
                                     list.Enqueue(getRange(1, c));
                                 }
                                 break;
-                            case DiffCellType.Del:
+                            case DiffCellType.NoExist_Add:
                                 if ((bool)diffCell[1, c].Data2.ColumnHidden)
                                 {
                                     list.Enqueue(getRange(1, c));
                                 }
                                 break;
-                            case DiffCellType.Change1:
+                            case DiffCellType.NoExist_NoExist:
                                 if ((bool)diffCell[1, c].Data3.ColumnHidden)
                                 {
                                     list.Enqueue(getRange(1, c));
@@ -558,9 +558,9 @@ namespace ExcelDiff
                         progInfo.AddValue(asignValue2 / (double)2 / (double)maxR);
                         switch (diffCell[r, 1].DiffType)
                         {
-                            case DiffCellType.Nothing:
-                            case DiffCellType.Note:
-                            case DiffCellType.Add:
+                            case DiffCellType.Same:
+                            case DiffCellType.Change_Change:
+                            case DiffCellType.Add_NoExist:
                                 if ((bool)diffCell[r, 1].Data1.RowHidden)
                                 {
                                     // When the source row is hidden, both the file 1 and file 2
@@ -569,27 +569,27 @@ namespace ExcelDiff
                                     list.Enqueue(getRange(3 * r - 2, 1));
                                     list.Enqueue(getRange(3 * r - 1, 1));
                                 }
-                                goto case DiffCellType.Change1;
-                            case DiffCellType.Del:
+                                goto case DiffCellType.NoExist_NoExist;
+                            case DiffCellType.NoExist_Add:
                                 if ((bool)diffCell[r, 1].Data2.RowHidden)
                                 {
                                     list.Enqueue(getRange(3 * r - 2, 1));
                                     list.Enqueue(getRange(3 * r - 1, 1));
                                 }
-                                goto case DiffCellType.Change1;
-                            case DiffCellType.Change1:
+                                goto case DiffCellType.NoExist_NoExist;
+                            case DiffCellType.NoExist_NoExist:
                                 switch (diffCell[r, 1].DiffType23)
                                 {
-                                    case DiffCellType.Nothing:
-                                    case DiffCellType.Del:
-                                    case DiffCellType.Note:
+                                    case DiffCellType.Same:
+                                    case DiffCellType.NoExist_Add:
+                                    case DiffCellType.Change_Change:
                                         if ((bool)diffCell[r, 1].Data3.RowHidden)
                                         {
                                             list.Enqueue(getRange(3 * r - 0, 1));
                                         }
                                         break;
-                                    case DiffCellType.Change1:
-                                    case DiffCellType.Add:
+                                    case DiffCellType.NoExist_NoExist:
+                                    case DiffCellType.Add_NoExist:
                                         break;
                                     default:
                                         throw new ApplicationException();
@@ -678,9 +678,9 @@ namespace ExcelDiff
                         // Add and Del cells are not coloured cell by cell here; only Change and
                         // Note runs are. Add and Del colour comes from the row and column bands
                         // set just above.
-                        if (diffCell[r, c].DiffType != DiffCellType.Nothing
-                            && diffCell[r, c].DiffType != DiffCellType.Add
-                            && diffCell[r, c].DiffType != DiffCellType.Del)
+                        if (diffCell[r, c].DiffType != DiffCellType.Same
+                            && diffCell[r, c].DiffType != DiffCellType.Add_NoExist
+                            && diffCell[r, c].DiffType != DiffCellType.NoExist_Add)
                         {
                             var index = c;
                             for (int point = c + 1; point < maxC; point++)
@@ -701,7 +701,7 @@ namespace ExcelDiff
                                     resultWs.Range(getRange(2 * r - 1, c), getRange(2 * r, index)));
                             for (int point = c; point <= index; point++)
                             {
-                                if ((diffCell[r, point].DiffType == DiffCellType.Note)
+                                if ((diffCell[r, point].DiffType == DiffCellType.Change_Change)
                                         && !String.IsNullOrEmpty(diffCell[r, point].Comment))
                                 {
                                     getRange(2 * r - 1, point).AddComment(diffCell[r, point].Comment);
@@ -728,15 +728,15 @@ namespace ExcelDiff
 
                     switch (diffCell[1, c].DiffType)
                     {
-                        case DiffCellType.Nothing:
-                        case DiffCellType.Note:
-                        case DiffCellType.Add:
+                        case DiffCellType.Same:
+                        case DiffCellType.Change_Change:
+                        case DiffCellType.Add_NoExist:
                             list.Enqueue(Tuple.Create((double)diffCell[1, c].Data1.ColumnWidth, getRange(1, c)));
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_Add:
                             list.Enqueue(Tuple.Create((double)diffCell[1, c].Data2.ColumnWidth, getRange(1, c)));
                             break;
-                        case DiffCellType.Change1:
+                        case DiffCellType.NoExist_NoExist:
                             break;
                         default:
                             throw new ApplicationException();
@@ -771,21 +771,21 @@ namespace ExcelDiff
 
                     switch (diffCell[r, 1].DiffType)
                     {
-                        case DiffCellType.Nothing:
-                        case DiffCellType.Note:
+                        case DiffCellType.Same:
+                        case DiffCellType.Change_Change:
                             // Unchanged and noted rows take each file's height for its own line.
                             // Add and Del rows take only the height of the side that exists.
                             // Change1 rows keep the template height.
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data1.RowHeight, getRange(2 * r - 1, 1)));
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data2.RowHeight, getRange(2 * r, 1)));
                             break;
-                        case DiffCellType.Add:
+                        case DiffCellType.Add_NoExist:
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data1.RowHeight, getRange(2 * r - 1, 1)));
                             break;
-                        case DiffCellType.Del:
+                        case DiffCellType.NoExist_Add:
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data2.RowHeight, getRange(2 * r, 1)));
                             break;
-                        case DiffCellType.Change1:
+                        case DiffCellType.NoExist_NoExist:
                             break;
                         default:
                             throw new ApplicationException();
@@ -821,15 +821,15 @@ namespace ExcelDiff
                         progInfo.AddValue(asignValue2 / (double)2 / (double)maxC);
                         switch (diffCell[1, c].DiffType)
                         {
-                            case DiffCellType.Nothing:
-                            case DiffCellType.Note:
-                            case DiffCellType.Add:
+                            case DiffCellType.Same:
+                            case DiffCellType.Change_Change:
+                            case DiffCellType.Add_NoExist:
                                 if ((bool)diffCell[1, c].Data1.ColumnHidden)
                                 {
                                     list.Enqueue(getRange(1, c));
                                 }
                                 break;
-                            case DiffCellType.Del:
+                            case DiffCellType.NoExist_Add:
                                 if ((bool)diffCell[1, c].Data2.ColumnHidden)
                                 {
                                     list.Enqueue(getRange(1, c));
@@ -853,16 +853,16 @@ namespace ExcelDiff
                         progInfo.AddValue(asignValue2 / (double)2 / (double)maxR);
                         switch (diffCell[r, 1].DiffType)
                         {
-                            case DiffCellType.Nothing:
-                            case DiffCellType.Note:
-                            case DiffCellType.Add:
+                            case DiffCellType.Same:
+                            case DiffCellType.Change_Change:
+                            case DiffCellType.Add_NoExist:
                                 if ((bool)diffCell[r, 1].Data1.RowHidden)
                                 {
                                     list.Enqueue(getRange(2 * r - 1, 1));
                                     list.Enqueue(getRange(2 * r, 1));
                                 }
                                 break;
-                            case DiffCellType.Del:
+                            case DiffCellType.NoExist_Add:
                                 if ((bool)diffCell[r, 1].Data2.RowHidden)
                                 {
                                     list.Enqueue(getRange(2 * r - 1, 1));
@@ -1154,12 +1154,12 @@ namespace ExcelDiff
 
             switch (option.ResultFileNameType)
             {
-                case ResultFileName.Date1:
-                case ResultFileName.Date2:
+                case ResultFileName.Fixed:
+                case ResultFileName.FixedResult:
                     // Date-based names all share the same fixed prefix.
                     basePartName = "ExcelDiff";
                     break;
-                case ResultFileName.Specific:
+                case ResultFileName.DependResult:
                     //OutputPathから取得した時点でbasePartをつけているのでここでは何もしない。
                     break;
             }

@@ -333,11 +333,11 @@ namespace ExcelDiff.Models
                 baseModel.SetErrorChanged("AreaName", Properties.Resources.errEmptyArg1, Properties.Resources.ResourceManager.GetPropName("AreaName"));
             }
 
-            if (AreaType == ExcelDiffCmn.Enums.AreaType.Sheet)
+            if (AreaType == ExcelDiffCmn.Enums.AreaType.SheetName)
             {
                 // RangeStart and RangeEnd are only checked for the sheet area types that take
                 // them; other range types pass them on unchecked.
-                if(RangeType == ExcelDiffCmn.Enums.RangeType.CellToCell || RangeType == ExcelDiffCmn.Enums.RangeType.CellToEndOfRows)
+                if(RangeType == ExcelDiffCmn.Enums.RangeType.Address || RangeType == ExcelDiffCmn.Enums.RangeType.Value)
                 {
                     if(String.IsNullOrEmpty(RangeStart))
                     {
@@ -353,7 +353,7 @@ namespace ExcelDiff.Models
 
                     // Only CellToCell checks that both ends are cell addresses; CellToEndOfRows
                     // only needs them to be non-empty.
-                    if (RangeType == ExcelDiffCmn.Enums.RangeType.CellToCell)
+                    if (RangeType == ExcelDiffCmn.Enums.RangeType.Address)
                     {
                         if (!RangeStart.IsExcelAddress())
                         {
@@ -419,12 +419,12 @@ namespace ExcelDiff.Models
                     // title cell contributes.
                     switch (option.CurrentItem.BlankTitleCell)
                     {
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.Disabled:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.None:
                             key = titleIndex.Select(c => TargetStringOptMerge[r, c]).ToList();
                             break;
                         // A blank title cell takes the nearest non-blank value above it in the
                         // same column; if all above are blank, the value stays empty.
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.FillUpward:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.UpLeftt:
                             foreach (var c in titleIndex)
                             {
                                 var value = TargetStringOptMerge[r, c];
@@ -444,7 +444,7 @@ namespace ExcelDiff.Models
                             break;
                         // A blank title cell takes the nearest non-blank value below it; if all
                         // below are blank, the value stays empty.
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.FillDownward:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.DownRight:
                             foreach (var c in titleIndex)
                             {
                                 var value = TargetStringOptMerge[r, c];
@@ -495,12 +495,12 @@ namespace ExcelDiff.Models
                     List <String> key = new List<string>(); //毎回クリア
                     switch (option.CurrentItem.BlankTitleCell)
                     {
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.Disabled:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.None:
                             key = titleIndex.Select(r => TargetStringOptMerge[r, c]).ToList();
                             break;
                         // For row titles "upward" looks at columns to the left and "downward" at
                         // columns to the right.
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.FillUpward:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.UpLeftt:
                             foreach (var r in titleIndex)
                             {
                                 var value = TargetStringOptMerge[r, c];
@@ -518,7 +518,7 @@ namespace ExcelDiff.Models
                                 key.Add(value);
                             }
                             break;
-                        case ExcelDiffCmn.Enums.BlankTitleCellMode.FillDownward:
+                        case ExcelDiffCmn.Enums.BlankTitleCellMode.DownRight:
                             foreach (var r in titleIndex)
                             {
                                 var value = TargetStringOptMerge[r, c];

@@ -192,15 +192,15 @@ namespace ExcelDiff.Models {
                         // GetCellData then gives null. A cell missing on both sides still counts
                         // as a change.
                         if (this.DiffResult[r, c].Data1 == null && this.DiffResult[r, c].Data2 == null) {
-                            this.DiffResult[r, c].DiffType = DiffCellType.Both;
+                            this.DiffResult[r, c].DiffType = DiffCellType.NoExist_NoExist;
                             this.DiffResult.IsChanged = true;
                         }
                         else if (this.DiffResult[r, c].Data1 == null) {
-                            this.DiffResult[r, c].DiffType = DiffCellType.File2Only;
+                            this.DiffResult[r, c].DiffType = DiffCellType.NoExist_Add;
                             this.DiffResult.IsChanged = true;
                         }
                         else if (this.DiffResult[r, c].Data2 == null) {
-                            this.DiffResult[r, c].DiffType = DiffCellType.File1Only;
+                            this.DiffResult[r, c].DiffType = DiffCellType.Add_NoExist;
                             this.DiffResult.IsChanged = true;
                         }
                         else {
@@ -212,7 +212,7 @@ namespace ExcelDiff.Models {
                                 // A text difference is suppressed only when the ignore-range check
                                 // is on and the cell lies in the ignore range in both files.
                                 if (!ProjectFile1.CheckIgnoreRange || !ProjectFile1.IsIgnoreRange(this.refY[r].File1, this.refX[c].File1) || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2)) {
-                                    this.DiffResult[r, c].DiffType = DiffCellType.Diff;
+                                    this.DiffResult[r, c].DiffType = DiffCellType.Change_Change;
                                     this.DiffResult.IsChanged = true;
                                 }
                             }
@@ -226,7 +226,7 @@ namespace ExcelDiff.Models {
                                     // the text matched.
                                     var comments = optCellProp.Diff(cp1, cp2, this.DiffResult[r, c].DiffType);
                                     if (comments.Any()) {
-                                        this.DiffResult[r, c].DiffType = DiffCellType.Diff;
+                                        this.DiffResult[r, c].DiffType = DiffCellType.Change_Change;
                                         this.DiffResult[r, c].Comments.AddRange(comments);
                                         this.DiffResult.IsChanged = true;
                                     }
@@ -243,15 +243,15 @@ namespace ExcelDiff.Models {
                             // The result goes into DiffType23, so the file 1 and file 2 outcome in
                             // DiffType is kept.
                             if (this.DiffResult[r, c].Data2 == null && this.DiffResult[r, c].Data3 == null) {
-                                this.DiffResult[r, c].DiffType23 = DiffCellType.Both;
+                                this.DiffResult[r, c].DiffType23 = DiffCellType.NoExist_NoExist;
                                 this.DiffResult.IsChanged = true;
                             }
                             else if (this.DiffResult[r, c].Data2 == null) {
-                                this.DiffResult[r, c].DiffType23 = DiffCellType.File2Only;
+                                this.DiffResult[r, c].DiffType23 = DiffCellType.NoExist_Add;
                                 this.DiffResult.IsChanged = true;
                             }
                             else if (this.DiffResult[r, c].Data3 == null) {
-                                this.DiffResult[r, c].DiffType23 = DiffCellType.File1Only;
+                                this.DiffResult[r, c].DiffType23 = DiffCellType.Add_NoExist;
                                 this.DiffResult.IsChanged = true;
                             }
                             else {
@@ -259,7 +259,7 @@ namespace ExcelDiff.Models {
                                 var str3 = ProjectFile3.TargetStringOpt[this.refY[r].File3, this.refX[c].File3];
                                 if (!str2.Equals(str3)) {
                                     if (!ProjectFile1.CheckIgnoreRange || !ProjectFile1.IsIgnoreRange(this.refY[r].File1, this.refX[c].File1) || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2)) {
-                                        this.DiffResult[r, c].DiffType23 = DiffCellType.Diff;
+                                        this.DiffResult[r, c].DiffType23 = DiffCellType.Change_Change;
                                         this.DiffResult.IsChanged = true;
                                     }
                                 }
@@ -270,7 +270,7 @@ namespace ExcelDiff.Models {
                                         var cp3 = ProjectFile3.TargetProperty[this.refY[r].File3, this.refX[c].File3];
                                         var comments = optCellProp.Diff(cp2, cp3, this.DiffResult[r, c].DiffType23);
                                         if (comments.Any()) {
-                                            this.DiffResult[r, c].DiffType23 = DiffCellType.Diff;
+                                            this.DiffResult[r, c].DiffType23 = DiffCellType.Change_Change;
                                             // Comments from both comparisons are added to the same
                                             // list for the cell.
                                             this.DiffResult[r, c].Comments.AddRange(comments);
@@ -301,12 +301,12 @@ namespace ExcelDiff.Models {
             var format = this.option.GetResultFormat();
             // Formats other than XLS and XLSX are not size-checked.
             switch (format) {
-                case ResultFormat.XLS:
+                case ResultFormat.xls:
                     if (rowLen > 256 || columnLen > 65536) {
                         throw new ApplicationException(string.Format(Properties.Resources.ERR_tooBig, EnumUtil.ToString(format), rowLen, columnLen));
                     }
                     break;
-                case ResultFormat.XLSX:
+                case ResultFormat.xlsm:
                     if (rowLen > 16384 || columnLen > 1048576) {
                         throw new ApplicationException(string.Format(Properties.Resources.ERR_tooBig, EnumUtil.ToString(format), rowLen, columnLen));
                     }

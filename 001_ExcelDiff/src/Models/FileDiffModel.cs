@@ -40,17 +40,17 @@ namespace ExcelDiff.Models
                 // Files with the same content hash are unchanged; any content difference is
                 // reported as ChangeProperties.
                 if (md5File1 == md5File2)
-                    FileDiffType = FileDiffType.NoChange;
+                    FileDiffType = FileDiffType.FileSame;
                 else
-                    FileDiffType = FileDiffType.ChangeProperties;
+                    FileDiffType = FileDiffType.FileDiff;
             }
             else if (File.Exists(fileName1))
             {
-                FileDiffType = FileDiffType.Removed;
+                FileDiffType = FileDiffType.File1Only;
             }
             else if (File.Exists(fileName2))
             {
-                FileDiffType = FileDiffType.Added;
+                FileDiffType = FileDiffType.File2Only;
             }
             else
             {
@@ -61,19 +61,19 @@ namespace ExcelDiff.Models
             FullFileName1 = fileName1;
             FullFileName2 = fileName2;
             // An added file exists only on the second side, so names and paths are taken from it.
-            var targetFile = FileDiffType == FileDiffType.Added ? fileName2 : fileName1;
+            var targetFile = FileDiffType == FileDiffType.File2Only ? fileName2 : fileName1;
             FileName = Path.GetFileName(targetFile);
             FolderName = new FileInfo(targetFile).GetRelativeParrentPath(rootFolder);
             Extension = Path.GetExtension(targetFile);
 
             // Dates and sizes are read only for the side that exists; the other stays null.
-            if (FileDiffType != FileDiffType.Added)
+            if (FileDiffType != FileDiffType.File2Only)
             {
                 LastWriteTime1 = File.GetLastWriteTime(fileName1);
                 FileSize1 = getFormattedSize(fileName1);
             }
 
-            if (FileDiffType != FileDiffType.Removed)
+            if (FileDiffType != FileDiffType.File1Only)
             {
                 LastWriteTime2 = File.GetLastWriteTime(fileName2);
                 FileSize2 = getFormattedSize(fileName2);

@@ -258,14 +258,14 @@ namespace ExcelDiff.Models {
             // An empty path is not an error here. Only a path that names no existing file or
             // folder is rejected.
             if (!string.IsNullOrEmpty(TargetName1)) {
-                if (TargetType1 == TargetType.None) {
+                if (TargetType1 == TargetType.Unkown) {
                     SetError("TargetName1", Properties.Resources.err_OpenModel_InvalidPath);
                 }
             }
 
             ClearError("TargetName2");
             if (!string.IsNullOrEmpty(TargetName2)) {
-                if (TargetType2 == TargetType.None) {
+                if (TargetType2 == TargetType.Unkown) {
                     SetError("TargetName2", Properties.Resources.err_OpenModel_InvalidPath);
                 } else if (TargetType1 != TargetType2) {
                     SetError("TargetName2", Properties.Resources.err_OpenModel_fileFolder);
@@ -274,9 +274,9 @@ namespace ExcelDiff.Models {
 
             ClearError("TargetName3");
             if (!string.IsNullOrEmpty(TargetName3)) {
-                if (TargetType3 == TargetType.None) {
+                if (TargetType3 == TargetType.Unkown) {
                     SetError("TargetName3", Properties.Resources.err_OpenModel_InvalidPath);
-                } else if (TargetType3 == ExcelDiffCmn.Enums.TargetType.Folder) {
+                } else if (TargetType3 == ExcelDiffCmn.Enums.TargetType.Directory) {
                     SetError("TargetName3", Properties.Resources.err_OpenModel_selectFolder);
                 } else if (TargetType1 != TargetType3) {
                     SetError("TargetName3", Properties.Resources.err_OpenModel_fileFolder);
@@ -287,7 +287,7 @@ namespace ExcelDiff.Models {
             ClearError("Filter");
             // The filter is only used for folder comparison, where an empty filter would select no
             // files.
-            if (TargetType1 == TargetType.Folder) {
+            if (TargetType1 == TargetType.Directory) {
                 if (string.IsNullOrEmpty(Filter)) {
                     SetError("Filter", Properties.Resources.err_ValueIsEmpty);
                 }
@@ -334,7 +334,7 @@ namespace ExcelDiff.Models {
 				await form.Model.ReadAsync(new[] { TargetName1, TargetName2, TargetName3 }, mainForm.CreateProgressInfo());
 				form.Show();
 				return form;
-            } else if (TargetType1 == TargetType.Folder) {
+            } else if (TargetType1 == TargetType.Directory) {
                 var form = new FolderForm();
                 form.MdiParent = mainForm;
                 form.Model = new FolderDiffModel(this);
@@ -378,8 +378,8 @@ namespace ExcelDiff.Models {
             // File is checked first. A path that does not exist, including null or empty, gives
             // None.
             if (File.Exists(target)) { return TargetType.File; }
-            if (Directory.Exists(target)) { return TargetType.Folder; }
-            return TargetType.None;
+            if (Directory.Exists(target)) { return TargetType.Directory; }
+            return TargetType.Unkown;
         }
 
 

@@ -287,7 +287,7 @@ namespace ExcelDiff.Models
         {
             // A preset whose file name matches an existing one is rejected before anything is
             // written, so the list never gets a second entry backed by the same file.
-            if (Directory.GetFiles(folderName, option.Name).Any())
+            if (Directory.GetFiles(folderName, option.Name + ".xml").Any())
             {
                 throw new ApplicationException(Properties.Resources.msg_sameName1);
             }

@@ -14,7 +14,7 @@ namespace ExcelDiff.Models
   public class OptionModel : Base.PropertyChangedBase
   {
     /// <summary>出力ファイルの種類が自動の場合に使用する形式。</summary>
-    public static ResultFormat ResultFormatAuto { get; set; } = ResultFormat.XLSB;
+    public static ResultFormat ResultFormatAuto { get; set; } = ResultFormat.xlsm;
     /// <summary>
     /// Kept empty for the standard set; the Name getter supplies the display name in that case.
     /// </summary>
@@ -73,7 +73,7 @@ namespace ExcelDiff.Models
     /// <summary>
     /// 出力ファイル名
     /// </summary>
-    private ResultFileName mResultFileNameType = ResultFileName.FILENAME_AND_SHEETNAMES;
+    private ResultFileName mResultFileNameType = ResultFileName.Depend;
 
     /// <summary>
     /// 保存件数
@@ -823,7 +823,7 @@ namespace ExcelDiff.Models
     {
       // AUTO is resolved through the static ResultFormatAuto, which is shared by every set and
       // defaults to XLSB.
-      if (ResultFormat == ResultFormat.AUTO)
+      if (ResultFormat == ResultFormat.Auto)
       {
         return ResultFormatAuto;
       }
@@ -839,13 +839,13 @@ namespace ExcelDiff.Models
     {
       switch (ResultSheetLang)
       {
-        case ResultSheetLang.SYSTEM:
+        case ResultSheetLang.Auto:
           // Only the exact culture name ja-JP counts as Japanese under SYSTEM; any other UI
           // culture yields English.
           return Thread.CurrentThread.CurrentUICulture.ToString() == "ja-JP";
-        case ResultSheetLang.JAPANESE:
+        case ResultSheetLang.Jap:
           return true;
-        case ResultSheetLang.ENGLISH:
+        case ResultSheetLang.Eng:
           return false;
         default:
           // An enum value outside the three handled cases throws rather than picking a language.

@@ -375,7 +375,7 @@ namespace ExcelDiff.Models
                 }
 
                 // A002: 範囲_開始が無効なExcelの表記
-                if (RangeType == RangeType.Parts)
+                if (RangeType == RangeType.Address)
                 {
                     if (!string.IsNullOrEmpty(RangeStart) && RangeStart.IsExcelAddress() == false)
                     {

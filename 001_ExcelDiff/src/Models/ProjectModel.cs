@@ -129,9 +129,9 @@ namespace ExcelDiff.Models
                 {
                     case FileStatus.New:
                         return this.ProjectName + " " + Properties.Resources.title_new;
-                    case FileStatus.Load:
+                    case FileStatus.Saved:
                         return this.ProjectName;
-                    case FileStatus.Update:
+                    case FileStatus.Updated:
                         return this.ProjectName + " " + Properties.Resources.title_updated;
                     default:
                         throw new ApplicationException();
@@ -173,7 +173,7 @@ namespace ExcelDiff.Models
                 // A project that was never saved stays New, so its title keeps the "new" suffix
                 // rather than switching to "updated".
                 if (this.Status == FileStatus.New) return;
-                this.Status = FileStatus.Update;
+                this.Status = FileStatus.Updated;
             }
         }
 
@@ -246,7 +246,7 @@ namespace ExcelDiff.Models
                     {
                         //  存在するファイル枚数を求める
                         var threeWayFlag = fileNames.Where(a => !string.IsNullOrEmpty(a)).Count() == 3;
-                        if (option.SheetDetectWay == SheetDetectWay.SheetList)
+                        if (option.SheetDetectWay == SheetDetectWay.Name)
                         {
                             // When every non-empty file has exactly one sheet, the sheets are
                             // paired even if their names differ. The page takes the first file's
@@ -285,7 +285,7 @@ namespace ExcelDiff.Models
                                 }
                             }
                         }
-                        else if (option.SheetDetectWay == SheetDetectWay.SheetOrder)
+                        else if (option.SheetDetectWay == SheetDetectWay.Index)
                         {
                             // Pages follow sheet position. The page count is the longest sheet
                             // list, and shorter files get "[Nothing]" past their end.
@@ -469,7 +469,7 @@ namespace ExcelDiff.Models
                     var project = serializer.Deserialize(stream) as ProjectModel;
                     project.FileName = fileName;
                     project.Pages.ToList().ForEach(a => a.GetProjectPageFiles().ToList().ForEach(b => b.Validate()));
-                    project.Status = FileStatus.Load;
+                    project.Status = FileStatus.Saved;
                     return project;
                 }
             }
@@ -481,7 +481,7 @@ namespace ExcelDiff.Models
                 // the current format.
                 var project = ProjectV4.Read(fileName).ToV5();
                 project.FileName = fileName;
-                project.Status = FileStatus.Update;
+                project.Status = FileStatus.Updated;
                 return project;
             }
 
@@ -496,11 +496,10 @@ namespace ExcelDiff.Models
                 serializer.Serialize(stream, this);
             }
 
-            // Self-assignment is a no-op here, because the setter returns early when the value is
-            // unchanged. The project name and page root paths are not refreshed from the written
-            // file name.
-            FileName = FileName;
-            this.Status = FileStatus.Load;
+            // The written path becomes the project's path, so Save As moves the project there and
+            // refreshes its name and page root paths.
+            FileName = fileName;
+            this.Status = FileStatus.Saved;
         }
 
         #endregion シリアライズ関連

@@ -53,8 +53,8 @@ namespace ExcelDiff.Models
             // A row missing in file 1 counts as a deletion and one missing in file 2 as an
             // addition. Each result is a run of consecutive entries given by its first and last
             // index.
-            return my.getTarget2Way(refData => refData.File1 == 0, DiffCellType.DELETE)
-                .Concat(my.getTarget2Way(refData => refData.File2 == 0, DiffCellType.ADD));
+            return my.getTarget2Way(refData => refData.File1 == 0, DiffCellType.NoExist_Add)
+                .Concat(my.getTarget2Way(refData => refData.File2 == 0, DiffCellType.Add_NoExist));
         }
 
         public static IEnumerable<Tuple<int, int, DiffCellType, DiffCellType>> GetAddsDels3Way(this RefData[] my)
@@ -62,12 +62,12 @@ namespace ExcelDiff.Models
             // Every pattern with at least one file present and at least one absent gives a pair of
             // types, one for files 1 to 2 and one for 2 to 3. An entry present in all files or
             // absent in all files is not reported.
-            return my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 != 0 && refData.File3 != 0, DiffCellType.DELETE, DiffCellType.NONE)
-                .Concat(my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 == 0 && refData.File3 != 0, DiffCellType.EMPTY, DiffCellType.DELETE))
-                .Concat(my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 != 0 && refData.File3 == 0, DiffCellType.DELETE, DiffCellType.ADD))
-                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 == 0 && refData.File3 == 0, DiffCellType.ADD, DiffCellType.EMPTY))
-                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 == 0 && refData.File3 != 0, DiffCellType.ADD, DiffCellType.DELETE))
-                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 != 0 && refData.File3 == 0, DiffCellType.NONE, DiffCellType.ADD));
+            return my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 != 0 && refData.File3 != 0, DiffCellType.NoExist_Add, DiffCellType.Same)
+                .Concat(my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 == 0 && refData.File3 != 0, DiffCellType.NoExist_NoExist, DiffCellType.NoExist_Add))
+                .Concat(my.getTarget3Way(refData => refData.File1 == 0 && refData.File2 != 0 && refData.File3 == 0, DiffCellType.NoExist_Add, DiffCellType.Add_NoExist))
+                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 == 0 && refData.File3 == 0, DiffCellType.Add_NoExist, DiffCellType.NoExist_NoExist))
+                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 == 0 && refData.File3 != 0, DiffCellType.Add_NoExist, DiffCellType.NoExist_Add))
+                .Concat(my.getTarget3Way(refData => refData.File1 != 0 && refData.File2 != 0 && refData.File3 == 0, DiffCellType.Same, DiffCellType.Add_NoExist));
         }
 
         private static IEnumerable<Tuple<int, int>> getTarget(this RefData[] my, Func<RefData, bool> func)

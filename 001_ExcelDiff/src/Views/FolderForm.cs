@@ -233,7 +233,7 @@ namespace ExcelDiff.Views {
                                     .OfType<ListViewItem>()
                                     .Where(a => a.Selected)
                                     .Select(a => a.Tag as FileDiffModel)
-                                    .Where(a => a.FileDiffType == FileDiffType.Diff || a.FileDiffType == FileDiffType.Same);
+                                    .Where(a => a.FileDiffType == FileDiffType.FileDiff || a.FileDiffType == FileDiffType.FileSame);
 
             var batchModel = new BatchModel {
                 FileString1 = string.Join("\r\n", selectModels.Select(a => a.FullFileName1)),

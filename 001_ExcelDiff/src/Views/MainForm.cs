@@ -474,10 +474,10 @@ namespace ExcelDiff.Views
 			// A blank project has no file yet, so it goes through Save As; any status other than
 			// the three listed throws.
 			switch (model.Status) {
-				case FileStatus.BlankProject:
+				case FileStatus.New:
 					mbtnSaveAs.PerformClick();
 					break;
-				case FileStatus.NewProject:
+				case FileStatus.Updated:
 				case FileStatus.Saved:
 					model.Write(model.FileName);
 					break;
@@ -688,7 +688,7 @@ namespace ExcelDiff.Views
 			try {
 				// Skip(1) drops the program path.
 				var cmdParam = new CommandLineArgs(args.Skip(1).ToArray());
-				if (cmdParam.ProcessType == ProcessType.EXEC_AND_CLOSE) {
+				if (cmdParam.ProcessType == ProcessType.ExeDiff) {
 					this.WindowState = FormWindowState.Minimized;
 				}
 				if (!string.IsNullOrEmpty(cmdParam.OptionName)) {
@@ -712,7 +712,7 @@ namespace ExcelDiff.Views
 
 					// OPEN and EXEC end here with the project shown; only other process types go
 					// on to the comparison below.
-					if (cmdParam.ProcessType == ProcessType.OPEN || cmdParam.ProcessType == ProcessType.EXEC) {
+					if (cmdParam.ProcessType == ProcessType.SetOpen || cmdParam.ProcessType == ProcessType.MakeProject) {
 						mruMenu.AddFile(cmdParam.ProjectFileName);
 						return;
 					}
@@ -725,7 +725,7 @@ namespace ExcelDiff.Views
 					}
 
 					//openで開く
-					if(cmdParam.ProcessType == ProcessType.OPEN) {
+					if(cmdParam.ProcessType == ProcessType.SetOpen) {
 						new OpenForm { Model = model, MdiParent = this }.Show();
 						return;
 
@@ -737,7 +737,7 @@ namespace ExcelDiff.Views
 
 						// EXEC ends once the form is shown; only other process types go on to the
 						// comparison below.
-						if (cmdParam.ProcessType == ProcessType.EXEC) {
+						if (cmdParam.ProcessType == ProcessType.MakeProject) {
 							return;
 						}
 					}

@@ -189,10 +189,10 @@ namespace ExcelDiff.Views.Controls {
                 chkTitleCol.Enabled = true;
                 chkTitleRow.Enabled = true;
                 chkIgnoreRange.Enabled = true;
-                // With a whole sheet, or no range type, there is no range to select.
-                if (Model.AreaType == AreaType.Sheet ||
-                    Model.RangeType == RangeType.None ||
-                    Model.RangeType == RangeType.Nothing) {
+                // With a named cell area, or a whole-sheet or print range, there is no range to select.
+                if (Model.AreaType == AreaType.CellName ||
+                    Model.RangeType == RangeType.All ||
+                    Model.RangeType == RangeType.Print) {
                     btnRange.Enabled = false;
                 } else {
                     btnRange.Enabled = true;
@@ -254,9 +254,9 @@ namespace ExcelDiff.Views.Controls {
                 using (new WaitCursor()) {
                     var man = ExcelManager.GetInstance();
                     string[] ret = null;
-                    if (Model.RangeType == RangeType.AddressValue) {
+                    if (Model.RangeType == RangeType.Address) {
                         ret = man.SelectRangeAddress(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
-                    } else if (Model.RangeType == RangeType.NoneBlankValue) {
+                    } else if (Model.RangeType == RangeType.Value) {
                         ret = man.SelectRangeValue(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
                     }
                     if (ret != null) {

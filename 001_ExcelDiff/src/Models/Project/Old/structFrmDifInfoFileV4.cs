@@ -45,9 +45,9 @@ namespace ExcelDiff.Models.Project.Old
             return new ProjectFileModel()
             {
                 FileName = this.fileName,
-                AreaType = (ProjectFileModel.eAreaType)((int)this.areaType),
+                AreaType = (ExcelDiffCmn.Enums.AreaType)((int)this.areaType),
                 AreaName = this.areaName,
-                RangeType = (ProjectFileModel.eRangeType)((int)this.rangeType),
+                RangeType = (ExcelDiffCmn.Enums.RangeType)((int)this.rangeType),
                 RangeStart = this.rangeStr.startStr,
                 RangeEnd = this.rangeStr.endStr,
                 CheckTitleColumn = this.tilteCheck.row,
