@@ -1,0 +1,54 @@
+using ExcelDiff.Models;
+using System;
+using System.Windows.Forms;
+
+namespace ExcelDiff.Views.Controls
+{
+    /// <summary>
+    /// 差分実行の進捗表示パネル（プロジェクト・ページの位置と進捗バー）
+    /// </summary>
+    [System.ComponentModel.DesignerCategory("Code")]
+    public class DiffProgressPanel : UserControl
+    {
+        private readonly Label lblProject = new Label { Dock = DockStyle.Top, AutoSize = false, Height = 20 };
+        private readonly Label lblPage = new Label { Dock = DockStyle.Top, AutoSize = false, Height = 20 };
+        private readonly ProgressBar progressBar = new ProgressBar { Dock = DockStyle.Top, Height = 20, Maximum = 100 };
+
+        /// <summary>差分開始時</summary>
+        public event Action<object, ProgressDiffInfo> DiffStartEvent;
+
+        /// <summary>差分終了時（引数はエラーの有無）</summary>
+        public event Action<object, bool> DiffEndEvent;
+
+        public DiffProgressPanel()
+        {
+            Height = 64;
+            Controls.Add(progressBar);
+            Controls.Add(lblPage);
+            Controls.Add(lblProject);
+        }
+
+        /// <summary>
+        /// このパネルに表示する進捗情報を作る。UIスレッドで呼ぶこと。
+        /// </summary>
+        public ProgressDiffInfo CreateProgressDiffInfo()
+        {
+            return new ProgressDiffInfo(
+                new Progress<ProgressDiffInfo>(show),
+                new Progress<ProgressDiffInfo>(info =>
+                {
+                    show(info);
+                    DiffStartEvent?.Invoke(this, info);
+                }),
+                new Progress<bool>(error => DiffEndEvent?.Invoke(this, error)));
+        }
+
+        private void show(ProgressDiffInfo info)
+        {
+            if (IsDisposed) return;
+            lblProject.Text = $"{info.ProjectName} ({info.ProjectCount}/{info.ProjectTotalCount})";
+            lblPage.Text = $"{info.PageName} ({info.PageCount}/{info.PageTotalCount})";
+            progressBar.Value = info.TotalValue;
+        }
+    }
+}
