@@ -12,8 +12,12 @@ namespace ExcelDiff
         private readonly CultureInfo oldCulture;
         private readonly CultureInfo oldUICulture;
 
+        /// <summary>切り替えたカルチャ</summary>
+        public CultureInfo Culture { get; }
+
         public CurrentCulture(CultureInfo culture)
         {
+            Culture = culture;
             oldCulture = Thread.CurrentThread.CurrentCulture;
             oldUICulture = Thread.CurrentThread.CurrentUICulture;
             Thread.CurrentThread.CurrentCulture = culture;

@@ -145,7 +145,7 @@ namespace ExcelDiff
                 new DiffList_TextData(data2.Expand(countMax)),
                 DiffEngineLevel.SlowPerfect);
 
-            foreach (var item in diff.DiffReport())
+            foreach (DiffResultSpan item in diff.DiffReport())
             {
                 switch (item.Status)
                 {

@@ -152,7 +152,7 @@ namespace ExcelDiff.Extentions
                 {
                     // Each group is merged with the running result, so the final range covers all
                     // chunks.
-                    ret = excel.UnionEx(items.Select(a=>a.v).ToArray().Concat(ret).ToArray());
+                    ret = excel.UnionEx(items.Select(a=>a.v).ToArray().Concat(new[] { ret }).ToArray());
                 }
             }
 

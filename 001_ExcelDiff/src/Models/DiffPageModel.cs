@@ -6,7 +6,6 @@ using System.Threading.Tasks;
 using ExcelDiff.Exceptions;
 using ExcelDiff.Extentions;
 using ExcelDiffCmn.Enums;
-using ExcelDiffCmn.Logic;
 using ExcelDiffCmn.Extentions;
 
 namespace ExcelDiff.Models {
