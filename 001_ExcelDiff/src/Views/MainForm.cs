@@ -710,7 +710,7 @@ namespace ExcelDiff.Views
 					projForm.MdiParent = this;
 					projForm.Show();
 
-					// OPEN and EXEC end here with the project shown; only other process types go
+					// SetOpen and MakeProject end here with the project shown; only other process types go
 					// on to the comparison below.
 					if (cmdParam.ProcessType == ProcessType.SetOpen || cmdParam.ProcessType == ProcessType.MakeProject) {
 						mruMenu.AddFile(cmdParam.ProjectFileName);
@@ -735,7 +735,7 @@ namespace ExcelDiff.Views
 						var form = await model.ExeShowForm(this);
 						projForm = form as ProjectForm;
 
-						// EXEC ends once the form is shown; only other process types go on to the
+						// MakeProject ends once the form is shown; only other process types go on to the
 						// comparison below.
 						if (cmdParam.ProcessType == ProcessType.MakeProject) {
 							return;
