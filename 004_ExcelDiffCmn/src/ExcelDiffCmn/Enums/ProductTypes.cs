@@ -19,5 +19,10 @@ namespace ExcelDiffCmn.Enums
         /// </summary>
         /// <remarks>ExcelDiff Ver5組み込みと組合機能</remarks>
         ExcelDiffMerge = 1,
+
+        /// <summary>
+        /// 不明（どの製品のキーとも読めない）
+        /// </summary>
+        Unknown = -1,
     }
 }
