@@ -377,8 +377,9 @@ Func<int, string> getRowColumnJoin23_3)
                             for (int i = 1; i <= item.Length; i++)
                             {
                                 // A file 2 row already paired with file 1 gets its file 3 partner
-                                // added to that same entry.
-                                var tmp = resultList.FirstOrDefault(a => a.File2 == indexs2.GetValueZero(sourceIndex));
+                                // added to that same entry. A zero row number (a position that only
+                                // pads the shorter list) is no file 2 row and joins no entry.
+                                var tmp = indexs2.GetValueZero(sourceIndex) == 0 ? null : resultList.FirstOrDefault(a => a.File2 == indexs2.GetValueZero(sourceIndex));
                                 if (tmp != null)
                                 {
                                     tmp.File3 = indexs3.GetValueZero(destIndex);
@@ -451,7 +452,7 @@ Func<int, string> getRowColumnJoin23_3)
                             int destIndex = item.DestIndex;
                             for (int i = 1; i <= item.Length; i++)
                             {
-                                if (indexs2.GetValueZero(destIndex) != 0)
+                                if (indexs3.GetValueZero(destIndex) != 0)
                                 {
                                     var a = new RefData { File1 = 0, File2 = 0, File3 = indexs3.GetValueZero(destIndex) };
 
