@@ -21,7 +21,7 @@ namespace ExcelDiff.Tests
         private static readonly string folder = Path.Combine(
             Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SYSALIO SYSTEMS", "ExcelDiff", "Option");
 
-        private static string[] files() => Directory.GetFiles(folder).Select(Path.GetFileName).OrderBy(a => a).ToArray();
+        private static string[] files() => Directory.GetFiles(folder).Select(Path.GetFileName).OrderBy(a => a, StringComparer.Ordinal).ToArray();
 
         /// <summary>
         /// Answers the next dialogs one after another: types the text into the dialog's text box (if
