@@ -474,10 +474,10 @@ namespace ExcelDiff.Views
 			// A blank project has no file yet, so it goes through Save As; any status other than
 			// the three listed throws.
 			switch (model.Status) {
-				case FileStatus.BlankProject:
+				case FileStatus.New:
 					mbtnSaveAs.PerformClick();
 					break;
-				case FileStatus.NewProject:
+				case FileStatus.Updated:
 				case FileStatus.Saved:
 					model.Write(model.FileName);
 					break;
