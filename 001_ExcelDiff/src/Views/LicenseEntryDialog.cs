@@ -76,7 +76,7 @@ namespace ExcelDiff.Views
 			page1 = new Panel { Name = "page1", Dock = DockStyle.Fill };
 			page1.Controls.AddRange(new Control[] { lblInfo, btnBack, btnRegister });
 
-			btnCancel = new Button { Name = "btnCancel", Text = "Cancel", Location = new Point(336, 104), Size = new Size(76, 27), DialogResult = DialogResult.Cancel };
+			btnCancel = new Button { Name = "btnCancel", Text = "Cancel", Location = new Point(336, 104), Size = new Size(76, 27), DialogResult = DialogResult.Cancel, TabIndex = 9 };
 			btnNext.Click += (s, e) => PageIndex = 1;
 			btnBack.Click += (s, e) => PageIndex = 0;
 			btnRegister.Click += btnRegister_Click;
