@@ -11,14 +11,26 @@ using System.Threading;
 using System.Windows.Forms;
 using Xunit;
 
+// The program's windows and the one registry and settings store of the test host are shared, so the
+// test classes run one after another.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace ExcelDiff.Tests
 {
 	/// <summary>
 	/// Start of the C# program: licence/trial check, main window, recent projects and settings.
 	/// The test host runs with its own HOME, so the registry and settings are its own.
 	/// </summary>
-	public class ProgramStartTests
+	public class ProgramStartTests : IDisposable
 	{
+		/// <summary>
+		/// Leaves the install date unrecorded again, as on a fresh HOME.
+		/// </summary>
+		public void Dispose()
+		{
+			Reg.SetInstallDate(DateTime.MinValue);
+		}
+
 		/// <summary>
 		/// Shows the main window; while its Load waits on the licence dialog, the dialog's days
 		/// and Start state are read and the given button is clicked.
