@@ -99,6 +99,7 @@ Partial Public Class FrmOption
 
     Private optionName As String = ""
     Private updateFlag As Boolean = False
+    Private disableChangeReadMemory As Boolean = False
 
     ''' <summary>
     ''' This is the same object that AllOptionWrite saves from.

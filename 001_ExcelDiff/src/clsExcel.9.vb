@@ -379,7 +379,7 @@ Partial Public Class clsExcel
     ''' --------------------------
     Private Sub setColorIfChanged(ByRef resultExcelApl As Object, ByRef excelBookTemp As Object, ByRef mPdf_SameSheet As eSameSheet, ByRef designFlag As Boolean, ByRef y_max As Integer, ByRef x_max As Integer, ByRef offset As Integer, ByRef marocName As String, ByRef myRange As Object, Optional ByVal arg1 As Object = Nothing)
         '相違ない場合は処理を行わない
-        If Not (myRange Is Nothing) Or (mPdf_SameSheet = eSameSheet.allWrite) Then
+        If Not (myRange Is Nothing) Or (mPdf_SameSheet = eSameSheet.mergeCell) Then
             If designFlag = False Then
                 ' designFlag is ByRef so the formatting macro runs once per sheet across calls.
                 ' The book name is quoted because it may contain spaces.

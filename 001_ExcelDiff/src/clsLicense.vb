@@ -7,7 +7,7 @@ Public Class clsLicense
         My.Settings.ProductVer = ver
         My.Settings.ProductId = productId
         My.Settings.LicenseKey = licenseKey
-        ' Settings are assigned first, so they stay set even if this call throws.
+        ' Settings are assigned first; SetProductEntry checks them and clears ProductEntry again if they do not pass.
         LibExcelDiff.License.SetProductEntry()
     End Sub
 

@@ -40,7 +40,7 @@ Public Class clsMsg
         End If
         Return str
     End Function
-    Public Shared Function GetErrText(ByVal str As String, ByVal myReplace() As String) As String
+    Public Shared Function GetErrText(ByVal str As String, ByVal ParamArray myReplace() As String) As String
 
 
         If myReplace IsNot Nothing Then

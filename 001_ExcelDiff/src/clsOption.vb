@@ -56,8 +56,8 @@ Public Class clsOption
     Private mPdf_SaveResultCnt As Integer = 20  '- 999
     Private mPdf_ResultFileOpen As Boolean = True
     Private mPdf_ResultSheetLang As eResultSheetLang = eResultSheetLang.Auto
-    Private mPdf_ResultSheetDispMode As eResultSheetDispMode = eResultSheetDispMode.All
-    Private mPdf_SameSheet As eSameSheet = eSameSheet.notDiffWrite           '同じシート
+    Private mPdf_ResultSheetDispMode As ResultSheetDisplayMode = ResultSheetDisplayMode.All
+    Private mPdf_SameSheet As eSameSheet = eSameSheet.noMergeCell           '同じシート
     Private mPdf_SheetConst As eSheetConst = eSheetConst.showMessage          '同名のシートが無い
     Private mPdf_CellFormats As eCellFormats = eCellFormats.text
     Private mPdf_ScreenDivision As Boolean = True
@@ -139,8 +139,8 @@ Public Class clsOption
     ''' </summary>
     Public Function GetResultFormat() As eResultFormat
         Dim objExcel As clsExcel = FrmMainParent.objExcel
-        Dim version As eExcelVersion = objExcel.GetVersion()
-        If version < eExcelVersion.V2007 Then
+        Dim version As eExcel = objExcel.GetVersion()
+        If version < eExcel.Excel2007 Then
             Return eResultFormat.xls
         Else
             If mPdf_ResultFormat = eResultFormat.Auto Then
@@ -418,7 +418,7 @@ Public Class clsOption
             Return CInt(mPdf_ResultSheetDispMode)
         End Get
         Set(ByVal Value As Integer)
-            mPdf_ResultSheetDispMode = CType(Value, eResultSheetDispMode)
+            mPdf_ResultSheetDispMode = CType(Value, ResultSheetDisplayMode)
         End Set
     End Property
     Public Property Pdf_SameSheet() As Integer
