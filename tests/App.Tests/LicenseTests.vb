@@ -19,14 +19,13 @@ Public Class LicenseTests
 
     <Fact>
     Public Sub SetProductEntry_RefusesMalformedIdAndClearsEntry()
-        Using New TempHome()
-            Assert.ThrowsAny(Of Exception)(
-                Sub() clsLicense.SetLicense(4, "NOT-A-VALID-ID", "AAAA-BBBB-CCCC-DDDD"))
-            ' SetLicense は ProductEntry を True にしてから確認する。確認に落ちたら False に戻っていること
-            Dim t As Type = GetType(clsLicense).Assembly.GetType("My.MySettings")
-            Dim settings As Object = t.GetProperty("Default").GetValue(Nothing)
-            Assert.False(CBool(t.GetProperty("ProductEntry").GetValue(settings)))
-        End Using
+        ' 設定はテストホストの HOME（obj/testhome）の下
+        Assert.ThrowsAny(Of Exception)(
+            Sub() clsLicense.SetLicense(4, "NOT-A-VALID-ID", "AAAA-BBBB-CCCC-DDDD"))
+        ' SetLicense は ProductEntry を True にしてから確認する。確認に落ちたら False に戻っていること
+        Dim t As Type = GetType(clsLicense).Assembly.GetType("My.MySettings")
+        Dim settings As Object = t.GetProperty("Default").GetValue(Nothing)
+        Assert.False(CBool(t.GetProperty("ProductEntry").GetValue(settings)))
     End Sub
 
 End Class
