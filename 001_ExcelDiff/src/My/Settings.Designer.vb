@@ -189,7 +189,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/ExcelDiff.cgi")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8089/cgi-bin/ExcelDiff.cgi")>
         Public Property UpdateServerUrl() As String
             Get
                 Return CType(Me("UpdateServerUrl"), String)
