@@ -18,7 +18,8 @@ namespace ExcelDiff.Extentions
             // Enabled is bound only when a member name is given; an empty name leaves it unbound.
             if (!String.IsNullOrEmpty(enableMember))
             {
-                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.OnPropertyChanged);
+                // Enabled only follows the model: Mono raises EnabledChanged when a modal dialog disables the form.
+                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.Never);
             }
         }
     }

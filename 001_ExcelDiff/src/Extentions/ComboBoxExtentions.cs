@@ -25,6 +25,8 @@ namespace ExcelDiff.Extentions
                 // Enum values fill the list before SelectedValue is bound, so the binding finds a
                 // matching item.
                 my.DataSource = Enum.GetValues(pInfo.PropertyType);
+                // Shows each value by its enum's TypeConverter (display name), which Mono's ComboBox skips.
+                my.Format += (s, e) => e.Value = System.ComponentModel.TypeDescriptor.GetConverter(e.ListItem.GetType()).ConvertToString(e.ListItem);
                 my.DataBindings.Add("SelectedValue", bs, dataMember,true,DataSourceUpdateMode.OnPropertyChanged);
                 // Selects the current model value explicitly in case the binding has not pushed it
                 // yet.
@@ -35,7 +37,8 @@ namespace ExcelDiff.Extentions
             // Enabled binding.
             if (!String.IsNullOrEmpty(enableMember))
             {
-                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.OnPropertyChanged);
+                // Enabled only follows the model: Mono raises EnabledChanged when a modal dialog disables the form.
+                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.Never);
             }
 
         }

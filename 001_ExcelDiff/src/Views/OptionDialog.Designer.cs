@@ -186,6 +186,7 @@ namespace ExcelDiff.Views
             resources.ApplyResources(this.listBox1, "listBox1");
             this.listBox1.FormattingEnabled = true;
             this.listBox1.Name = "listBox1";
+            this.listBox1.ContextMenuStrip = this.ContextMenuStrip1;
             // 
             // TableLayoutPanel3
             // 
@@ -1301,6 +1302,7 @@ namespace ExcelDiff.Views
             this.MinimizeBox = false;
             this.Name = "OptionDialog";
             this.ShowInTaskbar = false;
+            this.Load += new System.EventHandler(this.OptionDialog_Load);
             this.TableLayoutPanel3.ResumeLayout(false);
             this.TabControl1.ResumeLayout(false);
             this.TabPage1.ResumeLayout(false);

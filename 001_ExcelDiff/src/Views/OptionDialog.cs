@@ -69,11 +69,35 @@ namespace ExcelDiff.Views
         private void OptionDialog_PropertyChanged(object sender, PropertyChangedEventArgs e)
         {
             this.cmdApply.Enabled = true;
+            // Mono's bindings do not follow the model's change notices: read every value back.
+            this.bs.ResetBindings(true);
         }
 
         private OptionModel SelectedItem { get { return this.listBox1.SelectedItem as OptionModel; } }
 
-        private BindingSource bs = new BindingSource();
+        private BindingSource bs = new NestedBindingSource();
+
+        /// <summary>
+        /// Mono's BindingSource gives no manager for a member path with a dot ("OptionColor.Change1")
+        /// and its related sources do not follow a new DataSource; this one builds each level as a
+        /// BindingSource over the level above, which follows it.
+        /// </summary>
+        private class NestedBindingSource : BindingSource
+        {
+            private readonly Dictionary<string, CurrencyManager> related = new Dictionary<string, CurrencyManager>();
+
+            public override CurrencyManager GetRelatedCurrencyManager(string dataMember)
+            {
+                if (string.IsNullOrEmpty(dataMember)) return base.GetRelatedCurrencyManager(dataMember);
+                if (!this.related.TryGetValue(dataMember, out var manager))
+                {
+                    var dot = dataMember.LastIndexOf('.');
+                    var parent = dot < 0 ? this : (BindingSource)this.GetRelatedCurrencyManager(dataMember.Substring(0, dot)).List;
+                    manager = this.related[dataMember] = new BindingSource { DataSource = parent, DataMember = dataMember.Substring(dot + 1) }.CurrencyManager;
+                }
+                return manager;
+            }
+        }
         private OptionListModel optionList = OptionListModel.GetInstance();
 
         public OptionDialog()
@@ -91,6 +115,8 @@ namespace ExcelDiff.Views
             if (e.PropertyName == "CurrentItem" && this.optionList.CurrentItem != null)
             {
                 this.Model = this.optionList.CurrentItem;
+                // Mono's binding does not follow CurrentItem's change notice: select it here.
+                this.listBox1.SelectedItem = this.optionList.CurrentItem;
             }
         }
 

@@ -16,7 +16,8 @@ namespace ExcelDiffCmn.Extentions
             my.DataBindings.Add("Value", bs, dataMember, true, DataSourceUpdateMode.OnPropertyChanged);
             if (!String.IsNullOrEmpty(enableMember))
             {
-                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.OnPropertyChanged);
+                // Enabled only follows the model: Mono raises EnabledChanged when a modal dialog disables the form.
+                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.Never);
             }
         }
     }

@@ -17,7 +17,8 @@ namespace ExcelDiffCmn.Extentions
             my.DataBindings.Add("Text", bs, dataMember, true, DataSourceUpdateMode.OnPropertyChanged);
             if (!String.IsNullOrEmpty(enableMember))
             {
-                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.OnPropertyChanged);
+                // Enabled only follows the model: Mono raises EnabledChanged when a modal dialog disables the form.
+                my.DataBindings.Add("Enabled", bs, enableMember, true, DataSourceUpdateMode.Never);
             }
         }
     }
