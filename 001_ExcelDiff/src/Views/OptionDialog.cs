@@ -115,8 +115,9 @@ namespace ExcelDiff.Views
             if (e.PropertyName == "CurrentItem" && this.optionList.CurrentItem != null)
             {
                 this.Model = this.optionList.CurrentItem;
-                // Mono's binding does not follow CurrentItem's change notice: select it here.
-                this.listBox1.SelectedItem = this.optionList.CurrentItem;
+                // Mono's binding does not follow CurrentItem's change notice: select it here, once
+                // the list has finished a removal that may have caused the change.
+                if (this.IsHandleCreated) this.BeginInvoke((Action)(() => this.listBox1.SelectedItem = this.optionList.CurrentItem));
             }
         }
 
@@ -276,6 +277,8 @@ namespace ExcelDiff.Views
         private void btnImport_Click(object sender, EventArgs e)
         {
             this.optionList.Import();
+            // Mono's list box drops its selection when an item is added.
+            this.listBox1.SelectedItem = this.optionList.CurrentItem;
         }
 
         /// <summary>
