@@ -26,7 +26,7 @@ Public Class FrmError
             Dim req As WebClient = New WebClient
             req.Credentials = New NetworkCredential("ftp-user", "YOUR_FTP_PASSWORD")
 
-            req.UploadFile("ftp://errors.example/" & fileName, filePath)
+            req.UploadFile(My.Settings.ErrorUploadUrl & fileName, filePath)
             ' The local file is deleted only after the upload returns; any failure above is
             ' ignored and the dialog still closes with OK.
             Kill(filePath)
