@@ -339,8 +339,14 @@ namespace ExcelDiff.Views {
             foreach (var model in this.selectedModels) {
                 var fileName = index == 0 ? model.FullFileName1 : model.FullFileName2;
                 // /select, opens the folder containing the file with the file highlighted. Each
-                // selected row opens its own window.
-                Process.Start("EXPLORER.EXE", "/select," + fileName);
+                // selected row opens its own window. Where there is no Explorer (Mono on Linux) the
+                // failure is shown, as openRegistered does.
+                try {
+                    Process.Start("EXPLORER.EXE", "/select," + fileName);
+                }
+                catch (Exception ex) {
+                    ex.ShowException();
+                }
             }
         }
 
