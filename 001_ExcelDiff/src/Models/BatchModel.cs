@@ -73,13 +73,14 @@ namespace ExcelDiff.Models
         }
 
         /// <summary>
-        /// Lines are split on CRLF, so the Nth line of each list forms one comparison set.
+        /// Lines are split on CRLF or LF (Mono's text box ends lines with LF), so the Nth line of
+        /// each list forms one comparison set.
         /// </summary>
-        public string[] FileNames1 => FileString1.Split2("\r\n");
+        public string[] FileNames1 => FileString1.Replace("\r\n", "\n").Split2("\n");
 
-        public string[] FileNames2 => FileString2.Split2("\r\n");
+        public string[] FileNames2 => FileString2.Replace("\r\n", "\n").Split2("\n");
 
-        public string[] FileNames3 => FileString3.Split2("\r\n");
+        public string[] FileNames3 => FileString3.Replace("\r\n", "\n").Split2("\n");
 
         public override void Validate()
         {

@@ -20,6 +20,7 @@ namespace ExcelDiff.Views
         public BatchForm()
         {
             Text = "Batch";
+            ClientSize = new System.Drawing.Size(720, 320);
             var grid = new TableLayoutPanel { Dock = DockStyle.Fill, ColumnCount = 3, RowCount = 1 };
             for (int i = 0; i < 3; i++) grid.ColumnStyles.Add(new ColumnStyle(SizeType.Percent, 33.3f));
             grid.Controls.Add(txtFiles1, 0, 0);
@@ -34,7 +35,9 @@ namespace ExcelDiff.Views
             txtFiles2.DataBindings.Add("Text", model, nameof(BatchModel.FileString2), true, DataSourceUpdateMode.OnPropertyChanged);
             txtFiles3.DataBindings.Add("Text", model, nameof(BatchModel.FileString3), true, DataSourceUpdateMode.OnPropertyChanged);
             chkThreeWay.DataBindings.Add("Checked", model, nameof(BatchModel.ThreeWay), true, DataSourceUpdateMode.OnPropertyChanged);
-            txtFiles3.DataBindings.Add("Enabled", model, nameof(BatchModel.ThreeWay));
+            // Mono's bindings do not follow the model's change notice, so the check box sets it.
+            txtFiles3.Enabled = false;
+            chkThreeWay.CheckedChanged += (s, e) => txtFiles3.Enabled = chkThreeWay.Checked;
 
             btnOpen.Click += async (s, e) =>
             {
