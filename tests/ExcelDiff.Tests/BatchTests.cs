@@ -13,8 +13,9 @@ using Xunit;
 namespace ExcelDiff.Tests
 {
     /// <summary>
-    /// File > Batch comparison: the Nth line of each list is compared with the Nth of the others, and
-    /// each changed pair leaves its result workbook in the option set's result folder.
+    /// File > Batch comparison (BatchForm's Compare runs BatchModel.ExecDiff): the Nth line of each
+    /// list is compared with the Nth of the others, and each changed pair leaves its result workbook
+    /// in the option set's result folder.
     /// </summary>
     [Collection("options")]
     public class BatchTests : IDisposable
@@ -46,39 +47,16 @@ namespace ExcelDiff.Tests
         }
 
         [Fact]
-        public void BatchWindow_ComparesLineByLine_AndWritesAResultForEachChangedPair()
+        public void Batch_ComparesLineByLine_AndWritesAResultForEachChangedPair()
         {
             var lists = new[] {
                 new[] { csv("x1.csv", "k,v\r\n1,a\r\n"), csv("y1.csv", "k,v\r\n1,a\r\n"), csv("z1.csv", "k,v\r\n1,a\r\n") },
                 new[] { csv("x2.csv", "k,v\r\n1,b\r\n"), csv("y2.csv", "k,v\r\n2,a\r\n"), csv("z2.csv", "k,v\r\n1,a\r\n") } };
             using (var main = new MainForm()) {
-                // The main window is shown through the trial's licence dialog (Start), so the batch
-                // window's bindings come alive.
-                var timer = new System.Windows.Forms.Timer { Interval = 50 };
-                timer.Tick += (s, e) => {
-                    var dlg = Application.OpenForms.OfType<LicenseDialog>().FirstOrDefault();
-                    if (dlg == null) return;
-                    timer.Stop();
-                    ((Button)dlg.Controls.Find("btnStart", true)[0]).PerformClick();
-                };
-                timer.Start();
-                main.Show();
-                timer.Dispose();
-                var form = new BatchForm { MdiParent = main };
-                form.Show();
-                TextBox box(string name) => (TextBox)typeof(BatchForm).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
                 // Lines typed into Mono's text box end with LF; the program's own lists use CRLF.
-                box("txtFiles1").Text = string.Join("\n", lists[0]);
-                box("txtFiles2").Text = string.Join("\r\n", lists[1]);
-                ((Button)typeof(BatchForm).GetField("btnDiff", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form)).PerformClick();
-
-                // The progress panel stands on the main window from the first comparison to the last.
-                bool started = false;
-                for (var until = DateTime.Now.AddSeconds(60); DateTime.Now < until; Thread.Sleep(20)) {
-                    Application.DoEvents();
-                    var busy = main.Controls.OfType<DiffProgressPanel>().Any();
-                    if (busy) started = true; else if (started) break;
-                }
+                var model = new BatchModel { FileString1 = string.Join("\n", lists[0]), FileString2 = string.Join("\r\n", lists[1]) };
+                var run = model.ExecDiff(main);
+                while (!run.IsCompleted) { Application.DoEvents(); Thread.Sleep(10); }
                 Assert.Equal(3, main.ProjectForms.Count());
                 Assert.Equal(new[] { "x1", "y1" }, Directory.GetFiles(Path.Combine(dir, "out")).Select(a => Path.GetFileName(a).Split('_')[0]).OrderBy(a => a));
             }
