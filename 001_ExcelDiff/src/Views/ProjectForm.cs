@@ -347,6 +347,8 @@ namespace ExcelDiff.Views
         private void tabControl1_SelectedIndexChanged(object sender, EventArgs e)
         {
             // Exactly one page model stays Selected: the one behind the current tab.
+            // Mono raises this while TabPages.Clear empties the control, with no tab selected.
+            if (this.tabControl1.SelectedTabProject == null) return;
             this.TabPagesProject.ToList().ForEach(a => { a.Model.Selected = false; });
             this.tabControl1.SelectedTabProject.Model.Selected = true;
         }

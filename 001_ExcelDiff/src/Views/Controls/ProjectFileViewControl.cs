@@ -213,8 +213,8 @@ namespace ExcelDiff.Views.Controls {
 
             txtIgnoreRange.Enabled = btnIgnoreRange.Enabled;
 
-            // Any open tooltip over the file box is hidden after each refresh.
-            toolTip1.Show(null, cmbFile);
+            // Any open tooltip over the file box is hidden after each refresh (Show(null) throws under Mono while the control is on no form yet).
+            toolTip1.Hide(cmbFile);
         }
         #endregion
 
