@@ -740,6 +740,8 @@ namespace ExcelDiff.Views
 						if (cmdParam.ProcessType == ProcessType.MakeProject) {
 							return;
 						}
+						// Folder targets open a FolderForm, which has no project to compare here.
+						if (projForm == null) return;
 					}
 				} else {
 					// Neither a project file nor a first target file was given; the outer catch
