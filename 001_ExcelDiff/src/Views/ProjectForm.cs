@@ -230,6 +230,8 @@ namespace ExcelDiff.Views
             if (this.checkPageName(pageName))
             {
                 this.tabControl1.SelectedTab.Text = pageName;
+                // The page model keeps the name that the result sheet and the project file use.
+                this.tabControl1.SelectedTabProject.Model.PageName = pageName;
             }
         }
 

@@ -134,6 +134,9 @@ namespace ExcelDiff.Views.Controls {
         private void Model_PropertyChanged(object sender, PropertyChangedEventArgs e) {
             // The change is copied to the multi-selected tabs before this panel refreshes.
             updateSelectedTabs(sender as ProjectFileModel, e);
+            // Mono's bindings do not follow INotifyPropertyChanged, so a value set in code is
+            // pushed to the controls here.
+            bs.ResetBindings(false);
             updateScreen();
         }
 
