@@ -68,6 +68,12 @@ namespace ExcelDiff.Views
                 this.SetEnable(!Model.IsExecuting);
 
             }
+            else if (e.PropertyName == nameof(ProjectModel.DisplayName))
+            {
+                // Mono's bindings do not follow INotifyPropertyChanged, so the title is pushed here.
+                if (this.InvokeRequired) this.BeginInvoke(new MethodInvoker(() => bs.ResetBindings(false)));
+                else bs.ResetBindings(false);
+            }
         }
 
         public void SetEnable(bool value)
