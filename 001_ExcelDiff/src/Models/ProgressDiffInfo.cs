@@ -1,4 +1,5 @@
 using System;
+using System.Threading;
 
 namespace ExcelDiff.Models
 {
@@ -9,6 +10,7 @@ namespace ExcelDiff.Models
     {
         private readonly IProgress<ProgressDiffInfo> progress;
         private readonly object lockObject = new object();
+        private readonly CancellationTokenSource cts = new CancellationTokenSource();
         private double pageValue;
 
         public ProgressDiffInfo(IProgress<ProgressDiffInfo> progress, IProgress<ProgressDiffInfo> startAction, IProgress<bool> endAction)
@@ -48,6 +50,7 @@ namespace ExcelDiff.Models
         /// <summary>現在ページの進捗を加算する（並列タスクから呼ばれる）</summary>
         public void AddValue(double value)
         {
+            cts.Token.ThrowIfCancellationRequested();
             lock (lockObject) pageValue += value;
             progress?.Report(this);
         }
@@ -55,9 +58,13 @@ namespace ExcelDiff.Models
         /// <summary>次のページに移る</summary>
         public void ChangePage()
         {
+            cts.Token.ThrowIfCancellationRequested();
             lock (lockObject) pageValue = 0;
             progress?.Report(this);
         }
+
+        /// <summary>比較を止める。以後の進捗の通知で OperationCanceledException を投げる。</summary>
+        public void Cancel() => cts.Cancel();
 
         /// <summary>次のプロジェクトに移る</summary>
         public void ChangeProject()

@@ -13,6 +13,8 @@ namespace ExcelDiff.Views.Controls
         private readonly Label lblProject = new Label { Dock = DockStyle.Top, AutoSize = false, Height = 20 };
         private readonly Label lblPage = new Label { Dock = DockStyle.Top, AutoSize = false, Height = 20 };
         private readonly ProgressBar progressBar = new ProgressBar { Dock = DockStyle.Top, Height = 20, Maximum = 100 };
+        private readonly Button btnCancel = new Button { Dock = DockStyle.Right, Text = "Cancel" };
+        private ProgressDiffInfo current;
 
         /// <summary>差分開始時</summary>
         public event Action<object, ProgressDiffInfo> DiffStartEvent;
@@ -26,6 +28,9 @@ namespace ExcelDiff.Views.Controls
             Controls.Add(progressBar);
             Controls.Add(lblPage);
             Controls.Add(lblProject);
+            // 中止は実行中の比較の次の進捗通知で効く
+            Controls.Add(btnCancel);
+            btnCancel.Click += (s, e) => { btnCancel.Enabled = false; current?.Cancel(); };
         }
 
         /// <summary>
@@ -33,7 +38,8 @@ namespace ExcelDiff.Views.Controls
         /// </summary>
         public ProgressDiffInfo CreateProgressDiffInfo()
         {
-            return new ProgressDiffInfo(
+            btnCancel.Enabled = true;
+            return current = new ProgressDiffInfo(
                 new Progress<ProgressDiffInfo>(show),
                 new Progress<ProgressDiffInfo>(info =>
                 {
