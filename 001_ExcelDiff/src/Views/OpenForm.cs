@@ -287,6 +287,8 @@ namespace ExcelDiff.Views
                     if (fixedIndex == 3) { break; }
                 }
             }
+            // Mono's bindings do not follow INotifyPropertyChanged, so the paths are pushed to the boxes.
+            bs.ResetBindings(false);
         }
 
         private void cmbTarget1_DragEnter(object sender, DragEventArgs e)
