@@ -1,0 +1,207 @@
+using ExcelDiff.Models;
+using ExcelDiff.Views;
+using NetOffice.ExcelApi;
+using System;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using Xunit;
+
+namespace ExcelDiff.Tests
+{
+    /// <summary>
+    /// Comparisons as the program runs them: workbooks read into a project, compared from the project
+    /// form, and the result workbook read back; cancel from the progress panel; files dropped on the
+    /// main window and on the open form.
+    /// </summary>
+    [Collection("options")]
+    public class CompareTests : IDisposable
+    {
+        private readonly string dir = Path.Combine(Path.GetTempPath(), "cmp-" + Guid.NewGuid().ToString("N"));
+        private readonly NetOffice.ExcelApi.Application excel = new NetOffice.ExcelApi.Application();
+        private readonly OptionModel option = OptionListModel.GetInstance().CurrentItem;
+
+        public CompareTests() => Directory.CreateDirectory(dir);
+
+        public void Dispose()
+        {
+            option.OptionColor.Copy(new OptionColorModel());
+            Directory.Delete(dir, true);
+        }
+
+        private static object[,] rows(params string[] lines)
+        {
+            var cells = lines.Select(a => a.Split(',')).ToArray();
+            var values = new object[cells.Length, cells[0].Length];
+            for (int r = 0; r < cells.Length; r++) for (int c = 0; c < cells[r].Length; c++) values[r, c] = cells[r][c];
+            return values;
+        }
+
+        /// <summary>A workbook with the given sheets (name, rows "a,b,c").</summary>
+        private string book(string name, params (string sheet, object[,] values)[] sheets)
+        {
+            var wb = excel.Workbooks.Add();
+            for (int i = 1; i < sheets.Length; i++) wb.Worksheets.Add(After: wb.Worksheets[wb.Worksheets.Count]);
+            foreach (var s in sheets.Select((v, i) => new { v, i })) {
+                var ws = (Worksheet)wb.Worksheets[s.i + 1];
+                ws.Name = s.v.sheet;
+                ws.Range("A1").Resize(s.v.values.GetLength(0), s.v.values.GetLength(1)).Value = s.v.values;
+            }
+            var path = Path.Combine(dir, name);
+            wb.SaveAs(path);
+            wb.Close();
+            return path;
+        }
+
+        private static void pump(Task task)
+        {
+            while (!task.IsCompleted) { System.Windows.Forms.Application.DoEvents(); Thread.Sleep(10); }
+            task.GetAwaiter().GetResult();
+        }
+
+        private static ProjectModel read(params string[] files)
+        {
+            var project = new ProjectModel();
+            pump(project.ReadAsync(files, new ProgressInfo(null, null, new Progress<bool>())));
+            return project;
+        }
+
+        private static void titleColumnA(ProjectPageModel page)
+        {
+            foreach (var f in page.GetProjectPageFiles()) { f.CheckTitleColumn = true; f.TitleColumn = "A"; }
+        }
+
+        /// <summary>Compares from the project form, as its compare buttons do, into the given result file.</summary>
+        private Workbook compare(ProjectForm form, string result)
+        {
+            form.Model.ResultFileName = Path.Combine(dir, result);
+            form.Model.ResultFileOpenOption = false;
+            pump((Task)typeof(ProjectForm).GetMethod("Compare", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { false }));
+            return excel.Workbooks.Open(form.Model.ResultFileName);
+        }
+
+        private static T field<T>(object o, string name) => (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
+
+        private static int ole(Color c) => ColorTranslator.ToOle(c);
+
+        [Fact]
+        public void TwoWay_ProjectFormComparesAllPages_ResultSheetPerChangedPageInTheOptionColours()
+        {
+            var a = book("a.xlsx", ("S1", rows("ID,Name,Qty", "1,apple,10", "2,banana,20", "3,cherry,30")), ("S2", rows("K,V", "x,1")));
+            var b = book("b.xlsx", ("S1", rows("ID,Name,Qty", "1,apple,10", "3,cherry,35", "4,date,40")), ("S2", rows("K,V", "x,1")));
+            option.OptionColor.Change1.Cell = Color.Orange;
+            using (var form = new ProjectForm { Model = read(a, b, "") }) {
+                form.Show();
+                var s1 = form.Model.Pages.Single(p => p.PageName == "S1");
+                titleColumnA(s1);
+                s1.Selected = true;
+
+                // Page > Rename: the name typed in the input box becomes the page's name.
+                var timer = new System.Windows.Forms.Timer { Interval = 50 };
+                timer.Tick += (s, e) => {
+                    var box = System.Windows.Forms.Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Controls.OfType<TextBox>().Any());
+                    if (box == null) return;
+                    timer.Stop();
+                    box.Controls.OfType<TextBox>().First().Text = "Fruit";
+                    ((Button)box.AcceptButton).PerformClick();
+                };
+                timer.Start();
+                field<ToolStripMenuItem>(form, "menuRename").PerformClick();
+                timer.Dispose();
+                Assert.Equal("Fruit", s1.PageName);
+
+                var result = compare(form, "r2.xlsm");
+                // The unchanged page S2 gets no sheet under the default "write only changed pages".
+                Assert.Equal(new[] { "Fruit", "ExcelDiff_msg" }, result.Worksheets.Cast<Worksheet>().Select(s => s.Name));
+                var ws = (Worksheet)result.Worksheets["Fruit"];
+                object v(string cell) => ws.Range(cell).Value;
+                int fill(string cell) => Convert.ToInt32(ws.Range(cell).Interior.Color);
+                // From B13, two lines per row pair (file 1, file 2); rows pair on the ID column.
+                Assert.Equal(new object[] { "ID", "1", "1", "2", null, "3", "3", null, "4" },
+                    new[] { "B13", "B15", "B16", "B17", "B18", "B19", "B20", "B21", "B22" }.Select(v).ToArray());
+                Assert.Equal(new object[] { "30", "35", "date" }, new[] { "D19", "D20", "C22" }.Select(v).ToArray());
+                var col = option.OptionColor;
+                Assert.Equal(ole(Color.Orange), fill("D19"));
+                Assert.Equal(ole(col.Change2.Cell), fill("D20"));
+                Assert.Equal(ole(col.Add1.Cell), fill("C17"));
+                Assert.Equal(ole(col.NoExist.Cell), fill("C18"));
+                Assert.Equal(ole(col.Add2.Cell), fill("C22"));
+                Assert.Equal(ole(Color.White), fill("C19"));
+                Assert.Equal(ole(Color.Orange), Convert.ToInt32(ws.Tab.Color));
+            }
+        }
+
+        [Fact]
+        public void ThreeWay_ProjectFormCompare_ThreeLinesPerRowColouredPerFile()
+        {
+            var a = book("a.xlsx", ("S", rows("ID,Name", "1,apple", "2,banana", "3,cherry")));
+            var b = book("b.xlsx", ("S", rows("ID,Name", "1,apple", "3,cherry", "4,date")));
+            var c = book("c.xlsx", ("S", rows("ID,Name", "1,apricot", "2,banana", "3,cherry")));
+            using (var form = new ProjectForm { Model = read(a, b, c) }) {
+                var page = form.Model.Pages.Single();
+                Assert.True(page.ThreeWay);
+                titleColumnA(page);
+                var ws = (Worksheet)compare(form, "r3.xlsm").Worksheets["S"];
+                string v(int row, int column) => Convert.ToString(ws.Cells[row, column].Value);
+                int fill(int row, int column) => Convert.ToInt32(ws.Cells[row, column].Interior.Color);
+                // Data from row 17, three lines (files 1, 2, 3) per row triple.
+                Assert.Equal(new[] { "Name", "Name", "Name", "apple", "apple", "apricot", "banana", "", "banana", "cherry", "cherry", "cherry", "", "date", "" },
+                    Enumerable.Range(17, 15).Select(r => v(r, 3)).ToArray());
+                var col = option.OptionColor;
+                // Only file 3 differs from the others in row 1; banana is missing in file 2.
+                Assert.Equal(new[] { ole(Color.White), ole(col.Change2.Cell), ole(col.Change3.Cell) }, new[] { fill(20, 3), fill(21, 3), fill(22, 3) });
+                Assert.Equal(new[] { ole(col.Add1.Cell), ole(col.NoExist.Cell), ole(col.Add3.Cell) }, new[] { fill(23, 3), fill(24, 3), fill(25, 3) });
+                Assert.Equal(ole(col.Add2.Cell), fill(30, 3));
+            }
+        }
+
+        [Fact]
+        public void CancelOnTheProgressPanel_StopsTheComparisonAndKeepsNoResult()
+        {
+            var a = book("a.xlsx", ("S", rows("ID", "1")));
+            var b = book("b.xlsx", ("S", rows("ID", "2")));
+            var project = read(a, b, "");
+            project.ResultFileName = Path.Combine(dir, "cancelled.xlsm");
+            project.ResultFileOpenOption = false;
+            using (var form = new ProjectForm()) {
+                var panel = field<Views.Controls.DiffProgressPanel>(form, "diffProgressPanel1");
+                var info = panel.CreateProgressDiffInfo();
+                // The panel is shown only while a comparison runs, so its button is clicked directly.
+                typeof(Button).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel.Controls.OfType<Button>().Single(), new object[] { EventArgs.Empty });
+                Assert.Throws<OperationCanceledException>(() => pump(project.DiffAsync(false, info)));
+            }
+            Assert.False(File.Exists(project.ResultFileName));
+            Assert.False(project.IsExecuting);
+        }
+
+        [Fact]
+        public void FilesDroppedOnTheMainWindow_ProjectsOpenAndTheRestFillTheOpenForm()
+        {
+            var a = book("a.xlsx", ("S", rows("ID", "1")));
+            var b = book("b.xlsx", ("S", rows("ID", "2")));
+            var c = book("c.xlsx", ("S", rows("ID", "3")));
+            var edf = Path.Combine(dir, "p.edf");
+            var saved = new ProjectModel();
+            saved.AddPageModel(new ProjectPageModel { PageName = "P" });
+            saved.Write(edf);
+            DragEventArgs drop(params string[] files) => new DragEventArgs(new DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy);
+
+            using (var main = new MainForm()) {
+                typeof(MainForm).GetMethod("MainForm_DragDrop", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, new object[] { main, drop(a, edf, b) });
+                Assert.Equal("P", main.ProjectForms.Single().Model.Pages.Single().PageName);
+                var open = main.MdiChildren.OfType<OpenForm>().Single();
+                Assert.Equal(new[] { a, b, "" }, new[] { open.Model.TargetName1, open.Model.TargetName2, open.Model.TargetName3 });
+
+                // A further file dropped on the open form takes the free third box.
+                typeof(OpenForm).GetMethod("OpenDialog_DragDrop", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(open, new object[] { open, drop(c) });
+                Assert.Equal(c, open.Model.TargetName3);
+                Assert.Equal(c, field<ComboBox>(open, "cmbTarget3").Text);
+                foreach (var f in main.MdiChildren) f.Close();
+            }
+        }
+    }
+}
