@@ -23,13 +23,14 @@ namespace ExcelDiff.Tests
     {
         private readonly string dir = Path.Combine(Path.GetTempPath(), "cmp-" + Guid.NewGuid().ToString("N"));
         private readonly NetOffice.ExcelApi.Application excel = new NetOffice.ExcelApi.Application();
-        private readonly OptionModel option = OptionListModel.GetInstance().CurrentItem;
+        private OptionModel option => OptionListModel.GetInstance().CurrentItem;
 
         public CompareTests() => Directory.CreateDirectory(dir);
 
         public void Dispose()
         {
             option.OptionColor.Copy(new OptionColorModel());
+            excel.Quit();
             Directory.Delete(dir, true);
         }
 
@@ -95,7 +96,6 @@ namespace ExcelDiff.Tests
             var b = book("b.xlsx", ("S1", rows("ID,Name,Qty", "1,apple,10", "3,cherry,35", "4,date,40")), ("S2", rows("K,V", "x,1")));
             option.OptionColor.Change1.Cell = Color.Orange;
             using (var form = new ProjectForm { Model = read(a, b, "") }) {
-                form.Show();
                 var s1 = form.Model.Pages.Single(p => p.PageName == "S1");
                 titleColumnA(s1);
                 s1.Selected = true;
@@ -103,7 +103,8 @@ namespace ExcelDiff.Tests
                 // Page > Rename: the name typed in the input box becomes the page's name.
                 var timer = new System.Windows.Forms.Timer { Interval = 50 };
                 timer.Tick += (s, e) => {
-                    var box = System.Windows.Forms.Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Controls.OfType<TextBox>().Any());
+                    var box = System.Windows.Forms.Application.OpenForms.Cast<Form>()
+                        .FirstOrDefault(f => f.Controls.OfType<Label>().Any(l => l.Text == Properties.Resources.msg_InputPageName));
                     if (box == null) return;
                     timer.Stop();
                     box.Controls.OfType<TextBox>().First().Text = "Fruit";
