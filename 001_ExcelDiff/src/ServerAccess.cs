@@ -24,7 +24,7 @@ namespace ExcelDiff
 
         public const string cLisenceV2 = "http://www.product.example/ExcelDiff/contact/licenseV2.html";
 
-        private const string baseUrl = "http://update.product.example/cgi-bin/";
+        private static string baseUrl => Settings.Default.UpdateBaseUrl;
         public static void UpdateAccess(eMsgFlag msgFlag)
         {
             var ver = AssemblyHelper.Version;

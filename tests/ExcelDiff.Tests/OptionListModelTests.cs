@@ -27,7 +27,7 @@ namespace ExcelDiff.Tests
         /// Answers the next dialogs one after another: types the text into the dialog's text box (if
         /// any) and presses its OK button. Returns the texts the dialogs showed.
         /// </summary>
-        private static Task<List<string>> answer(params string[] texts) => Task.Run(() =>
+        internal static Task<List<string>> answer(params string[] texts) => Task.Run(() =>
         {
             var shown = new List<string>();
             Form last = null;
@@ -44,7 +44,9 @@ namespace ExcelDiff.Tests
                     form.Invoke((Action)(() =>
                     {
                         var controls = all(form).ToList();
-                        shown.Add(string.Join("|", controls.Select(c => c.Text)));
+                        // Mono's message box draws its text: it is read from the form's field.
+                        var message = form.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)?.GetValue(form);
+                        shown.Add(message + "|" + string.Join("|", controls.Select(c => c.Text)));
                         var box = controls.OfType<TextBox>().FirstOrDefault();
                         if (box != null) box.Text = text;
                         if (form.AcceptButton is Button ok) ok.PerformClick(); else form.DialogResult = DialogResult.OK;

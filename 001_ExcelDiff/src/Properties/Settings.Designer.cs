@@ -117,6 +117,18 @@ namespace ExcelDiff.Properties {
         
         [global::System.Configuration.UserScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+        [global::System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/")]
+        public global::System.String UpdateBaseUrl {
+            get {
+                return ((global::System.String)(this["UpdateBaseUrl"]));
+            }
+            set {
+                this["UpdateBaseUrl"] = value;
+            }
+        }
+        
+        [global::System.Configuration.UserScopedSettingAttribute()]
+        [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         [global::System.Configuration.DefaultSettingValueAttribute("")]
         public global::System.String ExcelVersion {
             get {
