@@ -16,6 +16,7 @@ namespace ExcelDiff.Tests
     /// The option sets kept one file each in the option folder under the test run's own HOME.
     /// Names are asked with an input box, which a helper answers.
     /// </summary>
+    [Collection("options")]
     public class OptionListModelTests
     {
         private static readonly string folder = Path.Combine(

@@ -1,0 +1,56 @@
+using ExcelDiff.Models;
+using NetOffice.ExcelApi;
+using System;
+using System.Drawing;
+using System.IO;
+using Xunit;
+
+namespace ExcelDiff.Tests
+{
+    /// <summary>A two-way comparison of two workbooks, from reading the files to the saved result book.</summary>
+    [Collection("options")]
+    public class DiffResultTests : IDisposable
+    {
+        private readonly string dir = Path.Combine(Path.GetTempPath(), "diff-" + Guid.NewGuid().ToString("N"));
+
+        public DiffResultTests() => Directory.CreateDirectory(dir);
+
+        public void Dispose() => Directory.Delete(dir, true);
+
+        private string book(Application excel, string name, object[,] values)
+        {
+            var wb = excel.Workbooks.Add();
+            var ws = (Worksheet)wb.Worksheets[1];
+            ws.Name = "S1";
+            ws.Range("A1").Resize(values.GetLength(0), values.GetLength(1)).Value = values;
+            var path = Path.Combine(dir, name);
+            wb.SaveAs(path);
+            wb.Close();
+            return path;
+        }
+
+        [Fact]
+        public void ATwoWayDiffWritesTheRowsOfBothFilesAndColoursChangedAndAddedRows()
+        {
+            var excel = new Application();
+            var a = book(excel, "a.xlsx", new object[,] { { "id", "v" }, { "1", "x" }, { "2", "y" }, { "3", "z" } });
+            var b = book(excel, "b.xlsx", new object[,] { { "id", "v" }, { "1", "x" }, { "9", "n" }, { "2", "Y" }, { "3", "z" } });
+            var project = new ProjectModel();
+            project.ReadAsync(new[] { a, b, "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+            project.ResultFileName = Path.Combine(dir, "r.xlsm");
+            project.ResultFileOpenOption = false;
+            project.DiffAsync(false, new ProgressDiffInfo(null, new Progress<ProgressDiffInfo>(), new Progress<bool>())).Wait();
+
+            var ws = (Worksheet)excel.Workbooks.Open(project.ResultFileName).Worksheets["S1"];
+            // The grid starts at B13 with two lines per matched row: file 1, then file 2.
+            object value(int row, int column) => ws.Cells[row, column].Value;
+            int colour(int row) => Convert.ToInt32(ws.Cells[row, 2].Interior.Color);
+            var colours = OptionListModel.GetInstance().CurrentItem.OptionColor;
+            Assert.Equal(new object[] { "1", "1", "2", "9", "-", "2", "3" },
+                new[] { value(15, 2), value(16, 2), value(17, 2), value(18, 2), value(19, 1), value(20, 2), value(21, 2) });
+            Assert.Equal(ColorTranslator.ToOle(Color.White), colour(15));
+            Assert.Equal(ColorTranslator.ToOle(colours.Change2.Cell), colour(18));
+            Assert.Equal(ColorTranslator.ToOle(colours.Add2.Cell), colour(20));
+        }
+    }
+}
