@@ -25,7 +25,7 @@ namespace ExcelDiff
             {
                 case DiffCellType.Same:
                     break;
-                // File2Add cells go to file1Add and File1Add cells go to file2Add. Each kind is
+                // Add_NoExist cells go to file1Add and NoExist_Add cells go to file2Add. Each kind is
                 // collected in the field named after the other file.
                 case DiffCellType.Add_NoExist:
                     file1Add = excel.UnionEx(file1Add, targetRange);

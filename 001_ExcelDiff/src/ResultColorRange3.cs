@@ -29,7 +29,7 @@ namespace ExcelDiff
         public void SetRange(NetOffice.ExcelApi.Application excel, DiffCellType diffType, DiffCellType diffType2, NetOffice.ExcelApi.Range targetRange)
         {
             // The field names list the first comparison's pair and then the second's. For example,
-            // File2Add followed by Del goes to AddDel_DelDel.
+            // Add_NoExist followed by NoExist_NoExist goes to AddDel_DelDel.
             switch (diffType)
             {
                 case DiffCellType.Add_NoExist:

@@ -208,7 +208,7 @@ namespace ExcelDiff
 
         public void SetResult(DiffPageModel page, ProgressDiffInfo progInfo, double asignValue)
         {
-            // Unchanged pages produce no sheet under NoWrite, but their share of progress is still
+            // Unchanged pages produce no sheet under NotDiffWrite, but their share of progress is still
             // added, so the total still reaches its end.
             if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.NotDiffWrite))
             {
@@ -235,7 +235,7 @@ namespace ExcelDiff
                     setHeader3(page);
                 }
 
-                // In Normal mode an unchanged page gets a sheet whose data cell says that no
+                // In AllWrite mode an unchanged page gets a sheet whose data cell says that no
                 // difference was found.
                 if ((page.IsChanged == false) && (option.SameSheetWriteWay == SameSheet.AllWrite))
                 {
@@ -403,7 +403,7 @@ namespace ExcelDiff
                     progInfo.AddValue(asignValue2 / (double)maxC);
 
                     // Row 1 of diffCell gives a column's source: the width comes from file 1
-                    // unless the column exists only in file 2 (Del). Change1 columns are left at
+                    // unless the column exists only in file 2 (NoExist_Add). NoExist_NoExist columns are left at
                     // the template width.
                     switch (diffCell[1, c].DiffType)
                     {
@@ -451,8 +451,8 @@ namespace ExcelDiff
                     progInfo.AddValue(asignValue2 / (double)maxR);
 
                     // Each diff row sets up to three result-row heights. Data1 goes to the first
-                    // row and Data2 to the second. Every branch then falls into Change1, which
-                    // sets the third row from Data3 unless 2→3 is Change1 or Add.
+                    // row and Data2 to the second. Every branch then falls into NoExist_NoExist, which
+                    // sets the third row from Data3 unless 2→3 is NoExist_NoExist or Add_NoExist.
                     switch (diffCell[r, 1].DiffType)
                     {
                         case DiffCellType.Same:
@@ -565,7 +565,7 @@ namespace ExcelDiff
                                 {
                                     // When the source row is hidden, both the file 1 and file 2
                                     // rows are hidden; the file 3 row follows its own rule in the
-                                    // Change1 branch.
+                                    // NoExist_NoExist branch.
                                     list.Enqueue(getRange(3 * r - 2, 1));
                                     list.Enqueue(getRange(3 * r - 1, 1));
                                 }
@@ -675,8 +675,8 @@ namespace ExcelDiff
 
                     for (int c = 1; c < maxC; c++)
                     {
-                        // Add and Del cells are not coloured cell by cell here; only Change and
-                        // Note runs are. Add and Del colour comes from the row and column bands
+                        // Add_NoExist and NoExist_Add cells are not coloured cell by cell here; only
+                        // NoExist_NoExist and Change_Change runs are. Their colour comes from the row and column bands
                         // set just above.
                         if (diffCell[r, c].DiffType != DiffCellType.Same
                             && diffCell[r, c].DiffType != DiffCellType.Add_NoExist
@@ -774,8 +774,8 @@ namespace ExcelDiff
                         case DiffCellType.Same:
                         case DiffCellType.Change_Change:
                             // Unchanged and noted rows take each file's height for its own line.
-                            // Add and Del rows take only the height of the side that exists.
-                            // Change1 rows keep the template height.
+                            // Add_NoExist and NoExist_Add rows take only the height of the side that exists.
+                            // NoExist_NoExist rows keep the template height.
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data1.RowHeight, getRange(2 * r - 1, 1)));
                             list.Enqueue(Tuple.Create((double)diffCell[r, 1].Data2.RowHeight, getRange(2 * r, 1)));
                             break;

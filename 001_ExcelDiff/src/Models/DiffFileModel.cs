@@ -351,7 +351,7 @@ namespace ExcelDiff.Models
                             Properties.Resources.ResourceManager.GetPropName("RangeEnd") + RangeType.ToDisplayName());
                     }
 
-                    // Only CellToCell checks that both ends are cell addresses; CellToEndOfRows
+                    // Only Address checks that both ends are cell addresses; Value
                     // only needs them to be non-empty.
                     if (RangeType == ExcelDiffCmn.Enums.RangeType.Address)
                     {

@@ -234,7 +234,7 @@ namespace ExcelDiff.Models {
                         }
 
                         // In the file 2 and file 3 comparison, file 2 takes the place of "File1"
-                        // and file 3 the place of "File2". For example, File1Only in DiffType23
+                        // and file 3 the place of "File2". For example, Add_NoExist in DiffType23
                         // means the cell is missing in file 3.
                         if (ThreeWay) {
                             this.DiffResult[r, c].Data3 = ProjectFile3.GetCellData(this.refY[r].File3, this.refX[c].File3);
@@ -298,7 +298,7 @@ namespace ExcelDiff.Models {
             var rowLen = this.refX.Length - 1 + 1;
 
             var format = this.option.GetResultFormat();
-            // Formats other than XLS and XLSX are not size-checked.
+            // Formats other than xls and xlsm are not size-checked.
             switch (format) {
                 case ResultFormat.xls:
                     if (rowLen > 256 || columnLen > 65536) {

@@ -38,7 +38,7 @@ namespace ExcelDiff.Models
                 var md5File1 = new FileInfo(fileName1).GetMD5();
                 var md5File2 = new FileInfo(fileName2).GetMD5();
                 // Files with the same content hash are unchanged; any content difference is
-                // reported as ChangeProperties.
+                // reported as FileDiff.
                 if (md5File1 == md5File2)
                     FileDiffType = FileDiffType.FileSame;
                 else

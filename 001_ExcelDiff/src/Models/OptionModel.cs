@@ -821,8 +821,8 @@ namespace ExcelDiff.Models
     /// </summary>
     public ResultFormat GetResultFormat()
     {
-      // AUTO is resolved through the static ResultFormatAuto, which is shared by every set and
-      // defaults to XLSB.
+      // Auto is resolved through the static ResultFormatAuto, which is shared by every set and
+      // defaults to xlsm.
       if (ResultFormat == ResultFormat.Auto)
       {
         return ResultFormatAuto;
@@ -840,7 +840,7 @@ namespace ExcelDiff.Models
       switch (ResultSheetLang)
       {
         case ResultSheetLang.Auto:
-          // Only the exact culture name ja-JP counts as Japanese under SYSTEM; any other UI
+          // Only the exact culture name ja-JP counts as Japanese under Auto; any other UI
           // culture yields English.
           return Thread.CurrentThread.CurrentUICulture.ToString() == "ja-JP";
         case ResultSheetLang.Jap:

@@ -237,7 +237,7 @@ namespace ExcelDiff.Models
                             }
                         });
                         // The order of the union depends on which file finished first, so page
-                        // order in SheetList mode can vary between runs.
+                        // order in Name mode can vary between runs.
                         allSheetNames = allSheetNames.Distinct().ToArray();
                         progInfo.Value = 0;
                     }, true);

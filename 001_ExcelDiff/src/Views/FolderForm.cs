@@ -225,8 +225,8 @@ namespace ExcelDiff.Views {
         /// <param name="diff">差分を確認するかどうか。falseで開くのみ。</param>
         /// <returns>イベントが帰ってくることを示すだけのTask</returns>
         private async Task openAndDiffAync(bool diff) {
-            // Only Diff and Same rows are kept, because File1Only and File2Only rows have no
-            // partner file. For example, selecting A (Diff), B (File1Only) and C (Same) gives
+            // Only FileDiff and FileSame rows are kept, because File1Only and File2Only rows have no
+            // partner file. For example, selecting A (FileDiff), B (File1Only) and C (FileSame) gives
             // FileString1 = "A1\r\nC1" and FileString2 = "A2\r\nC2". Line n of each string forms a
             // pair.
             var selectModels = this.listView1.Items
