@@ -2,12 +2,15 @@ using ExcelDiff.Models;
 using ExcelDiffCmn.Enums;
 using System;
 using System.IO;
+using System.Collections.Generic;
 using System.Linq;
+using System.Threading;
 using Xunit;
 
 namespace ExcelDiff.Tests
 {
     /// <summary>Project files (.edf) written and read back, and a project of the old V4 format imported.</summary>
+    [Collection("options")]
     public class ProjectModelTests : IDisposable
     {
         private readonly string dir = Path.Combine(Path.GetTempPath(), "edf-" + Guid.NewGuid().ToString("N"));
@@ -88,6 +91,27 @@ namespace ExcelDiff.Tests
                 new object[] { f1.FileName, f1.AreaType, f1.RangeType, f1.RangeStart, f1.RangeEnd, f1.CheckTitleColumn, f1.TitleColumn, f1.CheckTitleRow, f1.CheckIgnoreRange, f1.IgnoreRange });
             Assert.Equal(new object[] { AreaType.CellName, "Names", RangeType.Value },
                 new object[] { page.ProjectFile2.AreaType, page.ProjectFile2.AreaName, page.ProjectFile2.RangeType });
+        }
+    
+        private class Reports<T> : IProgress<T>
+        {
+            public List<T> Values = new List<T>();
+            public void Report(T value) => Values.Add(value);
+        }
+
+        [Fact]
+        public void ReadingStopsOnceTheCancelButtonCancelledAndReportsTheEndAsAnError()
+        {
+            var cts = new CancellationTokenSource();
+            cts.Cancel();
+            var end = new Reports<bool>();
+            var project = new ProjectModel();
+
+            var ex = Assert.Throws<AggregateException>(() => project.ReadAsync(new[] { "a.xlsx", "b.xlsx", "" }, new ProgressInfo(cts, null, end)).Wait());
+
+            Assert.IsAssignableFrom<OperationCanceledException>(ex.InnerException);
+            Assert.Equal(new[] { true }, end.Values);
+            Assert.Empty(project.Pages);
         }
     }
 }
