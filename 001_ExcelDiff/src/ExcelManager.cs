@@ -30,6 +30,8 @@ namespace ExcelDiff
         private ExcelManager()
         {
             excel = new Application();
+            // The update check reports the Excel version the program last started.
+            Settings.Default.ExcelVersion = excel.Version;
             excel.Visible = false;
             excel.DisplayAlerts = false;
             excel.IgnoreRemoteRequests = true;

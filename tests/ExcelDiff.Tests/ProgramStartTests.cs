@@ -166,6 +166,13 @@ namespace ExcelDiff.Tests
 		}
 
 		[Fact]
+		public void ExcelStart_RecordsExcelVersionForTheUpdateCheck()
+		{
+			ExcelManager.GetInstance();
+			Assert.Equal("15.0", Settings.Default.ExcelVersion);
+		}
+
+		[Fact]
 		public void Settings_RoundTrip_KeepsValuesNeverAssigned()
 		{
 			var s = Settings.Default;
