@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Windows.Forms;
 using ExcelDiff.Extentions;
 using System.Text.RegularExpressions;
@@ -13,7 +14,8 @@ namespace ExcelDiff.Views
         {
             if (ToolStrip == null) return;
 
-            foreach (ToolStripItem item in this.Items.GetAllToolStripItems())
+            // The list is taken first, because moving the combo box below changes the menu.
+            foreach (ToolStripItem item in this.Items.GetAllToolStripItems().ToList())
             {
                 bool isAdd = false;
                 // Only items whose Tag reads "ON" are copied onto the toolbar; all others are left
@@ -44,8 +46,9 @@ namespace ExcelDiff.Views
                     }
                     else if (item is ToolStripComboBox)
                     {
-                        // A ToolStripItem has a single owner, so this moves the combo box off the
-                        // menu.
+                        // A ToolStripItem has a single owner, so the combo box is taken off the menu
+                        // (Mono's Add leaves it there) and put on the toolbar.
+                        item.Owner.Items.Remove(item);
                         ToolStrip.Items.Add(item);
                         isAdd = true;
                     }
