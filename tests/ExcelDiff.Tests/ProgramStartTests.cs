@@ -108,6 +108,17 @@ namespace ExcelDiff.Tests
 		}
 
 		[Fact]
+		public void OptionCombo_MovesFromToolsMenuToToolbar()
+		{
+			using (var form = new MainForm()) {
+				var toolbar = (ToolStrip)form.Controls.Find("toolStrip", false)[0];
+				var tools = (ToolStripMenuItem)form.MainMenuStrip.Items.Find("toolsMenu", false)[0];
+				Assert.Single(toolbar.Items.OfType<ToolStripComboBox>());
+				Assert.Empty(tools.DropDownItems.OfType<ToolStripComboBox>());
+			}
+		}
+
+		[Fact]
 		public void JapaneseLanguageChoice_ShowsJapaneseMenus()
 		{
 			var culture = Thread.CurrentThread.CurrentUICulture;
