@@ -4,12 +4,13 @@ Namespace ExcelDiff
 ''' and handles the command line that the shell extension writes (see CommandLineArgs).
 ''' </summary>
 Public Class FrmMainParent
-    Public objExcel As clsExcel
+    ''' <summary>One Excel helper for the whole program; the forms read it as FrmMainParent.objExcel.</summary>
+    Public Shared objExcel As clsExcel
 
     Public Sub New()
         InitializeComponent()
         ' Made after InitializeComponent, so the worker that starts Excel reports back on this thread.
-        objExcel = New clsExcel
+        If objExcel Is Nothing Then objExcel = New clsExcel
         For Each parent As ToolStripMenuItem In New ToolStripMenuItem() {mnuFile1, mnuFile2}
             For Each cmd As eFileInfoCommand In New eFileInfoCommand() {eFileInfoCommand.copy, eFileInfoCommand.cut, eFileInfoCommand.paste, eFileInfoCommand.clear, eFileInfoCommand.selectSet, eFileInfoCommand.selectClear}
                 parent.DropDownItems.Add(New ToolStripMenuItem(New String() {"&Copy", "Cu&t", "&Paste", "C&lear", "&Mark", "&Unmark"}(parent.DropDownItems.Count), Nothing, AddressOf mnuFileInfoCommand_Click) With {.Tag = cmd})

@@ -1,7 +1,13 @@
 Imports System.Collections
 Imports System.Windows.Forms
 
-' 起動：メインフォーム、試用期間の確認、各フォームのリソース（xvfb-run の下で一時 HOME を使う）
+' 起動：メインフォーム、試用期間の確認、各フォームのリソース（xvfb-run の下、テストホストの HOME は obj/testhome）
+<CollectionDefinition("Forms", DisableParallelization:=True)>
+Public Class FormsCollection
+End Class
+
+' フォームは他のテストと並行させない
+<Collection("Forms")>
 Public Class StartTests
 
     Private Shared Sub SetInstallDate(ByVal value As Date)
@@ -27,37 +33,31 @@ Public Class StartTests
 
     <Fact>
     Public Sub CheckTrial_LetsFreshInstallIn()
-        Using New TempHome()
-            SetInstallDate(Date.Today)
-            Dim startEnabled As Boolean
-            Assert.True(RunCheckTrial(startEnabled))
-            Assert.True(startEnabled)
-        End Using
+        SetInstallDate(Date.Today)
+        Dim startEnabled As Boolean
+        Assert.True(RunCheckTrial(startEnabled))
+        Assert.True(startEnabled)
     End Sub
 
     <Fact>
     Public Sub CheckTrial_RefusesOncePastTrial()
-        Using New TempHome()
-            SetInstallDate(Date.Today.AddDays(-31))
-            Dim startEnabled As Boolean = True
-            Assert.False(RunCheckTrial(startEnabled))
-            Assert.False(startEnabled)
-        End Using
+        SetInstallDate(Date.Today.AddDays(-31))
+        Dim startEnabled As Boolean = True
+        Assert.False(RunCheckTrial(startEnabled))
+        Assert.False(startEnabled)
     End Sub
 
     <Fact>
     Public Sub MainForm_IsMdiWithMenusThatHaveText()
-        Using New TempHome()
-            Using frm As New FrmMainParent
-                Assert.True(frm.IsMdiContainer)
-                Assert.NotNull(frm.objExcel)
-                For Each item As ToolStripMenuItem In frm.MainMenuStrip.Items
-                    Assert.False(String.IsNullOrEmpty(item.Text))
-                Next
-                Assert.NotNull(frm.MainMenuStrip.MdiWindowListItem)
-                ' 子ウィンドウがないときはページの操作はできない
-                Assert.False(CType(frm.MainMenuStrip.Items(1), ToolStripMenuItem).Enabled)
-            End Using
+        Using frm As New FrmMainParent
+            Assert.True(frm.IsMdiContainer)
+            Assert.NotNull(FrmMainParent.objExcel)
+            For Each item As ToolStripMenuItem In frm.MainMenuStrip.Items
+                Assert.False(String.IsNullOrEmpty(item.Text))
+            Next
+            Assert.NotNull(frm.MainMenuStrip.MdiWindowListItem)
+            ' 子ウィンドウがないときはページの操作はできない
+            Assert.False(CType(frm.MainMenuStrip.Items(1), ToolStripMenuItem).Enabled)
         End Using
     End Sub
 

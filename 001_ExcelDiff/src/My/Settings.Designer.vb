@@ -99,7 +99,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("568, 395")>
         Public Property FrmOpen_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmOpen_size"), Global.System.Drawing.Size)
@@ -109,7 +109,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("648, 299")>
         Public Property FrmBatchDiff_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmBatchDiff_size"), Global.System.Drawing.Size)
