@@ -99,7 +99,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("568, 395")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("568, 259")>
         Public Property FrmOpen_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmOpen_size"), Global.System.Drawing.Size)
