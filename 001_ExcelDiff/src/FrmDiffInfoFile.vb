@@ -821,7 +821,8 @@ Public Class FrmDiffInfoFile
         Dim iData As IDataObject
         iData = Clipboard.GetDataObject()
         Dim flag As Boolean = False
-        If iData.GetDataPresent(DataFormats.Text) Then
+        ' An empty clipboard gives Nothing under Mono.
+        If iData IsNot Nothing AndAlso iData.GetDataPresent(DataFormats.Text) Then
 
             text = iData.GetData(DataFormats.Text)
             Dim line() As String = Split(text, System.Environment.NewLine)
