@@ -94,7 +94,7 @@ Public Class FrmMainParent
                 Case arg.StartsWith("/O:")
                     MsgBox(clsMsg.GetErrText(My.Resources.msg_NotExistOptionItem, New String() {arg.Substring(3)}), MsgBoxStyle.Exclamation)
                     Exit Sub
-                Case arg.StartsWith("/") OrElse files.Count = 2
+                Case files.Count = 2 OrElse (arg.StartsWith("/") AndAlso Not IO.File.Exists(arg) AndAlso Not IO.Directory.Exists(arg))
                     MsgBox(My.Resources.commandLineHelp, MsgBoxStyle.Information)
                     Exit Sub
                 Case Else
@@ -107,10 +107,16 @@ Public Class FrmMainParent
             child.OpenProject(files(0))
             child.Show()
         ElseIf files.Count = 2 Then
-            Dim frm As New FrmOpen With {.MdiParent = Me, .exeFlag = mode <> ""}
+            Dim frm As New FrmOpen With {.exeFlag = mode <> ""}
             frm.cmbFile1.Text = files(0)
             frm.cmbFile2.Text = files(1)
-            frm.Show()
+            If frm.exeFlag Then
+                ' FrmOpen runs and closes itself while it loads; Mono's MDI windows do not survive that.
+                frm.ShowDialog(Me)
+            Else
+                frm.MdiParent = Me
+                frm.Show()
+            End If
             child = TryCast(Me.ActiveMdiChild, FrmMainChild)
         Else
             MsgBox(My.Resources.commandLineHelp, MsgBoxStyle.Information)
