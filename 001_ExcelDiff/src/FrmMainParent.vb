@@ -110,6 +110,8 @@ Public Class FrmMainParent
             Dim frm As New FrmOpen With {.exeFlag = mode <> ""}
             frm.cmbFile1.Text = files(0)
             frm.cmbFile2.Text = files(1)
+            ' As FrmOpen_Shown does; with exeFlag the files are read before Shown.
+            frm.cmbFilter.SelectedIndex = 0
             If frm.exeFlag Then
                 ' FrmOpen runs and closes itself while it loads; Mono's MDI windows do not survive that.
                 frm.ShowDialog(Me)
