@@ -109,7 +109,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("648, 299")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("648, 367")>
         Public Property FrmBatchDiff_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmBatchDiff_size"), Global.System.Drawing.Size)
