@@ -75,13 +75,13 @@ namespace ExcelDiff
         void setCellColor2(Range range1, ExcelDiff.Models.OptionColorCellFontModel Color1, ExcelDiff.Models.OptionColorCellFontModel Color2)
         {
             var Cell1Color = excel.Union(range1, range1.Offset(0, 2));
-            Cell1Color.Interior.Color = Color1.Cell;
-            Cell1Color.Font.Color = Color1.Font;
+            Cell1Color.Interior.Color = System.Drawing.ColorTranslator.ToOle(Color1.Cell);
+            Cell1Color.Font.Color = System.Drawing.ColorTranslator.ToOle(Color1.Font);
 
             var range2 = range1.Offset(1, 0);
             var Cell2Color = excel.Union(range2, range2.Offset(0, 2));
-            Cell2Color.Interior.Color = Color2.Cell;
-            Cell2Color.Font.Color = Color2.Font;
+            Cell2Color.Interior.Color = System.Drawing.ColorTranslator.ToOle(Color2.Cell);
+            Cell2Color.Font.Color = System.Drawing.ColorTranslator.ToOle(Color2.Font);
         }
 
         /// <summary>

@@ -177,8 +177,8 @@ namespace ExcelDiff
             {
                 var Cell1Color = excel.Union(range1
                     , range1.Offset(0, 2));
-                Cell1Color.Interior.Color = Color1.Cell;
-                Cell1Color.Font.Color = Color1.Font;
+                Cell1Color.Interior.Color = System.Drawing.ColorTranslator.ToOle(Color1.Cell);
+                Cell1Color.Font.Color = System.Drawing.ColorTranslator.ToOle(Color1.Font);
             }
 
             var range2 = range1.Offset(1, 0);
@@ -186,8 +186,8 @@ namespace ExcelDiff
             {
                 var Cell2Color = excel.Union(range2
                     , range2.Offset(0, 2));
-                Cell2Color.Interior.Color = Color2.Cell;
-                Cell2Color.Font.Color = Color2.Font;
+                Cell2Color.Interior.Color = System.Drawing.ColorTranslator.ToOle(Color2.Cell);
+                Cell2Color.Font.Color = System.Drawing.ColorTranslator.ToOle(Color2.Font);
             }
 
             var range3 = range2.Offset(1, 0);
@@ -195,8 +195,8 @@ namespace ExcelDiff
             {
                 var Cell3Color = excel.Union(range3
                     , range3.Offset(0, 2));
-                Cell3Color.Interior.Color = Color3.Cell;
-                Cell3Color.Font.Color = Color3.Font;
+                Cell3Color.Interior.Color = System.Drawing.ColorTranslator.ToOle(Color3.Cell);
+                Cell3Color.Font.Color = System.Drawing.ColorTranslator.ToOle(Color3.Font);
             }
 
             // Draws a thin box around column 3 of the three rows. This is the same area

@@ -1011,15 +1011,15 @@ namespace ExcelDiff
             // used. Unchanged pages keep the template tab.
             if (page.ProjectFile1.IsAreaNothing)
             {
-                resultWs.Tab.Color = option.OptionColor.Add2.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Add2.Cell);
             }
             else if (page.ProjectFile2.IsAreaNothing)
             {
-                resultWs.Tab.Color = option.OptionColor.Add1.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Add1.Cell);
             }
             else if (page.IsChanged)
             {
-                resultWs.Tab.Color = option.OptionColor.Change1.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Change1.Cell);
             }
         }
 
@@ -1109,19 +1109,19 @@ namespace ExcelDiff
             // and otherwise the change colour is used.
             if (page.ProjectFile1.IsAreaNothing)
             {
-                resultWs.Tab.Color = option.OptionColor.Add1.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Add1.Cell);
             }
             else if (page.ProjectFile2.IsAreaNothing)
             {
-                resultWs.Tab.Color = option.OptionColor.Add2.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Add2.Cell);
             }
             else if (page.ProjectFile3.IsAreaNothing)
             {
-                resultWs.Tab.Color = option.OptionColor.Add3.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Add3.Cell);
             }
             else if (page.IsChanged)
             {
-                resultWs.Tab.Color = option.OptionColor.Change1.Cell;
+                resultWs.Tab.Color = System.Drawing.ColorTranslator.ToOle(option.OptionColor.Change1.Cell);
             }
         }
 
