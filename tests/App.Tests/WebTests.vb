@@ -1,12 +1,16 @@
 ' 登録後の更新確認（FrmUserEntry → clsWeb.UpdateAccess）が更新サーバー（127.0.0.1 の代役）に問い合わせること
 Public Class WebTests
 
-    <Fact>
-    Public Sub UpdateAccess_QueriesTheUpdateServer()
+    Private Shared Function FreePort() As Integer
         Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         listener.Start()
-        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        FreePort = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
         listener.Stop()
+    End Function
+
+    <Fact>
+    Public Sub UpdateAccess_QueriesTheUpdateServer()
+        Dim port As Integer = FreePort()
         Using server As New UpdateServer.UpdateServer(port, "999")
             Dim settings As Configuration.ApplicationSettingsBase =
                 GetType(clsLicense).Assembly.GetType("My.MySettings").GetProperty("Default").GetValue(Nothing)
@@ -15,6 +19,40 @@ Public Class WebTests
             clsWeb.UpdateAccess(eMsgFlag.notShow)
             Assert.Contains(server.Queries, Function(q) q.StartsWith("/cgi-bin/ExcelDiff.cgi?Type=Update&PCName=" & Environment.MachineName))
         End Using
+    End Sub
+
+    ' エラー報告（FrmError の OK）が FTP サーバー（127.0.0.1 の pyftpdlib）に届き、手元のファイルは消えること
+    <Fact>
+    Public Sub ErrorReport_IsUploadedAndTheLocalFileDeleted()
+        Dim port As Integer = FreePort()
+        Dim received As String = Path.Combine(Path.GetTempPath(), "ftp" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(received)
+        Dim ftp As Process = Process.Start("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -w -d ""{received}"" -u ftp-user -P YOUR_FTP_PASSWORD")
+        Try
+            For i As Integer = 1 To 50
+                Try
+                    Using New Net.Sockets.TcpClient("127.0.0.1", port)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+            Dim settings As Configuration.ApplicationSettingsBase =
+                GetType(clsLicense).Assembly.GetType("My.MySettings").GetProperty("Default").GetValue(Nothing)
+            settings("ErrorUploadUrl") = "ftp://127.0.0.1:" & port & "/"
+            Using form As New FrmError()
+                form.txtErrorDetail.Text = "report body"
+                form.Show()
+                form.OK_Button.PerformClick()
+            End Using
+
+            Dim sent As String = Assert.Single(Directory.GetFiles(received, "*.err"))
+            Assert.Contains("report body", File.ReadAllText(sent))
+            Assert.Empty(Directory.GetFiles(GetType(clsLicense).Assembly.GetType("My.MyApplication").GetProperty("UserAppDataPath").GetValue(Nothing), "*.err"))
+        Finally
+            ftp.Kill()
+        End Try
     End Sub
 
 End Class
