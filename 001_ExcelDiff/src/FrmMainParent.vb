@@ -75,6 +75,10 @@ Public Class FrmMainParent
             clsWeb.UpdateAccess(eMsgFlag.Auto)
             Exit Sub
         End If
+        ' Excel starts on a worker that reports back on this thread; its wait would block here, so let it report first.
+        Do While objExcel.bgw.IsBusy
+            Application.DoEvents()
+        Loop
         Dim files As New List(Of String)
         Dim mode As String = ""
         Dim closeFlag As Boolean = False

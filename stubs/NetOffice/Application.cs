@@ -306,11 +306,11 @@ namespace NetOffice.ExcelApi
                     : Path.GetExtension(path).Equals(".csv", StringComparison.OrdinalIgnoreCase);
                 if (csv) Csv.Write(Wrap(activeWs), path);
                 else
-                    using (var ms = new MemoryStream())
-                    {
-                        xl.SaveAs(ms);
-                        File.WriteAllBytes(path, ms.ToArray());
-                    }
+                {
+                    var ms = new MemoryStream(); // ClosedXML reads the last saved stream again on the next save: keep it open
+                    xl.SaveAs(ms);
+                    File.WriteAllBytes(path, ms.ToArray());
+                }
                 FullName = path;
             }
         }
@@ -437,19 +437,34 @@ namespace NetOffice.ExcelApi
             lock (Application.Sync) if (!xl.Protection.IsProtected) xl.Protect(Password as string);
         }
 
-        /// <summary>Pastes the clipboard's text (tab and line separated) at the selection.</summary>
+        /// <summary>Pastes the clipboard's text at the selection as Excel reads text: tabs part the fields, CR, LF or
+        /// CRLF the lines; a field in double quotes may hold tabs and line breaks ("" is one quote).</summary>
         public void Paste(object Destination = null, object Link = null)
         {
             string text = System.Windows.Forms.Clipboard.GetText();
             var at = (Destination as Range ?? Selection).Cells[1, 1];
-            var lines = text.Replace("\r\n", "\n").TrimEnd('\n').Split('\n');
+            int r = 0, c = 0;
+            var field = new StringBuilder();
+            bool quoted = false;
             lock (Application.Sync)
-                for (int r = 0; r < lines.Length; r++)
+            {
+                void Put()
                 {
-                    var cols = lines[r].Split('\t');
-                    for (int c = 0; c < cols.Length; c++)
-                        Cell.Set(xl.Cell(at.Row + r, at.Column + c), double.TryParse(cols[c], out var d) ? (object)d : cols[c]);
+                    var v = field.ToString();
+                    Cell.Set(xl.Cell(at.Row + r, at.Column + c), v.Length == 0 ? null : double.TryParse(v, System.Globalization.NumberStyles.Float, null, out var d) ? (object)d : v);
+                    field.Clear();
                 }
+                for (int i = 0; i < text.Length; i++)
+                {
+                    char ch = text[i];
+                    if (quoted) { if (ch != '"') field.Append(ch); else if (i + 1 < text.Length && text[i + 1] == '"') field.Append(text[++i]); else quoted = false; }
+                    else if (ch == '"' && field.Length == 0) quoted = true;
+                    else if (ch == '\t') { Put(); c++; }
+                    else if (ch == '\r' || ch == '\n') { Put(); if (ch == '\r' && i + 1 < text.Length && text[i + 1] == '\n') i++; r++; c = 0; }
+                    else field.Append(ch);
+                }
+                if (text.Length > 0 && text[text.Length - 1] != '\n' && text[text.Length - 1] != '\r') Put();
+            }
         }
 
         /// <summary>Copies the sheet before or after another one; the copy is named "Name (2)" as Excel does.</summary>
