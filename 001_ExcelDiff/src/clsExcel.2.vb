@@ -49,7 +49,7 @@ Partial Public Class clsExcel
 
             Else
                 For Each row In titleRange.rows()
-                    CheckTitle(range, titleRange, titleTypeName)
+                    CheckTitle(range, row, titleTypeName)
                     ReleaseObj(row)
                 Next
             End If

@@ -590,7 +590,7 @@ Partial Public Class clsExcel
                     'まとめて行については色づけ
                     resultExcelApl.run("'" & excelBookTemp.name & "'" & "!SetColorDelCell", excelUnionRange, 1)
                 End If
-                Call setColorIfChanged(resultExcelApl, excelBookTemp, opt.Pdf_SameSheet, rowDoneFlg, rowMax, colMax, sheetRowOffset, "SetColorDelCell", excelUnionRange, 1)
+                Call setColorIfChanged(resultExcelApl, excelBookTemp, opt.Pdf_SameSheet, rowDoneFlg, rowMax, colMax, sheetRowOffset, "SetColorDelCell", excelUnionDelRange, 1)
 
                 clsUtl.DebugPrint(3, "縦方向２", sw, clsUtl.enumStartStop.endMode)
 

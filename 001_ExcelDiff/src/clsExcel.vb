@@ -451,7 +451,7 @@ Partial Public Class clsExcel
                 If cleanUp = True Then
                     oSheets.Close()
                 End If
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oSheets)
+                ReleaseObj(oSheets)
                 oSheets = Nothing
             End If
 
@@ -461,7 +461,7 @@ Partial Public Class clsExcel
                 If openFlg = True Then
                     conn.Close()
                 End If
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(conn)
+                ReleaseObj(conn)
                 conn = Nothing
             End If
 

@@ -114,16 +114,15 @@ Public Class clsListViewItemComparer
                 result = String.Compare(itemx.SubItems(_column).Text, itemy.SubItems(_column).Text)
 
             Case ComparerMode.Integer
-                ' Text that is not a whole number throws FormatException, so every row in an
-                ' Integer column needs a number.
-                result = Integer.Parse(itemx.SubItems(_column).Text) - _
-                    Integer.Parse(itemy.SubItems(_column).Text)
+                ' A side without a file has no size ("") and sorts as 0.
+                result = CInt(Val(itemx.SubItems(_column).Text)) - _
+                    CInt(Val(itemy.SubItems(_column).Text))
 
             Case ComparerMode.DateTime
-                ' Dates are parsed with the current culture, and text that cannot be parsed
-                ' throws.
-                result = DateTime.Compare(DateTime.Parse(itemx.SubItems(_column).Text), _
-                    DateTime.Parse(itemy.SubItems(_column).Text))
+                ' Dates are parsed with the current culture; a side without a file has no date ("")
+                ' and sorts first.
+                result = DateTime.Compare(If(itemx.SubItems(_column).Text = "", Date.MinValue, DateTime.Parse(itemx.SubItems(_column).Text)), _
+                    If(itemy.SubItems(_column).Text = "", Date.MinValue, DateTime.Parse(itemy.SubItems(_column).Text)))
         End Select
 
         '並び順を反転

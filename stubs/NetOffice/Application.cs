@@ -552,9 +552,19 @@ namespace NetOffice.ExcelApi
     public class Hyperlinks : IEnumerable
     {
         private readonly Worksheet ws;
-        internal Hyperlinks(Worksheet ws) { this.ws = ws; }
-        public int Count { get { lock (Application.Sync) return ws.xl.Hyperlinks.Count(); } }
-        public IEnumerator GetEnumerator() { lock (Application.Sync) return ws.xl.Hyperlinks.ToList().GetEnumerator(); }
+        private readonly Range cells;
+        /// <summary>A sheet's links, or (with cells) only the links anchored in those cells, as Range.Hyperlinks.</summary>
+        internal Hyperlinks(Worksheet ws, Range cells = null) { this.ws = ws; this.cells = cells; }
+        private List<XLHyperlink> All()
+        {
+            lock (Application.Sync)
+                return ws.xl.Hyperlinks.Where(h => cells == null || cells.areas.Any(a => h.Cell.Address.RowNumber >= a.R1 && h.Cell.Address.RowNumber <= a.R2
+                    && h.Cell.Address.ColumnNumber >= a.C1 && h.Cell.Address.ColumnNumber <= a.C2)).ToList();
+        }
+        public int Count => All().Count;
+        public IEnumerator GetEnumerator() => All().GetEnumerator();
+        /// <summary>The Index-th link (from 1).</summary>
+        public Hyperlink this[object Index] => new Hyperlink(All()[Convert.ToInt32(Index) - 1]);
 
         /// <summary>Links the anchor cell to a file (Address) and/or a place in a workbook (SubAddress).</summary>
         public object Add(object Anchor, string Address, object SubAddress = null, object ScreenTip = null, object TextToDisplay = null)
@@ -575,6 +585,14 @@ namespace NetOffice.ExcelApi
             }
             return cell;
         }
+    }
+
+    public class Hyperlink
+    {
+        private readonly XLHyperlink link;
+        internal Hyperlink(XLHyperlink link) { this.link = link; }
+        /// <summary>The file or URL part ("" for a link inside the workbook).</summary>
+        public string Address { get { lock (Application.Sync) return link.IsExternal ? link.ExternalAddress.OriginalString : ""; } }
     }
 
     public class Names : IEnumerable

@@ -416,7 +416,7 @@ namespace NetOffice.ExcelApi
         }
 
         public Comment Comment { get { lock (Application.Sync) return FirstCell.HasComment ? new Comment(FirstCell) : null; } }
-        public Hyperlinks Hyperlinks => new Hyperlinks(Worksheet);
+        public Hyperlinks Hyperlinks => new Hyperlinks(Worksheet, this);
 
         /// <summary>With a destination copies values and formats there; without one keeps the range for PasteSpecial.</summary>
         public object Copy(object Destination = null)
