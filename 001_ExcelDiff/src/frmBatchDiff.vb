@@ -104,7 +104,7 @@ Public Class FrmBatchDiff
         For i_file As Long = 0 To 1
 
             '行単位にも分割
-            lin(i_file) = temp_file_path(i_file).Split(vbCr)
+            lin(i_file) = temp_file_path(i_file).Split(vbLf)
 
             cntLine(i_file) = 0
 
@@ -112,8 +112,8 @@ Public Class FrmBatchDiff
             For i_line = 0 To UBound(lin(i_file))
 
                 file_path = Trim(lin(i_file)(i_line))
-                ' Splitting on vbCr leaves the vbLf of each CRLF at the start of the next piece,
-                ' and Trim removes only spaces, so the line breaks are stripped here as well.
+                ' Lines end in vbLf (CRLF on Windows, LF alone under Mono); splitting on vbLf leaves
+                ' the vbCr of each CRLF, and Trim removes only spaces, so it is stripped here.
                 file_path = file_path.Replace(vbCrLf, "").Replace(vbCr, "").Replace(vbLf, "")
 
                 ' Blank lines are skipped and not counted, so empty lines between paths do not
@@ -160,7 +160,7 @@ Public Class FrmBatchDiff
             '配列
             ArrayListFilePath(i_file) = New ArrayList
 
-            tf(i_file) = bufFilePath(i_file).Split(vbCr)
+            tf(i_file) = bufFilePath(i_file).Split(vbLf)
 
             cntLine(i_file) = 0
 
