@@ -668,8 +668,9 @@ Public Class FrmMainChildFolder
 
         Dim str As String = System.IO.Path.GetDirectoryName(f(fileNum)) & "\"
         ' For example "C:\a\sub\x.xls" under root "C:\a\" gives "C:\a\sub\" and then "sub\".
-        ' Replace removes every occurrence of the root text, not only a leading one.
-        str = str.Replace(rootFolder, "")
+        ' Replace removes every occurrence of the root text, not only a leading one. Under Mono the
+        ' directory comes back with "/" ("/a/sub\" under root "/a\"), so the root is also removed in that form.
+        str = str.Replace(rootFolder, "").Replace(rootFolder.Replace("\", "/"), "")
         fileData.directory = ".\" & str
 
         Dim fi As FileInfo = My.Computer.FileSystem.GetFileInfo(f(fileNum))

@@ -168,13 +168,16 @@ Public Class JobTests
         File.WriteAllText(Path.Combine(d2, "diff.xlsx"), "yy")
         File.WriteAllText(Path.Combine(d1, "only1.xlsx"), "x")
         File.WriteAllText(Path.Combine(d2, "only2.xlsx"), "x")
-        Using frm As New FrmMainChildFolder With {.Filter = "*.xlsx"}
+        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(d2, "sub")).FullName, "deep.xlsx"), "x")
+        Using frm As New FrmMainChildFolder With {.Filter = "*.xlsx", .SubFolder = True}
             frm.SetDiffData(New ToolStripProgressBar, False, d1 & "\", d2 & "\")
             Dim kinds As Dictionary(Of String, String) = frm.ListView1.Items.Cast(Of ListViewItem).ToDictionary(Function(i) i.Text, Function(i) i.SubItems(2).Text)
             Assert.Equal(Res("const_FileSame"), kinds("same.xlsx"))
             Assert.Equal(Res("const_FileDifferent"), kinds("diff.xlsx"))
             Assert.Equal(Res("const_File1Only"), kinds("only1.xlsx"))
             Assert.Equal(Res("const_File2Only"), kinds("only2.xlsx"))
+            ' 下位フォルダの行は根からの相対の場所
+            Assert.Equal(".\sub\", frm.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "deep.xlsx").SubItems(1).Text)
             Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
             GetType(FrmMainChildFolder).GetMethod("FrmMainChildFolder_Load", flags).Invoke(frm, {frm, EventArgs.Empty})
             Assert.NotEqual(IntPtr.Zero, frm.ListView1.Handle) ' ListView は窓ができてから並べ替える
@@ -182,10 +185,10 @@ Public Class JobTests
             For col As Integer = 7 To 0 Step -1
                 click.Invoke(frm, {frm.ListView1, New ColumnClickEventArgs(col)})
             Next
-            ' 最後はファイル名（昇順）。サイズ(1)の列（6）では片方だけの only2 が 0 として先頭だった
-            Assert.Equal("diff.xlsx", frm.ListView1.Items(0).Text)
-            click.Invoke(frm, {frm.ListView1, New ColumnClickEventArgs(6)})
-            Assert.Equal("only2.xlsx", frm.ListView1.Items(0).Text)
+            ' 最後はファイル名（昇順）。サイズ(2)の列（7）ではファイル 2 のない only1 が 0 として先頭
+            Assert.Equal("deep.xlsx", frm.ListView1.Items(0).Text)
+            click.Invoke(frm, {frm.ListView1, New ColumnClickEventArgs(7)})
+            Assert.Equal("only1.xlsx", frm.ListView1.Items(0).Text)
         End Using
     End Sub
 
