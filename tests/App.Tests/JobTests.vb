@@ -103,6 +103,29 @@ Public Class JobTests
     End Sub
 
 
+    ' 中断（FrmProgress の Abort）：次の確認で止まり、ページのない結果ブックは残らない
+    <Fact>
+    Public Sub Abort_StopsTheCompareAndLeavesNoResult()
+        Standard()
+        Dim a As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=1")
+        Dim b As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=2")
+        Dim apl As Object = clsExcel.CreateExcelApl()
+        Dim result As String = Path.GetTempFileName() & ".xlsm"
+        Using child As New FrmMainChild, errors As New FrmErrorList
+            child.SetDiffData(Nothing, errors, 0, a, b)
+            ' ExecuteDiff は既定のインスタンス（App の My.Forms.FrmProgress）に進みを知らせる
+            Dim forms As Object = GetType(clsExcel).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+            Dim progress As FrmProgress = CType(forms.GetType().GetProperty("FrmProgress").GetValue(forms), FrmProgress)
+            progress.abortFlag = True
+            Try
+                Assert.Throws(Of diffAbortException)(Sub() child.ExecuteDiff(eTabType.allTab, apl, result))
+            Finally
+                progress.abortFlag = False
+            End Try
+        End Using
+        Assert.False(File.Exists(result))
+    End Sub
+
     ' .xls は ADODB の速い読み方でシート名を取る（後始末で COM でない物を ReleaseComObject しないこと）
     <Fact>
     Public Sub SheetNamesOfXls_AreReadThroughAdodb()
