@@ -5,6 +5,10 @@ using ExcelDiffCmn.Enums;
 using NetOffice.ExcelApi;
 using System;
 using System.IO;
+using System.Linq;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
 using Xunit;
 
 namespace ExcelDiff.Tests
@@ -134,6 +138,50 @@ namespace ExcelDiff.Tests
             // Books are opened from a copy, so the source file keeps its value.
             man.Close(new[] { book });
             Assert.Equal("x", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+        }
+
+        /// <summary>
+        /// Answers the stand-in's input boxes one after another: types the text and presses OK, or
+        /// cancels for null.
+        /// </summary>
+        private static Task answer(params string[] texts) => Task.Run(() =>
+        {
+            Form form = null;
+            foreach (var text in texts)
+            {
+                var last = form;
+                form = null;
+                for (int i = 0; form == null; i++)
+                {
+                    if (i > 400) throw new TimeoutException();
+                    Thread.Sleep(50);
+                    try { form = System.Windows.Forms.Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Visible && f.Text == "Microsoft Excel" && f != last); }
+                    catch (InvalidOperationException) { }
+                }
+                form.Invoke((Action)(() =>
+                {
+                    if (text == null)
+                    {
+                        form.DialogResult = DialogResult.Cancel;
+                        return;
+                    }
+                    form.Controls.OfType<TextBox>().First().Text = text;
+                    ((Button)form.AcceptButton).PerformClick();
+                }));
+            }
+        });
+
+        [Fact]
+        public void SelectionsAreAskedThroughTheInputBox()
+        {
+            var answered = answer("A1", "B1:C1", "2:3", "E1", null);
+            // A single cell stands for the filled region around it.
+            Assert.Equal(new[] { "A1", "C2" }, man.SelectRangeAddress(book, AreaType.SheetName, "S1"));
+            Assert.Equal(new[] { "B,C", "1" }, man.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            Assert.Equal("2,3", man.SelectTitleRow(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            Assert.Throws<ApplicationException>(() => man.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "C3"));
+            Assert.Null(man.SelectIgnoreRange(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            answered.Wait();
         }
 
         [Fact]
