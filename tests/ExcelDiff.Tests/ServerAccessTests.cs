@@ -13,7 +13,7 @@ namespace ExcelDiff.Tests
             int port = CustomActionTests.FreePort();
             using (var server = new UpdateServer.UpdateServer(port, latest))
             {
-                Settings.Default.UpdateBaseUrl = $"http://127.0.0.1:{port}/cgi-bin/";
+                Settings.Default["UpdateBaseUrl"] = $"http://127.0.0.1:{port}/cgi-bin/";
                 var dialogs = OptionListModelTests.answer("");
                 var ui = new System.Threading.Thread(() => ServerAccess.UpdateAccess(flag));
                 ui.SetApartmentState(System.Threading.ApartmentState.STA);
@@ -39,7 +39,7 @@ namespace ExcelDiff.Tests
         [Fact]
         public void NoServer_IsSilent()
         {
-            Settings.Default.UpdateBaseUrl = $"http://127.0.0.1:{CustomActionTests.FreePort()}/cgi-bin/";
+            Settings.Default["UpdateBaseUrl"] = $"http://127.0.0.1:{CustomActionTests.FreePort()}/cgi-bin/";
             ServerAccess.UpdateAccess(ServerAccess.eMsgFlag.ForceShow);
             Assert.Empty(Application.OpenForms.Cast<Form>());
         }

@@ -189,24 +189,18 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/ExcelDiff_V5.cgi")>
-        Public Property UpdateServerUrl() As String
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/ExcelDiff_V5.cgi")>
+        Public ReadOnly Property UpdateServerUrl() As String
             Get
                 Return CType(Me("UpdateServerUrl"), String)
             End Get
-            Set(ByVal value As String)
-                Me("UpdateServerUrl") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ftp://errors.example/")>
-        Public Property ErrorUploadUrl() As String
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ftp://errors.example/")>
+        Public ReadOnly Property ErrorUploadUrl() As String
             Get
                 Return CType(Me("ErrorUploadUrl"), String)
             End Get
-            Set(ByVal value As String)
-                Me("ErrorUploadUrl") = value
-            End Set
         End Property
     End Class
 

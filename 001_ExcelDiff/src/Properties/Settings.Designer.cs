@@ -115,15 +115,12 @@ namespace ExcelDiff.Properties {
             }
         }
         
-        [global::System.Configuration.UserScopedSettingAttribute()]
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         [global::System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/")]
         public global::System.String UpdateBaseUrl {
             get {
                 return ((global::System.String)(this["UpdateBaseUrl"]));
-            }
-            set {
-                this["UpdateBaseUrl"] = value;
             }
         }
         
