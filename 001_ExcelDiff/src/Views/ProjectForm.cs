@@ -68,6 +68,12 @@ namespace ExcelDiff.Views
                 this.SetEnable(!Model.IsExecuting);
 
             }
+            else if (e.PropertyName == nameof(ProjectModel.DisplayName))
+            {
+                // Mono's bindings do not follow INotifyPropertyChanged, so the title is pushed here.
+                if (this.InvokeRequired) this.BeginInvoke(new MethodInvoker(() => bs.ResetBindings(false)));
+                else bs.ResetBindings(false);
+            }
         }
 
         public void SetEnable(bool value)
@@ -230,6 +236,8 @@ namespace ExcelDiff.Views
             if (this.checkPageName(pageName))
             {
                 this.tabControl1.SelectedTab.Text = pageName;
+                // The page model keeps the name that the result sheet and the project file use.
+                this.tabControl1.SelectedTabProject.Model.PageName = pageName;
             }
         }
 
@@ -347,6 +355,8 @@ namespace ExcelDiff.Views
         private void tabControl1_SelectedIndexChanged(object sender, EventArgs e)
         {
             // Exactly one page model stays Selected: the one behind the current tab.
+            // Mono raises this while TabPages.Clear empties the control, with no tab selected.
+            if (this.tabControl1.SelectedTabProject == null) return;
             this.TabPagesProject.ToList().ForEach(a => { a.Model.Selected = false; });
             this.tabControl1.SelectedTabProject.Model.Selected = true;
         }

@@ -134,6 +134,9 @@ namespace ExcelDiff.Views.Controls {
         private void Model_PropertyChanged(object sender, PropertyChangedEventArgs e) {
             // The change is copied to the multi-selected tabs before this panel refreshes.
             updateSelectedTabs(sender as ProjectFileModel, e);
+            // Mono's bindings do not follow INotifyPropertyChanged, so a value set in code is
+            // pushed to the controls here.
+            bs.ResetBindings(false);
             updateScreen();
         }
 
@@ -213,8 +216,8 @@ namespace ExcelDiff.Views.Controls {
 
             txtIgnoreRange.Enabled = btnIgnoreRange.Enabled;
 
-            // Any open tooltip over the file box is hidden after each refresh.
-            toolTip1.Show(null, cmbFile);
+            // Any open tooltip over the file box is hidden after each refresh (Show(null) throws under Mono while the control is on no form yet).
+            toolTip1.Hide(cmbFile);
         }
         #endregion
 
