@@ -27,7 +27,8 @@ Public Class WebTests
         Dim port As Integer = FreePort()
         Dim received As String = Path.Combine(Path.GetTempPath(), "ftp" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(received)
-        Dim ftp As Process = Process.Start("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -w -d ""{received}"" -u ftp-user -P YOUR_FTP_PASSWORD")
+        Dim ftp As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -w -d ""{received}"" -u ftp-user -P YOUR_FTP_PASSWORD") With {
+            .UseShellExecute = False, .RedirectStandardError = True})
         Try
             For i As Integer = 1 To 50
                 Try
@@ -43,8 +44,8 @@ Public Class WebTests
             settings("ErrorUploadUrl") = "ftp://127.0.0.1:" & port & "/"
             Using form As New FrmError()
                 form.txtErrorDetail.Text = "report body"
-                form.Show()
-                form.OK_Button.PerformClick()
+                ' OK ボタンの Click ハンドラー（フォームを表示せずに呼ぶ）
+                GetType(FrmError).GetMethod("OK_Button_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {form.OK_Button, EventArgs.Empty})
             End Using
 
             Dim sent As String = Assert.Single(Directory.GetFiles(received, "*.err"))
