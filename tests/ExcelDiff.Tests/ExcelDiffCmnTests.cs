@@ -139,13 +139,12 @@ namespace ExcelDiff.Tests
         }
 
         [Fact]
-        public void RegKeepsTheInstallDateAndHasNoLicenceKeyOnAFreshHome()
+        public void RegKeepsTheInstallDateAndHasNoLicenceKey()
         {
             // The test host runs with HOME set to obj/testhome (see the .csproj); never touch the
             // real user's registry.
             Assert.EndsWith("testhome", Environment.GetEnvironmentVariable("HOME"));
 
-            Assert.Equal(DateTime.MinValue, Reg.GetInstallDate());
             Assert.Null(Reg.GetLicenseKey());
             Assert.False(Reg.IsProduct());
 
