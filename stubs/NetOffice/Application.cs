@@ -119,9 +119,9 @@ namespace NetOffice.ExcelApi
         }
 
         /// <summary>VBA does not run here: the call is recorded and nothing is returned.</summary>
-        public object Run(object Macro = null, object Arg1 = null, object Arg2 = null, object Arg3 = null, object Arg4 = null)
+        public object Run(object Macro = null, object Arg1 = null, object Arg2 = null, object Arg3 = null, object Arg4 = null, object Arg5 = null, object Arg6 = null, object Arg7 = null, object Arg8 = null, object Arg9 = null, object Arg10 = null, object Arg11 = null, object Arg12 = null, object Arg13 = null, object Arg14 = null, object Arg15 = null, object Arg16 = null, object Arg17 = null, object Arg18 = null, object Arg19 = null, object Arg20 = null, object Arg21 = null, object Arg22 = null, object Arg23 = null, object Arg24 = null, object Arg25 = null, object Arg26 = null, object Arg27 = null, object Arg28 = null, object Arg29 = null, object Arg30 = null)
         {
-            lock (Sync) RunCalls.Add(new[] { Macro, Arg1, Arg2, Arg3, Arg4 });
+            lock (Sync) RunCalls.Add(new[] { Macro, Arg1, Arg2, Arg3, Arg4, Arg5, Arg6, Arg7, Arg8, Arg9, Arg10, Arg11, Arg12, Arg13, Arg14, Arg15, Arg16, Arg17, Arg18, Arg19, Arg20, Arg21, Arg22, Arg23, Arg24, Arg25, Arg26, Arg27, Arg28, Arg29, Arg30 });
             return null;
         }
 
@@ -306,11 +306,11 @@ namespace NetOffice.ExcelApi
                     : Path.GetExtension(path).Equals(".csv", StringComparison.OrdinalIgnoreCase);
                 if (csv) Csv.Write(Wrap(activeWs), path);
                 else
-                    using (var ms = new MemoryStream())
-                    {
-                        xl.SaveAs(ms);
-                        File.WriteAllBytes(path, ms.ToArray());
-                    }
+                {
+                    var ms = new MemoryStream(); // ClosedXML reads the last saved stream again on the next save: keep it open
+                    xl.SaveAs(ms);
+                    File.WriteAllBytes(path, ms.ToArray());
+                }
                 FullName = path;
             }
         }
@@ -437,19 +437,34 @@ namespace NetOffice.ExcelApi
             lock (Application.Sync) if (!xl.Protection.IsProtected) xl.Protect(Password as string);
         }
 
-        /// <summary>Pastes the clipboard's text (tab and line separated) at the selection.</summary>
+        /// <summary>Pastes the clipboard's text at the selection as Excel reads text: tabs part the fields, CR, LF or
+        /// CRLF the lines; a field in double quotes may hold tabs and line breaks ("" is one quote).</summary>
         public void Paste(object Destination = null, object Link = null)
         {
             string text = System.Windows.Forms.Clipboard.GetText();
             var at = (Destination as Range ?? Selection).Cells[1, 1];
-            var lines = text.Replace("\r\n", "\n").TrimEnd('\n').Split('\n');
+            int r = 0, c = 0;
+            var field = new StringBuilder();
+            bool quoted = false;
             lock (Application.Sync)
-                for (int r = 0; r < lines.Length; r++)
+            {
+                void Put()
                 {
-                    var cols = lines[r].Split('\t');
-                    for (int c = 0; c < cols.Length; c++)
-                        Cell.Set(xl.Cell(at.Row + r, at.Column + c), double.TryParse(cols[c], out var d) ? (object)d : cols[c]);
+                    var v = field.ToString();
+                    Cell.Set(xl.Cell(at.Row + r, at.Column + c), v.Length == 0 ? null : double.TryParse(v, System.Globalization.NumberStyles.Float, null, out var d) ? (object)d : v);
+                    field.Clear();
                 }
+                for (int i = 0; i < text.Length; i++)
+                {
+                    char ch = text[i];
+                    if (quoted) { if (ch != '"') field.Append(ch); else if (i + 1 < text.Length && text[i + 1] == '"') field.Append(text[++i]); else quoted = false; }
+                    else if (ch == '"' && field.Length == 0) quoted = true;
+                    else if (ch == '\t') { Put(); c++; }
+                    else if (ch == '\r' || ch == '\n') { Put(); if (ch == '\r' && i + 1 < text.Length && text[i + 1] == '\n') i++; r++; c = 0; }
+                    else field.Append(ch);
+                }
+                if (text.Length > 0 && text[text.Length - 1] != '\n' && text[text.Length - 1] != '\r') Put();
+            }
         }
 
         /// <summary>Copies the sheet before or after another one; the copy is named "Name (2)" as Excel does.</summary>
@@ -537,9 +552,19 @@ namespace NetOffice.ExcelApi
     public class Hyperlinks : IEnumerable
     {
         private readonly Worksheet ws;
-        internal Hyperlinks(Worksheet ws) { this.ws = ws; }
-        public int Count { get { lock (Application.Sync) return ws.xl.Hyperlinks.Count(); } }
-        public IEnumerator GetEnumerator() { lock (Application.Sync) return ws.xl.Hyperlinks.ToList().GetEnumerator(); }
+        private readonly Range cells;
+        /// <summary>A sheet's links, or (with cells) only the links anchored in those cells, as Range.Hyperlinks.</summary>
+        internal Hyperlinks(Worksheet ws, Range cells = null) { this.ws = ws; this.cells = cells; }
+        private List<XLHyperlink> All()
+        {
+            lock (Application.Sync)
+                return ws.xl.Hyperlinks.Where(h => cells == null || cells.areas.Any(a => h.Cell.Address.RowNumber >= a.R1 && h.Cell.Address.RowNumber <= a.R2
+                    && h.Cell.Address.ColumnNumber >= a.C1 && h.Cell.Address.ColumnNumber <= a.C2)).ToList();
+        }
+        public int Count => All().Count;
+        public IEnumerator GetEnumerator() => All().GetEnumerator();
+        /// <summary>The Index-th link (from 1).</summary>
+        public Hyperlink this[object Index] => new Hyperlink(All()[Convert.ToInt32(Index) - 1]);
 
         /// <summary>Links the anchor cell to a file (Address) and/or a place in a workbook (SubAddress).</summary>
         public object Add(object Anchor, string Address, object SubAddress = null, object ScreenTip = null, object TextToDisplay = null)
@@ -560,6 +585,14 @@ namespace NetOffice.ExcelApi
             }
             return cell;
         }
+    }
+
+    public class Hyperlink
+    {
+        private readonly XLHyperlink link;
+        internal Hyperlink(XLHyperlink link) { this.link = link; }
+        /// <summary>The file or URL part ("" for a link inside the workbook).</summary>
+        public string Address { get { lock (Application.Sync) return link.IsExternal ? link.ExternalAddress.OriginalString : ""; } }
     }
 
     public class Names : IEnumerable

@@ -225,8 +225,8 @@ namespace ExcelDiff.Views {
         /// <param name="diff">差分を確認するかどうか。falseで開くのみ。</param>
         /// <returns>イベントが帰ってくることを示すだけのTask</returns>
         private async Task openAndDiffAync(bool diff) {
-            // Only Diff and Same rows are kept, because File1Only and File2Only rows have no
-            // partner file. For example, selecting A (Diff), B (File1Only) and C (Same) gives
+            // Only FileDiff and FileSame rows are kept, because File1Only and File2Only rows have no
+            // partner file. For example, selecting A (FileDiff), B (File1Only) and C (FileSame) gives
             // FileString1 = "A1\r\nC1" and FileString2 = "A2\r\nC2". Line n of each string forms a
             // pair.
             var selectModels = this.listView1.Items
@@ -339,8 +339,14 @@ namespace ExcelDiff.Views {
             foreach (var model in this.selectedModels) {
                 var fileName = index == 0 ? model.FullFileName1 : model.FullFileName2;
                 // /select, opens the folder containing the file with the file highlighted. Each
-                // selected row opens its own window.
-                Process.Start("EXPLORER.EXE", "/select," + fileName);
+                // selected row opens its own window. Where there is no Explorer (Mono on Linux) the
+                // failure is shown, as openRegistered does.
+                try {
+                    Process.Start("EXPLORER.EXE", "/select," + fileName);
+                }
+                catch (Exception ex) {
+                    ex.ShowException();
+                }
             }
         }
 
