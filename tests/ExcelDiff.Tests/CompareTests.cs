@@ -191,6 +191,8 @@ namespace ExcelDiff.Tests
             saved.Write(edf);
             DragEventArgs drop(params string[] files) => new DragEventArgs(new DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy);
 
+            var list = OptionListModel.GetInstance();
+            var current = list.CurrentItem;
             using (var main = new MainForm()) {
                 typeof(MainForm).GetMethod("MainForm_DragDrop", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(main, new object[] { main, drop(a, edf, b) });
                 Assert.Equal("P", main.ProjectForms.Single().Model.Pages.Single().PageName);
@@ -203,6 +205,8 @@ namespace ExcelDiff.Tests
                 Assert.Equal(c, field<ComboBox>(open, "cmbTarget3").Text);
                 foreach (var f in main.MdiChildren) f.Close();
             }
+            // The main window's option box is bound to the current option; other tests keep theirs.
+            list.CurrentItem = current;
         }
     }
 }
