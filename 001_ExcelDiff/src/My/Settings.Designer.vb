@@ -99,7 +99,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("568, 259")>
         Public Property FrmOpen_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmOpen_size"), Global.System.Drawing.Size)
@@ -109,7 +109,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("0, 0")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("648, 367")>
         Public Property FrmBatchDiff_size() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FrmBatchDiff_size"), Global.System.Drawing.Size)
@@ -189,24 +189,18 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/ExcelDiff_V5.cgi")>
-        Public Property UpdateServerUrl() As String
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://update.product.example/cgi-bin/ExcelDiff_V5.cgi")>
+        Public ReadOnly Property UpdateServerUrl() As String
             Get
                 Return CType(Me("UpdateServerUrl"), String)
             End Get
-            Set(ByVal value As String)
-                Me("UpdateServerUrl") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ftp://errors.example/")>
-        Public Property ErrorUploadUrl() As String
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ftp://errors.example/")>
+        Public ReadOnly Property ErrorUploadUrl() As String
             Get
                 Return CType(Me("ErrorUploadUrl"), String)
             End Get
-            Set(ByVal value As String)
-                Me("ErrorUploadUrl") = value
-            End Set
         End Property
     End Class
 
