@@ -85,7 +85,7 @@ namespace ExcelDiff.Tests
             return excel.Workbooks.Open(form.Model.ResultFileName);
         }
 
-        private static T field<T>(object o, string name) => (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
+        internal static T field<T>(object o, string name) => (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
 
         private static int ole(Color c) => ColorTranslator.ToOle(c);
 

@@ -59,7 +59,7 @@ namespace ExcelDiff.Tests
             return shown;
         });
 
-        private static IEnumerable<Control> all(Control c) => c.Controls.Cast<Control>().SelectMany(a => new[] { a }.Concat(all(a)));
+        internal static IEnumerable<Control> all(Control c) => c.Controls.Cast<Control>().SelectMany(a => new[] { a }.Concat(all(a)));
 
         [Fact]
         public void OptionsAreAddedCopiedRenamedAndDeletedAsFiles()

@@ -48,16 +48,12 @@ namespace ExcelDiff.Tests
                 catch (InvalidOperationException) { continue; }
                 if (form == null) continue;
                 form.Invoke((Action)(() => {
-                    all(form).First(c => c is TextBox || c is ComboBox box && box.DropDownStyle == ComboBoxStyle.DropDown).Text = text;
-                    ((Button)form.AcceptButton ?? all(form).OfType<Button>().First(b => b.Text.Contains("Save") || b.Text.Contains("Open"))).PerformClick();
+                    OptionListModelTests.all(form).First(c => c is TextBox || c is ComboBox box && box.DropDownStyle == ComboBoxStyle.DropDown).Text = text;
+                    ((Button)form.AcceptButton ?? OptionListModelTests.all(form).OfType<Button>().First(b => b.Text.Contains("Save") || b.Text.Contains("Open"))).PerformClick();
                 }));
                 return;
             }
         });
-
-        private static IEnumerable<Control> all(Control c) => c.Controls.Cast<Control>().SelectMany(a => new[] { a }.Concat(all(a)));
-
-        private static T field<T>(object o, string name) => (T)o.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(o);
 
         [Fact]
         public void OptionSet_AddedFlaggedRenamedExportedImported_InTheDialog()
@@ -65,7 +61,7 @@ namespace ExcelDiff.Tests
             var export = Path.Combine(dir, "weekly.xml");
             using (var dlg = new OptionDialog()) {
                 dlg.Show();
-                var sets = field<ListBox>(dlg, "listBox1");
+                var sets = CompareTests.field<ListBox>(dlg, "listBox1");
                 answer("Nightly");
                 dlg.btnAdd.PerformClick();
                 Application.DoEvents();
