@@ -208,5 +208,41 @@ namespace ExcelDiff.Tests
             // The main window's option box is bound to the current option; other tests keep theirs.
             list.CurrentItem = current;
         }
+
+        [Fact]
+        public void FilePickedWithTheButton_ReachesTheProjectAlsoWhenTheBoxHistoryHoldsIt()
+        {
+            var a = book("a.xlsx", ("S", rows("ID", "1")));
+            var b = book("b.xlsx", ("S", rows("ID", "2")));
+            var c = book("c.xlsx", ("S", rows("ID", "3")));
+            var settings = Properties.Settings.Default;
+            var saved = new[] { "cmbTarget1_Text", "cmbTarget2_Text", "cmbTarget3_Text", "cmbTarget1_list", "cmbTarget2_list", "cmbTarget3_list" }.ToDictionary(n => n, n => settings[n]);
+            try {
+                using (var main = new MainForm()) {
+                    ProgramStartTests.showThroughLicenseDialog(main, "btnStart");
+                    settings.cmbTarget3_list = new System.Collections.Specialized.StringCollection { c };
+                    field<ToolStripMenuItem>(main, "mbtnOpen").PerformClick();
+                    // The test host's own command line opens a first Open window; the menu opens the last.
+                    var open = main.MdiChildren.OfType<OpenForm>().Last();
+                    field<ComboBox>(open, "cmbTarget1").Text = a;
+                    field<ComboBox>(open, "cmbTarget2").Text = b;
+                    // Box 3 shows c.xlsx from its history, and is cleared; then c.xlsx is picked again.
+                    var box3 = field<ComboBox>(open, "cmbTarget3");
+                    box3.SelectedIndex = 0;
+                    box3.Text = "";
+                    OptionTests.answer(c);
+                    field<Button>(open, "btnSelect3").PerformClick();
+                    Assert.Equal(c, box3.Text);
+                    field<Button>(open, "btnOk").PerformClick();
+                    for (int i = 0; i < 1000 && !main.ProjectForms.Any(f => f.Visible); i++) { System.Windows.Forms.Application.DoEvents(); Thread.Sleep(10); }
+                    var page = main.ProjectForms.Single().Model.Pages.Single();
+                    Assert.True(page.ThreeWay);
+                    Assert.Equal(c, page.ProjectFile3.GetFileNameAbs());
+                    foreach (var f in main.MdiChildren) f.Close();
+                }
+            } finally {
+                foreach (var value in saved) settings[value.Key] = value.Value;
+            }
+        }
     }
 }

@@ -40,7 +40,7 @@ namespace ExcelDiff.Tests
         /// Answers the next dialog (input box or file dialog): the text goes into its text box or
         /// file name box, then its accept (Save/Open) button is pressed.
         /// </summary>
-        private static void answer(string text) => Task.Run(() => {
+        internal static void answer(string text) => Task.Run(() => {
             for (int i = 0; i < 400; i++) {
                 Thread.Sleep(50);
                 Form form;

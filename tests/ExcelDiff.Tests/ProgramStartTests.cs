@@ -35,7 +35,7 @@ namespace ExcelDiff.Tests
 		/// Shows the main window; while its Load waits on the licence dialog, the dialog's days
 		/// and Start state are read and the given button is clicked.
 		/// </summary>
-		private static (int days, bool canStart) showThroughLicenseDialog(MainForm form, string button)
+		internal static (int days, bool canStart) showThroughLicenseDialog(MainForm form, string button)
 		{
 			(int, bool) seen = (-1, false);
 			var timer = new System.Windows.Forms.Timer { Interval = 50 };

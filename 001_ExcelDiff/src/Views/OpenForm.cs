@@ -209,10 +209,14 @@ namespace ExcelDiff.Views
                     if (Path.GetFileName(dialog.FileName) == "This Folder Select")
                     {
                         cmbTarget.Text = Path.GetDirectoryName(dialog.FileName);
+                        // Mono's combo box raises no TextChanged when the text becomes its selected
+                        // history item's, so the value is written to the model here.
+                        cmbTarget.DataBindings["Text"].WriteValue();
                         return;
                     }
 
                     cmbTarget.Text = dialog.FileName;
+                    cmbTarget.DataBindings["Text"].WriteValue();
                 }
             }
         }
@@ -308,6 +312,7 @@ namespace ExcelDiff.Views
             var cmb = sender as ComboBox;
             string[] files = (string[])e.Data.GetData(DataFormats.FileDrop, false);
             cmb.Text = files.FirstOrDefault();
+            cmb.DataBindings["Text"].WriteValue();
         }
 
         private void panel1_MouseDown(object sender, MouseEventArgs e)
