@@ -3,6 +3,7 @@ using NetOffice.ExcelApi;
 using System;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using Xunit;
 
 namespace ExcelDiff.Tests
@@ -51,6 +52,30 @@ namespace ExcelDiff.Tests
             Assert.Equal(ColorTranslator.ToOle(Color.White), colour(15));
             Assert.Equal(ColorTranslator.ToOle(colours.Change2.Cell), colour(18));
             Assert.Equal(ColorTranslator.ToOle(colours.Add2.Cell), colour(20));
+        }
+
+        [Fact]
+        public void IgnoringAddedAndMovedRowsOrColumnsPairsThatDirectionByPosition()
+        {
+            var excel = new Application();
+            DiffPageModel diff(string name, object[,] one, object[,] two, OptionModel option)
+            {
+                var project = new ProjectModel();
+                project.ReadAsync(new[] { book(excel, name + "1.xlsx", one), book(excel, name + "2.xlsx", two), "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+                var page = new DiffPageModel(project.Pages.Single(), option);
+                page.Diff(new ProgressDiffInfo(null, null, null), 15);
+                return page;
+            }
+            string[] pairs(RefData[] refs) => refs.Skip(1).Select(r => r.ToString()).ToArray();
+
+            // Row 2 deleted and row 9 added: matched, the rows would pair as 1-1, 2-2, 3-0, 4-3, 0-4.
+            var rows = diff("rows", new object[,] { { "id", "v" }, { "1", "x" }, { "2", "y" }, { "3", "z" } },
+                new object[,] { { "id", "v" }, { "1", "x" }, { "3", "z" }, { "9", "n" } }, new OptionModel { IgnoreAddMoveRow = true });
+            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0", "4, 4, 0" }, pairs(rows.refY));
+            // Column v deleted and column w added.
+            var columns = diff("columns", new object[,] { { "id", "v", "u" }, { "1", "x", "p" } },
+                new object[,] { { "id", "u", "w" }, { "1", "p", "m" } }, new OptionModel { IgnoreAddMoveColumn = true });
+            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0" }, pairs(columns.refX));
         }
     }
 }

@@ -315,7 +315,7 @@ namespace ExcelDiff.Models {
 
         private RefData[] matchRow() {
             //行追加・移動無視が有効なら
-            if (option.IgnoreAddMoveColumn) {
+            if (option.IgnoreAddMoveRow) {
                 //行数多いほうに揃えて第一列固定で合わせる
                 var file1Len = ProjectFile1.TargetStringOpt == null ? 0 : ProjectFile1.TargetStringOpt.GetLength(0) - 1;
                 var file2Len = ProjectFile2.TargetStringOpt == null ? 0 : ProjectFile2.TargetStringOpt.GetLength(0) - 1;
@@ -420,7 +420,7 @@ namespace ExcelDiff.Models {
 
         private RefData[] matchColumn() {
             //列追加・移動無視が有効なら
-            if (option.IgnoreAddMoveRow) {
+            if (option.IgnoreAddMoveColumn) {
                 //列数多いほうに揃えて行固定で合わせる
                 var file1Len = ProjectFile1.TargetStringOpt == null ? 0 : ProjectFile1.TargetStringOpt.GetLength(1) - 1;
                 var file2Len = ProjectFile2.TargetStringOpt == null ? 0 : ProjectFile2.TargetStringOpt.GetLength(1) - 1;
