@@ -180,6 +180,38 @@ namespace ExcelDiff.Tests
         }
 
         [Fact]
+        public void CancelDuringARunningComparison_StopsItBeforeAllPagesAreWritten()
+        {
+            var values = new object[2000, 3];
+            for (int r = 0; r < 2000; r++) { values[r, 0] = r.ToString(); values[r, 1] = "x" + r; values[r, 2] = "y" + r; }
+            var sheets = Enumerable.Range(1, 6).Select(i => ("P" + i, values)).ToArray();
+            var a = book("a.xlsx", sheets);
+            values[7, 2] = "changed";
+            var b = book("b.xlsx", sheets);
+            var project = read(a, b, "");
+            project.ResultFileName = Path.Combine(dir, "cancelled.xlsm");
+            project.ResultFileOpenOption = false;
+            using (var form = new ProjectForm()) {
+                var panel = field<Views.Controls.DiffProgressPanel>(form, "diffProgressPanel1");
+                form.Show();
+                var info = panel.CreateProgressDiffInfo();
+                // The click comes through the message loop once the first page is written, as the user's does.
+                var timer = new System.Windows.Forms.Timer { Interval = 20 };
+                timer.Tick += (s, e) => {
+                    if (info.PageCount < 2) return;
+                    timer.Stop();
+                    typeof(Button).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel.Controls.OfType<Button>().Single(), new object[] { EventArgs.Empty });
+                };
+                timer.Start();
+                Assert.Throws<OperationCanceledException>(() => pump(project.DiffAsync(false, info)));
+                timer.Dispose();
+            }
+            // Pages compared before the cancel are kept, beside the message sheet.
+            if (File.Exists(project.ResultFileName)) Assert.True(excel.Workbooks.Open(project.ResultFileName).Worksheets.Count < sheets.Length + 1);
+            Assert.False(project.IsExecuting);
+        }
+
+        [Fact]
         public void FilesDroppedOnTheMainWindow_ProjectsOpenAndTheRestFillTheOpenForm()
         {
             var a = book("a.xlsx", ("S", rows("ID", "1")));
@@ -217,6 +249,8 @@ namespace ExcelDiff.Tests
             var c = book("c.xlsx", ("S", rows("ID", "3")));
             var settings = Properties.Settings.Default;
             var saved = new[] { "cmbTarget1_Text", "cmbTarget2_Text", "cmbTarget3_Text", "cmbTarget1_list", "cmbTarget2_list", "cmbTarget3_list" }.ToDictionary(n => n, n => settings[n]);
+            // As on a fresh install: the program records today as the start of its trial.
+            ExcelDiffCmn.Reg.SetInstallDate(DateTime.MinValue);
             try {
                 using (var main = new MainForm()) {
                     ProgramStartTests.showThroughLicenseDialog(main, "btnStart");

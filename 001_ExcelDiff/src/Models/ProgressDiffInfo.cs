@@ -51,8 +51,11 @@ namespace ExcelDiff.Models
         public void AddValue(double value)
         {
             cts.Token.ThrowIfCancellationRequested();
+            var shown = TotalValue;
             lock (lockObject) pageValue += value;
-            progress?.Report(this);
+            // Only a change of the shown value is reported: a report per row would flood the UI
+            // thread, which then handles the Cancel click only after the run.
+            if (TotalValue != shown) progress?.Report(this);
         }
 
         /// <summary>次のページに移る</summary>
