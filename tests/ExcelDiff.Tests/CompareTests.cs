@@ -89,6 +89,10 @@ namespace ExcelDiff.Tests
 
         private static int ole(Color c) => ColorTranslator.ToOle(c);
 
+        /// <summary>The panel is shown only while a comparison runs, so its Cancel button is clicked directly.</summary>
+        private static void clickCancel(Views.Controls.DiffProgressPanel panel) =>
+            typeof(Button).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel.Controls.OfType<Button>().Single(), new object[] { EventArgs.Empty });
+
         [Fact]
         public void TwoWay_ProjectFormComparesAllPages_ResultSheetPerChangedPageInTheOptionColours()
         {
@@ -171,8 +175,7 @@ namespace ExcelDiff.Tests
             using (var form = new ProjectForm()) {
                 var panel = field<Views.Controls.DiffProgressPanel>(form, "diffProgressPanel1");
                 var info = panel.CreateProgressDiffInfo();
-                // The panel is shown only while a comparison runs, so its button is clicked directly.
-                typeof(Button).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel.Controls.OfType<Button>().Single(), new object[] { EventArgs.Empty });
+                clickCancel(panel);
                 Assert.Throws<OperationCanceledException>(() => pump(project.DiffAsync(false, info)));
             }
             Assert.False(File.Exists(project.ResultFileName));
@@ -200,7 +203,7 @@ namespace ExcelDiff.Tests
                 timer.Tick += (s, e) => {
                     if (info.PageCount < 2) return;
                     timer.Stop();
-                    typeof(Button).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel.Controls.OfType<Button>().Single(), new object[] { EventArgs.Empty });
+                    clickCancel(panel);
                 };
                 timer.Start();
                 Assert.Throws<OperationCanceledException>(() => pump(project.DiffAsync(false, info)));
