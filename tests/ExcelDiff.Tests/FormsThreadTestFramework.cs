@@ -44,6 +44,7 @@ namespace ExcelDiff.Tests
                 });
                 thread.SetApartmentState(ApartmentState.STA);
                 thread.Start();
+                thread.Join();
             }
         }
     }
