@@ -58,7 +58,7 @@ namespace ExcelDiff.Tests
             return path;
         }
 
-        private static void pump(Task task)
+        internal static void pump(Task task)
         {
             while (!task.IsCompleted) { System.Windows.Forms.Application.DoEvents(); Thread.Sleep(10); }
             task.GetAwaiter().GetResult();

@@ -34,13 +34,11 @@ namespace ExcelDiff.Tests
                 var thread = new Thread(() => {
                     // The context's control is made here, and this thread keeps no context of its own, so
                     // a test that makes no window awaits as before. Its posts are pumped by the waiting
-                    // test, or by this loop should the runner return before its last test. Without a
+                    // test, or here should the runner return before its last test. Without a
                     // display the window tests fail on their own; the test host would hide this thread's end.
                     try { new WindowsFormsSynchronizationContext().Dispose(); } catch (TypeInitializationException) { }
-                    using (var runner = new XunitTestAssemblyRunner(TestAssembly, testCases, DiagnosticMessageSink, executionMessageSink, executionOptions)) {
-                        var run = runner.RunAsync();
-                        while (!run.IsCompleted) { Application.DoEvents(); Thread.Sleep(10); }
-                    }
+                    using (var runner = new XunitTestAssemblyRunner(TestAssembly, testCases, DiagnosticMessageSink, executionMessageSink, executionOptions))
+                        CompareTests.pump(runner.RunAsync());
                 });
                 thread.SetApartmentState(ApartmentState.STA);
                 thread.Start();
