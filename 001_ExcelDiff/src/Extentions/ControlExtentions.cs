@@ -22,7 +22,7 @@ namespace ExcelDiff.Extentions
             List<Control>? ret;
             // The cache is keyed by Name only, so two controls with the same Name share one
             // result, and controls added after the first call are never seen.
-            if (!allControlsCash.TryGetValue(target.Name, out ret))
+            if (string.IsNullOrEmpty(target.Name) || !allControlsCash.TryGetValue(target.Name, out ret))
             {
                 ret = new List<Control>();
                 // The target itself comes first in the list, followed by its descendants
@@ -32,7 +32,10 @@ namespace ExcelDiff.Extentions
                 {
                     ret!.AddRange(GetAllControls(temp));
                 }
-                allControlsCash.Add(target.Name, ret);
+                if (!string.IsNullOrEmpty(target.Name))
+                {
+                    allControlsCash[target.Name] = ret;
+                }
             }
             return ret;
         }
