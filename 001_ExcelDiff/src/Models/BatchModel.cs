@@ -120,8 +120,8 @@ namespace ExcelDiff.Models
             }
             finally
             {
-                // Listeners are notified only when an error remains.
-                if (HasError) OnHasErrorChanged(HasError);
+                // Listeners are notified of the resulting error state, including when it clears.
+                OnHasErrorChanged(HasError);
             }
         }
 
