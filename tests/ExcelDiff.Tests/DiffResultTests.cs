@@ -77,5 +77,27 @@ namespace ExcelDiff.Tests
                 new object[,] { { "id", "u", "w" }, { "1", "p", "m" } }, new OptionModel { IgnoreAddMoveColumn = true });
             Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0" }, pairs(columns.refX));
         }
+
+        [Fact]
+        public void TheIgnoreRangeNamesSheetCellsAlsoWhereTheAreaStartsBelowA1()
+        {
+            var excel = new Application();
+            var project = new ProjectModel();
+            project.ReadAsync(new[] {
+                book(excel, "i1.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "x" } }),
+                book(excel, "i2.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "y" } }), "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+            // The area is A2:B3; only B3 differs, and B3 is ignored.
+            foreach (var file in project.Pages.Single().GetProjectPageFiles().Take(2))
+            {
+                file.RangeType = ExcelDiffCmn.Enums.RangeType.Address;
+                file.RangeStart = "A2";
+                file.RangeEnd = "B3";
+                file.CheckIgnoreRange = true;
+                file.IgnoreRange = "B3";
+            }
+            var page = new DiffPageModel(project.Pages.Single(), new OptionModel());
+            page.Diff(new ProgressDiffInfo(null, null, null), 15);
+            Assert.False(page.IsChanged);
+        }
     }
 }

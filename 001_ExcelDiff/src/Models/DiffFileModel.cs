@@ -641,7 +641,7 @@ namespace ExcelDiff.Models
             }
 
             //唯の1セルの比較だが、最大+-4950回の配列走査やってられないので事前にリスト化し引っかかったかどうか確認する方針にした
-            return cashIgnoreRange.Contains(String.Format("{0},{1}", row, column));
+            return cashIgnoreRange.Contains(String.Format("{0},{1}", row + offsetRow, column + offsetColumn));
         }
 
         /// <summary>
