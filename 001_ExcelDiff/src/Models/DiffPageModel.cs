@@ -257,14 +257,14 @@ namespace ExcelDiff.Models {
                                 var str2 = ProjectFile2.TargetStringOpt[this.refY[r].File2, this.refX[c].File2];
                                 var str3 = ProjectFile3.TargetStringOpt[this.refY[r].File3, this.refX[c].File3];
                                 if (!str2.Equals(str3)) {
-                                    if (!ProjectFile1.CheckIgnoreRange || !ProjectFile1.IsIgnoreRange(this.refY[r].File1, this.refX[c].File1) || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2)) {
+                                    if (!ProjectFile2.CheckIgnoreRange || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2) || !ProjectFile3.IsIgnoreRange(this.refY[r].File3, this.refX[c].File3)) {
                                         this.DiffResult[r, c].DiffType23 = DiffCellType.Change_Change;
                                         this.DiffResult.IsChanged = true;
                                     }
                                 }
 
                                 if (diffCellProp) {
-                                    if (!ProjectFile1.CheckIgnoreRange || !ProjectFile1.IsIgnoreRange(this.refY[r].File1, this.refX[c].File1) || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2)) {
+                                    if (!ProjectFile2.CheckIgnoreRange || !ProjectFile2.IsIgnoreRange(this.refY[r].File2, this.refX[c].File2) || !ProjectFile3.IsIgnoreRange(this.refY[r].File3, this.refX[c].File3)) {
                                         var cp2 = ProjectFile2.TargetProperty[this.refY[r].File2, this.refX[c].File2];
                                         var cp3 = ProjectFile3.TargetProperty[this.refY[r].File3, this.refX[c].File3];
                                         var comments = optCellProp.Diff(cp2, cp3, this.DiffResult[r, c].DiffType23);
