@@ -105,6 +105,13 @@ namespace ExcelDiff.Tests
             Assert.Equal(new[] { "Daily.xml", "Monthly.xml", "option.xml" }, files());
             Assert.Equal("Monthly", list.CurrentItem.Name);
 
+            // A rename to a name in use is refused with a message box, and the set is kept.
+            dialogs = answer("Daily", null);
+            list.Rename("Monthly");
+            dialogs.Wait();
+            Assert.Equal(new[] { "Daily.xml", "Monthly.xml", "option.xml" }, files());
+            Assert.Single(list.List, a => a.Name == "Monthly");
+
             list.Delete("Monthly");
             Assert.Equal(new[] { "Daily.xml", "option.xml" }, files());
             Assert.DoesNotContain(list.List, a => a.Name == "Monthly");

@@ -214,12 +214,20 @@ namespace ExcelDiff.Models
                     return;
 
                 // The old file is deleted before the renamed copy is added; if add then throws on
-                // a duplicate name, the preset is already gone from disk and from the list.
+                // a duplicate name, the original preset is written back and added to the list again.
                 remove(srcOption);
 
                 var newOption = srcOption.Clone<OptionModel>();
                 newOption.SetName(toName);
-                add(newOption);
+                try
+                {
+                    add(newOption);
+                }
+                catch
+                {
+                    add(srcOption);
+                    throw;
+                }
                 CurrentItem = newOption;
 
 
