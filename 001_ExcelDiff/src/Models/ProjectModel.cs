@@ -463,7 +463,7 @@ namespace ExcelDiff.Models
         {
             try
             {
-                using (var stream = new FileStream(fileName, FileMode.Open))
+                using (var stream = new FileStream(fileName, FileMode.Open, FileAccess.Read))
                 {
                     var serializer = new XmlSerializer(typeof(ProjectModel));
                     var project = serializer.Deserialize(stream) as ProjectModel;

@@ -19,7 +19,7 @@ namespace ExcelDiff.Models.Project.Old
 
             try
             {
-                using (var fs = new FileStream(fileName, System.IO.FileMode.Open))
+                using (var fs = new FileStream(fileName, System.IO.FileMode.Open, FileAccess.Read))
                 {
                     var newObj = new System.Xml.Serialization.XmlSerializer(typeof(structChildDataV4));
                     return (structChildDataV4)newObj.Deserialize(fs);
