@@ -835,6 +835,8 @@ namespace ExcelDiff
                                     list.Enqueue(getRange(1, c));
                                 }
                                 break;
+                            case DiffCellType.NoExist_NoExist:
+                                break;
                             default:
                                 throw new ApplicationException();
                         }
@@ -868,6 +870,8 @@ namespace ExcelDiff
                                     list.Enqueue(getRange(2 * r - 1, 1));
                                     list.Enqueue(getRange(2 * r, 1));
                                 }
+                                break;
+                            case DiffCellType.NoExist_NoExist:
                                 break;
                             default:
                                 throw new ApplicationException();

@@ -55,6 +55,29 @@ namespace ExcelDiff.Tests
         }
 
         [Fact]
+        public void HiddenCellsLeftHiddenAlsoWhereTheFirstRowIsInFile1OnlyAndAColumnInFile2Only()
+        {
+            var excel = new Application();
+            var option = OptionListModel.GetInstance().CurrentItem;
+            var project = new ProjectModel();
+            project.ReadAsync(new[] { book(excel, "h1.xlsx", new object[,] { { "a", "b" }, { "1", "2" } }),
+                book(excel, "h2.xlsx", new object[,] { { "1", "2", "3" } }), "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+            project.ResultFileName = Path.Combine(dir, "h.xlsm");
+            project.ResultFileOpenOption = false;
+            option.VisibleHideCell = false;
+            try
+            {
+                project.DiffAsync(false, new ProgressDiffInfo(null, new Progress<ProgressDiffInfo>(), new Progress<bool>())).Wait();
+            }
+            finally
+            {
+                option.VisibleHideCell = true;
+            }
+            var ws = (Worksheet)excel.Workbooks.Open(project.ResultFileName).Worksheets["S1"];
+            Assert.Equal("3", ws.Cells[16, 4].Value);
+        }
+
+        [Fact]
         public void IgnoringAddedAndMovedRowsOrColumnsPairsThatDirectionByPosition()
         {
             var excel = new Application();
