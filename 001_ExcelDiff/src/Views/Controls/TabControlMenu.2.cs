@@ -34,14 +34,15 @@ namespace ExcelDiff.Views.Controls
                 // Right-clicking outside a marked group clears all marks, so the menu acts on one
                 // tab. Right-clicking within the group keeps the marks so the menu can apply to
                 // all of them.
-                if (!SelectedTabProject.MultiSelected)
+                int index = getClickTabIndex(e.Location);
+                var clickedTab = index >= 0 ? TabPages[index] as TabPageProject : null;
+                if (clickedTab == null || !clickedTab.MultiSelected)
                 {
                     TabPagesProject.ToList().ForEach(a => a.MultiSelected = false);
                 }
                 Refresh();
                 // A click outside every tab gives -1, which is assigned to SelectedIndex as it
                 // stands.
-                int index = getClickTabIndex(e.Location);
                 SelectedIndex = index;
                 if (HeaderMenu != null)
                 {
