@@ -119,6 +119,23 @@ namespace ExcelDiff.Tests
                 timer.Dispose();
                 Assert.Equal("Fruit", s1.PageName);
 
+                // A right-click on an unmarked tab clears the marks and selects it; one beside the tabs selects none, and
+                // the next right-click still opens the menu.
+                var tabs = field<Views.Controls.TabControlMenu>(form, "tabControl1");
+                void rightClick(Point at) => typeof(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic | BindingFlags.Instance)
+                    .Invoke(tabs, new object[] { new MouseEventArgs(MouseButtons.Right, 1, at.X, at.Y, 0) });
+                form.Show();
+                tabs.SelectedIndex = 0;
+                tabs.TabPagesProject[0].MultiSelected = true;
+                var tab1 = tabs.GetTabRect(1);
+                rightClick(new Point(tab1.X + 2, tab1.Y + 2));
+                Assert.Equal((1, false), (tabs.SelectedIndex, tabs.TabPagesProject[0].MultiSelected));
+                rightClick(new Point(tabs.Width - 2, tab1.Y + 2));
+                rightClick(new Point(tabs.Width - 2, tab1.Y + 2));
+                Assert.Equal(-1, tabs.SelectedIndex);
+                tabs.HeaderMenu.Close();
+                tabs.SelectedIndex = 0;
+
                 var result = compare(form, "r2.xlsm");
                 // The unchanged page S2 gets no sheet under the default "write only changed pages".
                 Assert.Equal(new[] { "Fruit", "ExcelDiff_msg" }, result.Worksheets.Cast<Worksheet>().Select(s => s.Name));

@@ -36,15 +36,16 @@ namespace ExcelDiff.Views.Controls
         {
             if (e.Button == MouseButtons.Right)
             {
-                // Right-clicking keeps an existing multi-selection if the current tab is part of
+                // Right-clicking keeps an existing multi-selection if the clicked tab is part of
                 // it. Otherwise all marks are cleared before the menu opens.
-                if (!SelectedTabProject.MultiSelected)
+                int selectedIndex = getClickTabIndex(e.Location);
+                var clickedTab = selectedIndex >= 0 ? TabPages[selectedIndex] as TabPageProject : null;
+                if (clickedTab == null || !clickedTab.MultiSelected)
                 {
                     TabPagesProject.ToList().ForEach(a => a.MultiSelected = false);
                 }
 
                 this.Refresh();
-                int selectedIndex = getClickTabIndex(e.Location);
                 SelectedIndex = selectedIndex;
                 if (HeaderMenu != null)
                 {
