@@ -515,6 +515,7 @@ namespace ExcelDiff.Views {
 
                 // エクセルファイルじゃないなら、マクロ出力を無効
                 if (!model.FileName.IsExcel()) {
+                    this.menuExportMacroBoth.Enabled = false;
                     this.menuExportMacro1.Enabled = false;
                     this.menuExportMacro2.Enabled = false;
                 }
