@@ -119,7 +119,7 @@ namespace ExcelDiff.Tests
 		}
 
 		[Fact]
-		public void JapaneseLanguageChoice_ShowsJapaneseMenus()
+		public void JapaneseLanguageChoice_ShowsJapaneseMenus_NoChoiceFallsBackToAutomatic()
 		{
 			var culture = Thread.CurrentThread.CurrentUICulture;
 			try {
@@ -127,6 +127,10 @@ namespace ExcelDiff.Tests
 				Settings.Default.btnLangJap_Checked = true;
 				using (var form = new MainForm()) {
 					Assert.Equal("ファイル(&F)", form.MainMenuStrip.Items.Find("fileMenu", false)[0].Text);
+				}
+				Settings.Default.btnLangAuto_Checked = Settings.Default.btnLangJap_Checked = false;
+				using (var form = new MainForm()) {
+					Assert.True(CompareTests.field<ToolStripMenuItem>(form, "btnLangAuto").Checked);
 				}
 			} finally {
 				Settings.Default.btnLangJap_Checked = false;

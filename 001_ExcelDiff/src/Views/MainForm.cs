@@ -211,7 +211,7 @@ namespace ExcelDiff.Views
 				} else if (Settings.Default.btnLangJap_Checked) {
 					System.Threading.Thread.CurrentThread.CurrentUICulture = CultureInfo.CreateSpecificCulture("ja-JP");
 				} else {
-					btnLangAuto.Checked = Settings.Default.btnLangAuto_Checked = true;
+					Settings.Default.btnLangAuto_Checked = true;
 				}
 			}
 		}
