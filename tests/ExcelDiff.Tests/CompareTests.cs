@@ -119,9 +119,17 @@ namespace ExcelDiff.Tests
                 timer.Dispose();
                 Assert.Equal("Fruit", s1.PageName);
 
+                // Page > Insert adds a page after the current tab, and its tab stands at the same place; Delete takes it out.
+                var tabs = field<Views.Controls.TabControlMenu>(form, "tabControl1");
+                field<ToolStripMenuItem>(form, "menuInsert").PerformClick();
+                Assert.Equal(form.Model.Pages.Select(p => p.PageName), tabs.TabPages.Cast<TabPage>().Select(t => t.Text));
+                Assert.Equal(3, tabs.TabCount);
+                tabs.SelectedIndex = 1;
+                field<ToolStripMenuItem>(form, "menuDelete").PerformClick();
+                Assert.Equal(new[] { "Fruit", "S2" }, form.Model.Pages.Select(p => p.PageName));
+
                 // A right-click on an unmarked tab clears the marks and selects it; one beside the tabs selects none, and
                 // the next right-click still opens the menu.
-                var tabs = field<Views.Controls.TabControlMenu>(form, "tabControl1");
                 void rightClick(Point at) => typeof(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic | BindingFlags.Instance)
                     .Invoke(tabs, new object[] { new MouseEventArgs(MouseButtons.Right, 1, at.X, at.Y, 0) });
                 form.Show();

@@ -155,6 +155,7 @@ namespace ExcelDiff.Views
             switch (e.Action)
             {
                 case NotifyCollectionChangedAction.Add:
+                    var insertIndex = e.NewStartingIndex;
                     foreach (var item in e.NewItems.Cast<ProjectPageModel>())
                     {
                         // The first page added to an empty tab control becomes the selected page.
@@ -162,7 +163,7 @@ namespace ExcelDiff.Views
                         {
                             item.Selected = true;
                         }
-                        this.tabControl1.TabPages.Add(new TabPageProject
+                        this.tabControl1.TabPages.Insert(insertIndex++, new TabPageProject
                         {
                             Model = item,
                         });
