@@ -113,6 +113,7 @@ namespace ExcelDiffShell
         void updateMenu()
         {
             menu.Dispose();
+            menu = new ContextMenuStrip();
             menu = CreateMenu();
         }
 
