@@ -52,7 +52,7 @@ namespace ExcelDiffCmn
             // logged.
             if (ex is OperationCanceledException)
             {
-                MyMessageBox.ShowInfo(ex.Message);
+                MyMessageBox.ShowInfo("{0}", ex.Message);
                 return;
             }
             if (ex is AggregateException)
@@ -63,16 +63,16 @@ namespace ExcelDiffCmn
                 // shown as information without being logged.
                 if(exceptions.OfType<OperationCanceledException>().Any())
                 {
-                    MyMessageBox.ShowInfo(exceptions.OfType<OperationCanceledException>().First().Message);
+                    MyMessageBox.ShowInfo("{0}", exceptions.OfType<OperationCanceledException>().First().Message);
                     return;
                 }
                 // Only the first inner exception reaches the user, while the whole aggregate is
                 // logged.
-                MyMessageBox.ShowError(exceptions.First().GetOriginalException().Message);
+                MyMessageBox.ShowError("{0}", exceptions.First().GetOriginalException().Message);
                 logger.Error(eggregateEx);
                 return;
             }
-            MyMessageBox.ShowError(ex.GetOriginalException().Message);
+            MyMessageBox.ShowError("{0}", ex.GetOriginalException().Message);
             logger.Error(ex.GetOriginalException());
         }
     }
