@@ -59,11 +59,11 @@ namespace ExcelDiff
             // copied, so each copy inherits Arial 10.
             if (option.IsJapResultSheet() == false)
             {
-                foreach (Worksheet a in resultWb.Worksheets.Cast<Worksheet>())
+                foreach (Worksheet sheet in resultWb.Worksheets.Cast<Worksheet>())
                 {
-                    var f = a.Cells.Font;
-                    f.Name = "Arial";
-                    f.Size = 10;
+                    var font = sheet.Cells.Font;
+                    font.Name = "Arial";
+                    font.Size = 10;
                 }
                 var s = resultWb.Styles["Normal"];
                 s.IncludeNumber = true;
@@ -224,7 +224,7 @@ namespace ExcelDiff
 
             createResultSheet(page);
 
-            using (var obj = option.GetResultSheetLangObject())
+            using (option.GetResultSheetLangObject())
             {
                 if (page.ThreeWay == false)
                 {
@@ -1172,10 +1172,9 @@ namespace ExcelDiff
             // The name starts with suffix 1; GetNextFileName picks the next free name in the
             // folder, so an existing result is not overwritten.
             string baseName = basePartName + "_" + DateTime.Today.ToString("yyyyMMdd") + "_" + "1" + ext;
-            string fullName = new DirectoryInfo(resultDir).
+            string fileName = new DirectoryInfo(resultDir).
                 GetNextFileName(baseName);
-            string inputFilePath = Path.Combine(resultDir, fullName);
-            return createWorkbook(inputFilePath);
+            return createWorkbook(Path.Combine(resultDir, fileName));
         }
 
         private Workbook createWorkbook(string resultFullName)

@@ -66,8 +66,7 @@ namespace ExcelDiff.Models
             // never empty at start-up.
             if (!List.Any())
             {
-                var item = new OptionModel();
-                add(item);
+                add(new OptionModel());
             }
 
             // The last used preset is preferred, then the standard one; if neither exists,
@@ -254,8 +253,7 @@ namespace ExcelDiff.Models
                     dialog.Filter = Properties.Resources.FilterXml;
                     if (dialog.ShowDialog() == DialogResult.OK)
                     {
-                        var path = dialog.FileName;
-                        item.Export(path);
+                        item.Export(dialog.FileName);
                     }
                 }
             }
