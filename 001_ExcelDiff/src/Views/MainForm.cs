@@ -543,8 +543,8 @@ namespace ExcelDiff.Views
 				if (filename.IsEdf()) {
 					try {
 						using (new WaitCursor()) {
-							var m = ProjectModel.Read(filename);
-							new ProjectForm { Model = m, MdiParent = this }.Show();
+							var project = ProjectModel.Read(filename);
+							new ProjectForm { Model = project, MdiParent = this }.Show();
 							mruMenu.AddFile(filename);
 						}
 					} catch (Exception ex) {
@@ -783,7 +783,7 @@ namespace ExcelDiff.Views
 				}
 
 			} catch (Exception ex) {
-				// The window may have been minimised for EXEC_AND_CLOSE, so it is restored before
+				// The window may have been minimised for ExeDiff (/E), so it is restored before
 				// the error is shown.
 				this.WindowState = FormWindowState.Normal;
 				MyMessage.ShowException(ex);
