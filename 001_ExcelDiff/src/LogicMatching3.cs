@@ -125,7 +125,7 @@ Func<int, string> getRowColumnJoin23_3)
                                   .Where(a => a != 0 && !result.Any(b => b.File2 == a)).ToArray());
                     var indexs3 = Task.Run(() => keys3Task.Result.IndexsOf(key2.v)
                                   .Where(a => a != 0 && !result.Any(b => b.File3 == a)).ToArray());
-                    var dataT32_2 = Task.Run(() => indexs2.Result.Select(a => getRowColumnJoin23_2(a)).ToArray());
+                    var dataT23_2 = Task.Run(() => indexs2.Result.Select(a => getRowColumnJoin23_2(a)).ToArray());
                     var dataT23_3 = Task.Run(() => indexs3.Result.Select(a => getRowColumnJoin23_3(a)).ToArray());
 
                     // Repeated keys are paired between files 2 and 3 only; file 1 has no unplaced
@@ -133,7 +133,7 @@ Func<int, string> getRowColumnJoin23_3)
                     result.AddRange(
                         LogicMatching.MatchingSub(
                             indexs2.Result, indexs3.Result,
-                            dataT32_2.Result, dataT23_3.Result,
+                            dataT23_2.Result, dataT23_3.Result,
                             1, 2));
                 }
                 else
@@ -312,12 +312,12 @@ Func<int, string> getRowColumnJoin23_3)
                 int countMax = new int[] {
                 data13_1.Count(),
                 data13_3.Count() }.Max();
-                DiffEngine diff23 = new DiffEngine();
-                diff23.ProcessDiff(
+                DiffEngine diff13 = new DiffEngine();
+                diff13.ProcessDiff(
                     new DiffList_TextData(data13_1.Expand(countMax)),
                     new DiffList_TextData(data13_3.Expand(countMax)),
                     DiffEngineLevel.SlowPerfect);
-                return diff23.DiffReport();
+                return diff13.DiffReport();
             });
 
             foreach (DiffResultSpan item in diffResult.Result)

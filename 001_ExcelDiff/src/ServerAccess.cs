@@ -22,7 +22,7 @@ namespace ExcelDiff
             notShow,       // 強制的に最新版がある場合でもメッセージを表示しない
         }
 
-        public const string cLisenceV2 = "http://www.product.example/ExcelDiff/contact/licenseV2.html";
+        public const string cLisenceV2 = "http://url.product.example/ExcelDiff/contact/licenseV2.html";
 
         private static string baseUrl => Settings.Default.UpdateBaseUrl;
         public static void UpdateAccess(eMsgFlag msgFlag)
@@ -34,7 +34,7 @@ namespace ExcelDiff
             {
                 if (NetworkInterface.GetIsNetworkAvailable())
                 {
-                    string retStr2;
+                    string response;
 
                     string cgiaddr = baseUrl + "ExcelDiff_V5.cgi";
 
@@ -44,7 +44,7 @@ namespace ExcelDiff
                     {
                         pl = new ProductLicense(lic);
                     }
-                    string otherStr = "?Type=Update&Mac=" + Uri.EscapeUriString(getMacAddress())
+                    string query = "?Type=Update&Mac=" + Uri.EscapeUriString(getMacAddress())
                                     + "&Pid=" + Uri.EscapeUriString(pl == null ? "" : pl.GetGUID())
                                     + "&PCName=" + Uri.EscapeUriString(Environment.MachineName)
                                     + "&UserName=" + Uri.EscapeUriString(Environment.UserName)
@@ -59,32 +59,32 @@ namespace ExcelDiff
 
                     long version = 0;
 
-                    string www = cgiaddr + otherStr;
+                    string url = cgiaddr + query;
                     var client = new WebClient();
                     
                     client.Credentials = new NetworkCredential("<user>", "<password>");
-                    Stream resStream = client.OpenRead(www);
+                    Stream resStream = client.OpenRead(url);
                     var sr = new StreamReader(resStream);
-                    retStr2 = sr.ReadToEnd();
-                    version = Convert.ToInt64(getData(ref retStr2, "ExcelDiff"));
+                    response = sr.ReadToEnd();
+                    version = Convert.ToInt64(getData(ref response, "ExcelDiff"));
 
                     if (version > Convert.ToInt64(nowVersion))
                     {
-                        bool blnMsg = false;
+                        bool showMessage = false;
                         if (msgFlag == eMsgFlag.ForceShow)
                         {
-                            blnMsg = true;
+                            showMessage = true;
                         }
                         else if (msgFlag == eMsgFlag.Auto)
                         {
                             if ((DateTime.Today - Settings.Default.UpdateDate).Days >= 10)
                             {
-                                blnMsg = true;
+                                showMessage = true;
                                 Settings.Default.UpdateDate = DateTime.Today;
 
                             }
                         }
-                        if (blnMsg)
+                        if (showMessage)
                         {
                             if (MyMessage.ShowInfoYesNo(string.Format(Properties.Resources.msg_UpdateCheck, nowVersion, version)) == MessageBoxResult.Yes)
                             {
@@ -112,13 +112,13 @@ namespace ExcelDiff
             {
                 if (NetworkInterface.GetIsNetworkAvailable())
                 {
-                    string retStr2;
+                    string response;
 
                     string cgiaddr = baseUrl + "ExcelDiff_V5.cgi";
 
 
 
-                    string otherStr = "?Type=Install&Mac=" + Uri.EscapeUriString(getMacAddress())
+                    string query = "?Type=Install&Mac=" + Uri.EscapeUriString(getMacAddress())
                                       + "&PCName=" + Uri.EscapeUriString(Environment.MachineName)
                                       + "&UserName=" + Uri.EscapeUriString(Environment.UserName)
                                       + "&OSVer=" + Uri.EscapeUriString(OsInfo.GetOsVersion().ToString())
@@ -126,15 +126,15 @@ namespace ExcelDiff
                                       + "&Today=" + Uri.EscapeUriString(DateTime.Today.ToString("yyyy/MM/dd"));
 
 
-                    string www = cgiaddr + otherStr;
+                    string url = cgiaddr + query;
 
                     var client = new WebClient();
                     client.Credentials = new NetworkCredential("<user>", "<password>");
 
-                    Stream resStream = client.OpenRead(www);
+                    Stream resStream = client.OpenRead(url);
 
                     var sr = new StreamReader(resStream);
-                    retStr2 = sr.ReadToEnd();
+                    response = sr.ReadToEnd();
 
                     resStream.Close();
                 }
@@ -151,14 +151,14 @@ namespace ExcelDiff
             {
                 if (NetworkInterface.GetIsNetworkAvailable())
                 {
-                    string retStr2;
+                    string response;
 
 
                     string cgiaddr = baseUrl + "ExcelDiff_V5.cgi";
 
 
 
-                    string otherStr = "?Type=UnInstall&Mac=" + Uri.EscapeUriString(getMacAddress())
+                    string query = "?Type=UnInstall&Mac=" + Uri.EscapeUriString(getMacAddress())
                                       + "&PCName=" + Uri.EscapeUriString(Environment.MachineName)
                                       + "&UserName=" + Uri.EscapeUriString(Environment.UserName)
                                       + "&OSVer=" + Uri.EscapeUriString(OsInfo.GetOsVersion().ToString())
@@ -166,13 +166,13 @@ namespace ExcelDiff
                                       + "&Today=" + Uri.EscapeUriString(DateTime.Today.ToString("yyyy/MM/dd"));
 
 
-                    string www = cgiaddr + otherStr;
+                    string url = cgiaddr + query;
                     var client = new WebClient();
                     client.Credentials = new NetworkCredential("<user>", "<password>");
 
-                    Stream resStream = client.OpenRead(www);
+                    Stream resStream = client.OpenRead(url);
                     var sr = new StreamReader(resStream);
-                    retStr2 = sr.ReadToEnd();
+                    response = sr.ReadToEnd();
                     resStream.Close();
                 }
             }

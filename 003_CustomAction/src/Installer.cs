@@ -23,15 +23,15 @@ namespace CustomAction
             // given, which aborts the install before any files are deleted or moved.
             ngenCA(stateSaver, "install");
 
-            string[] deletefile = new[] { "ExcelDiff.opt", "Err.log", "ExcelDiff.ini", "ExcelDiff.err", "DifferenceEngine.dll", "test.log", "InitData.dat", "ExcelDiffCore.dll", "readme.txt" };
-            string delDir = Context.Parameters["dir"];
-            foreach (string str in deletefile)
+            string[] obsoleteFiles = new[] { "ExcelDiff.opt", "Err.log", "ExcelDiff.ini", "ExcelDiff.err", "DifferenceEngine.dll", "test.log", "InitData.dat", "ExcelDiffCore.dll", "readme.txt" };
+            string installDir = Context.Parameters["dir"];
+            foreach (string str in obsoleteFiles)
             {
-                if (My.MyProject.Computer.FileSystem.FileExists(My.MyProject.Computer.FileSystem.CombinePath(delDir, str)))
+                if (My.MyProject.Computer.FileSystem.FileExists(My.MyProject.Computer.FileSystem.CombinePath(installDir, str)))
                 {
                     try
                     {
-                        My.MyProject.Computer.FileSystem.DeleteFile(My.MyProject.Computer.FileSystem.CombinePath(delDir, str));
+                        My.MyProject.Computer.FileSystem.DeleteFile(My.MyProject.Computer.FileSystem.CombinePath(installDir, str));
                     }
                     catch (Exception exc)
                     {
@@ -44,11 +44,11 @@ namespace CustomAction
             }
 
             string fileSystemPath = GetFileSystemPath(Environment.SpecialFolder.ApplicationData);
-            if (My.MyProject.Computer.FileSystem.DirectoryExists(delDir))
+            if (My.MyProject.Computer.FileSystem.DirectoryExists(installDir))
             {
                 // Only the top level of the install folder is searched, so option files in
                 // subfolders stay where they are.
-                foreach (string str in My.MyProject.Computer.FileSystem.GetFiles(delDir, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, new[] { "*.opt", "*.xml" }))
+                foreach (string str in My.MyProject.Computer.FileSystem.GetFiles(installDir, Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly, new[] { "*.opt", "*.xml" }))
                 {
                     string destPath = My.MyProject.Computer.FileSystem.CombinePath(fileSystemPath, My.MyProject.Computer.FileSystem.GetFileInfo(str).Name);
                     // A file already in the user's data folder wins, and the copy in the install

@@ -166,10 +166,10 @@ namespace ExcelDiff.Extentions
         {
             // Difference is computed as the intersection of the source with the complement of the
             // target on the same sheet.
-            return excel.Intersect(source, excel.Invert2(target)!);
+            return excel.Intersect(source, excel.Invert(target)!);
         }
 
-        private static Range? Invert2(this Application excel, Range source)
+        private static Range? Invert(this Application excel, Range source)
         {
             // The complement of each area is built from four bands around it, and the bands are
             // intersected across all areas.
@@ -185,16 +185,16 @@ namespace ExcelDiff.Extentions
                 int targetRight = targetLeft + item.Columns.Count - 1;
 
                 // The first two bands are full-height columns to the left and right of the area.
-                Range? rangeInvertTop = GetRangeWithPosition(ws, ws.Cells.Row, ws.Cells.Column, ws.Cells.Rows.Count, targetLeft - 1);
+                Range? rangeInvertLeft = GetRangeWithPosition(ws, ws.Cells.Row, ws.Cells.Column, ws.Cells.Rows.Count, targetLeft - 1);
                 Range? rangeInvertRight = GetRangeWithPosition(ws, ws.Cells.Row, targetRight + 1, ws.Cells.Rows.Count, ws.Cells.Columns.Count);
                 // The other two bands are limited to the area's own columns: one above the area
                 // and one below it.
-                Range? rangeInvertLeft = GetRangeWithPosition(ws, ws.Cells.Row, targetLeft, targetTop - 1, targetRight);
+                Range? rangeInvertTop = GetRangeWithPosition(ws, ws.Cells.Row, targetLeft, targetTop - 1, targetRight);
                 Range? rangeInvertBottom = GetRangeWithPosition(ws, targetBottom + 1, targetLeft, ws.Cells.Rows.Count, targetRight);
 
                 // If an area touches every sheet edge, all four bands are null and UnionEx returns
                 // null.
-                ret = excel.Intersect(ret!, excel.UnionEx(rangeInvertTop, rangeInvertRight, rangeInvertLeft, rangeInvertBottom));
+                ret = excel.Intersect(ret!, excel.UnionEx(rangeInvertLeft, rangeInvertRight, rangeInvertTop, rangeInvertBottom));
             }
             return ret;
         }

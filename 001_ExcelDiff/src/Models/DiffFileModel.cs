@@ -16,7 +16,7 @@ namespace ExcelDiff.Models
 {
     public class DiffFileModel : IDisposable
     {
-        public bool IsAreaNothing{ get { return (AreaName == "[Nothing]"); } }
+        public bool IsAreaNothing{ get { return (AreaName == ProjectFileModel.cNothingAreaName); } }
 
         public string FileName { get { return baseModel.GetFileNameAbs(); }}
         public ExcelDiffCmn.Enums.AreaType AreaType { get { return baseModel.AreaType; } }
@@ -126,9 +126,9 @@ namespace ExcelDiff.Models
             // The first cell of the target area gives the sheet offset; for an area starting at
             // C5, offsetRow is 4 and offsetColumn is 2, and GetCellData adds these to turn array
             // indices into sheet positions.
-            Range usedRange = TargetObject[1];
-            offsetRow = usedRange.Row - 1;
-            offsetColumn = usedRange.Column - 1;
+            Range firstCell = TargetObject[1];
+            offsetRow = firstCell.Row - 1;
+            offsetColumn = firstCell.Column - 1;
 
             OptionModel option = OptionListModel.GetInstance().CurrentItem;
 
@@ -409,7 +409,7 @@ namespace ExcelDiff.Models
                     titleIndex.Add(addressColumn - topCol + 1);
                 }
 
-                OptionListModel option = OptionListModel.GetInstance();
+                OptionListModel optionList = OptionListModel.GetInstance();
                 // Rows run from 1 to GetLength(0) - 1, which covers every data row because of the
                 // padding row.
                 for (var r = 1; r < TargetStringOptMerge.GetLength(0); r++)
@@ -417,7 +417,7 @@ namespace ExcelDiff.Models
                     List<String> key = new List<string>(); //毎回クリア
                     // The key is rebuilt for every row, and the chosen mode decides what a blank
                     // title cell contributes.
-                    switch (option.CurrentItem.BlankTitleCell)
+                    switch (optionList.CurrentItem.BlankTitleCell)
                     {
                         case ExcelDiffCmn.Enums.BlankTitleCellMode.None:
                             key = titleIndex.Select(c => TargetStringOptMerge[r, c]).ToList();
@@ -489,11 +489,11 @@ namespace ExcelDiff.Models
                     titleIndex.Add(addressRow - topRow + 1);
                 }
 
-                OptionListModel option = OptionListModel.GetInstance();
+                OptionListModel optionList = OptionListModel.GetInstance();
                 for (var c = 1; c < TargetStringOptMerge.GetLength(1); c++)
                 {
                     List <String> key = new List<string>(); //毎回クリア
-                    switch (option.CurrentItem.BlankTitleCell)
+                    switch (optionList.CurrentItem.BlankTitleCell)
                     {
                         case ExcelDiffCmn.Enums.BlankTitleCellMode.None:
                             key = titleIndex.Select(r => TargetStringOptMerge[r, c]).ToList();

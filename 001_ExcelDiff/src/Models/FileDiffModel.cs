@@ -82,11 +82,11 @@ namespace ExcelDiff.Models
 
         private string getFormattedSize(string fileName)
         {
-            double scara = new FileInfo(fileName).Length;
-            string[] scaraName = {"B", "KB", "MB", "GB"};
+            double size = new FileInfo(fileName).Length;
+            string[] units = {"B", "KB", "MB", "GB"};
             var index = 0;
-            while (scara >= 1024.0 && ++index < scaraName.Length) scara /= 1024.0;
-            return $"{scara:0.##} {scaraName[index]}";
+            while (size >= 1024.0 && ++index < units.Length) size /= 1024.0;
+            return $"{size:0.##} {units[index]}";
         }
     }
 }

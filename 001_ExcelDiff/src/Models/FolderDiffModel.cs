@@ -87,13 +87,13 @@ namespace ExcelDiff.Models {
                     // The two folders are listed in parallel. Each continuation adds 25 to
                     // progress only after its own listing finishes, so the order of the two
                     // messages is not fixed.
-                    var pro1 = Task.Factory.StartNew(() => getDicRelAbs(TargetName1, Filter, IncludeSubFolders, SkipHiddenFiles))
+                    var files1Task = Task.Factory.StartNew(() => getDicRelAbs(TargetName1, Filter, IncludeSubFolders, SkipHiddenFiles))
                         .ContinueWith((t) => {
                             progInfo.Value += 25.0;
                             progInfo.Message = "Listing of " + TargetName1;
                             return t.Result;
                         });
-                    var pro2 = Task.Factory.StartNew(() => getDicRelAbs(TargetName2, Filter, IncludeSubFolders, SkipHiddenFiles))
+                    var files2Task = Task.Factory.StartNew(() => getDicRelAbs(TargetName2, Filter, IncludeSubFolders, SkipHiddenFiles))
                         .ContinueWith((t) => {
                             progInfo.Value += 25.0;
                             progInfo.Message = "Listing of " + TargetName2;
@@ -102,18 +102,18 @@ namespace ExcelDiff.Models {
 
                     // Both listings must be finished before their keys are merged. A failure in
                     // either one surfaces here as an AggregateException.
-                    Task.WaitAll(new Task[] { pro1, pro2 });
+                    Task.WaitAll(new Task[] { files1Task, files2Task });
 
                     // The keys are relative paths, so a file present in only one folder still gets
                     // one entry. In that entry the missing side's path is null.
-                    var union = pro1.Result.Keys.Union(pro2.Result.Keys).Distinct();
+                    var union = files1Task.Result.Keys.Union(files2Task.Result.Keys).Distinct();
                     FileDiffList.Clear();
                     foreach (var item in union) {
                         progInfo.Message = Properties.Resources.msgReadFile;
                         // The first argument is the root of the folder that holds the file, taking
                         // folder 1 when both hold it. Both roots are trimmed here, but Read passes
                         // them untrimmed.
-                        FileDiffList.Add(new FileDiffModel(pro1.Result.ContainsKey(item) ? TargetName1.Trim() : TargetName2.Trim(), pro1.Result.ContainsKey(item) ? pro1.Result[item] : null, pro2.Result.ContainsKey(item) ? pro2.Result[item] : null));
+                        FileDiffList.Add(new FileDiffModel(files1Task.Result.ContainsKey(item) ? TargetName1.Trim() : TargetName2.Trim(), files1Task.Result.ContainsKey(item) ? files1Task.Result[item] : null, files2Task.Result.ContainsKey(item) ? files2Task.Result[item] : null));
                         // Each file adds 50 divided by the number of files. For example, 4 files
                         // add 12.5 each, so progress ends at 100. The count is recomputed from the
                         // union on every pass. With no files the loop never runs and progress
@@ -140,12 +140,12 @@ namespace ExcelDiff.Models {
         public void Read(OpenModel model) {
             // This is the synchronous version without progress reporting. It appends to
             // FileDiffList without clearing it first.
-            var pro1 = getDicRelAbs(model.TargetName1, model.Filter, model.IncludeSubFolders, model.SkipHiddenFiles);
-            var pro2 = getDicRelAbs(model.TargetName2, model.Filter, model.IncludeSubFolders, model.SkipHiddenFiles);
+            var files1 = getDicRelAbs(model.TargetName1, model.Filter, model.IncludeSubFolders, model.SkipHiddenFiles);
+            var files2 = getDicRelAbs(model.TargetName2, model.Filter, model.IncludeSubFolders, model.SkipHiddenFiles);
 
-            var union = pro1.Keys.Union(pro2.Keys).Distinct();
+            var union = files1.Keys.Union(files2.Keys).Distinct();
             foreach (var item in union) {
-                FileDiffList.Add(new FileDiffModel(pro1.ContainsKey(item) ? TargetName1 : TargetName2, pro1.ContainsKey(item) ? pro1[item] : null, pro2.ContainsKey(item) ? pro2[item] : null));
+                FileDiffList.Add(new FileDiffModel(files1.ContainsKey(item) ? TargetName1 : TargetName2, files1.ContainsKey(item) ? files1[item] : null, files2.ContainsKey(item) ? files2[item] : null));
             }
 
         }
@@ -165,11 +165,11 @@ namespace ExcelDiff.Models {
             // gives two searches whose results are merged without duplicates.
             foreach (var item in extention.Split(';').Select((a) => a.Trim())) {
                 // Throws if the folder does not exist.
-                var tmp = System.IO.Directory.GetFiles(folderName, item, subFolder?SearchOption.AllDirectories:SearchOption.TopDirectoryOnly);
+                var found = System.IO.Directory.GetFiles(folderName, item, subFolder?SearchOption.AllDirectories:SearchOption.TopDirectoryOnly);
                 if (files == null) {
-                    files = tmp;
+                    files = found;
                 } else {
-                    files = files.Union(tmp).ToArray();
+                    files = files.Union(found).ToArray();
                 }
             }
 

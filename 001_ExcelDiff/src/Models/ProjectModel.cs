@@ -278,7 +278,7 @@ namespace ExcelDiff.Models
                                     {
                                         // "[Nothing]" stands for a sheet that is absent in that
                                         // version, so the page still gets a slot for every file.
-                                        f.v.Read(fileNames[f.i], (sheetNames[f.i].Contains(sheetName) ? sheetName : "[Nothing]"));
+                                        f.v.Read(fileNames[f.i], (sheetNames[f.i].Contains(sheetName) ? sheetName : ProjectFileModel.cNothingAreaName));
                                     }
                                     progInfo.Value += 100d / allSheetNames.Count();
                                     this.AddPageModel(pageModel);
@@ -297,10 +297,10 @@ namespace ExcelDiff.Models
                                 var files = pageModel.GetProjectPageFiles().Select((v, index) => new { v, index});
                                 foreach (var f in files)
                                 {
-                                    var pagename = sheetNames[f.index].Length > i ? sheetNames[f.index][i] : "[Nothing]";
+                                    var pagename = sheetNames[f.index].Length > i ? sheetNames[f.index][i] : ProjectFileModel.cNothingAreaName;
                                     // The page takes the first real sheet name found at this
                                     // position, checked in file order.
-                                    if (string.IsNullOrEmpty(pageModel.PageName) && pagename != "[Nothing]")
+                                    if (string.IsNullOrEmpty(pageModel.PageName) && pagename != ProjectFileModel.cNothingAreaName)
                                     {
                                         pageModel.PageName = pagename;
                                     }

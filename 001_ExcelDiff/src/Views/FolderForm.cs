@@ -124,8 +124,8 @@ namespace ExcelDiff.Views {
             // Rebuilds every row from the model. Rows added earlier through CollectionChanged are
             // discarded and recreated.
             this.listView1.Items.Clear();
-            foreach (var path in this.model.FileDiffList) {
-                this.listView1.Items.Add(createListViewItem(path));
+            foreach (var fileDiff in this.model.FileDiffList) {
+                this.listView1.Items.Add(createListViewItem(fileDiff));
             }
         }
 
@@ -156,8 +156,8 @@ namespace ExcelDiff.Views {
             // may only grow or be cleared while a form is attached.
             switch (e.Action) {
                 case NotifyCollectionChangedAction.Add: {
-                        foreach (FileDiffModel path in e.NewItems.Cast<FileDiffModel>()) {
-                            this.listView1.Items.Add(createListViewItem(path));
+                        foreach (FileDiffModel fileDiff in e.NewItems.Cast<FileDiffModel>()) {
+                            this.listView1.Items.Add(createListViewItem(fileDiff));
                         }
                         break;
                     }

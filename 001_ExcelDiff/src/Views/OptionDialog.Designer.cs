@@ -900,14 +900,14 @@ namespace ExcelDiff.Views
             resources.ApplyResources(this.btnCellChanged1, "btnCellChanged1");
             this.btnCellChanged1.Name = "btnCellChanged1";
             this.btnCellChanged1.UseVisualStyleBackColor = true;
-            this.btnCellChanged1.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellChanged1.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontChanged1
             // 
             resources.ApplyResources(this.btnFontChanged1, "btnFontChanged1");
             this.btnFontChanged1.Name = "btnFontChanged1";
             this.btnFontChanged1.UseVisualStyleBackColor = true;
-            this.btnFontChanged1.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontChanged1.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // label48
             // 
@@ -924,84 +924,84 @@ namespace ExcelDiff.Views
             resources.ApplyResources(this.btnCellChanged2, "btnCellChanged2");
             this.btnCellChanged2.Name = "btnCellChanged2";
             this.btnCellChanged2.UseVisualStyleBackColor = true;
-            this.btnCellChanged2.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellChanged2.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnCellChanged3
             // 
             resources.ApplyResources(this.btnCellChanged3, "btnCellChanged3");
             this.btnCellChanged3.Name = "btnCellChanged3";
             this.btnCellChanged3.UseVisualStyleBackColor = true;
-            this.btnCellChanged3.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellChanged3.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnCellAdded2
             // 
             resources.ApplyResources(this.btnCellAdded2, "btnCellAdded2");
             this.btnCellAdded2.Name = "btnCellAdded2";
             this.btnCellAdded2.UseVisualStyleBackColor = true;
-            this.btnCellAdded2.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellAdded2.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnCellAdded1
             // 
             resources.ApplyResources(this.btnCellAdded1, "btnCellAdded1");
             this.btnCellAdded1.Name = "btnCellAdded1";
             this.btnCellAdded1.UseVisualStyleBackColor = true;
-            this.btnCellAdded1.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellAdded1.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnCellAdded3
             // 
             resources.ApplyResources(this.btnCellAdded3, "btnCellAdded3");
             this.btnCellAdded3.Name = "btnCellAdded3";
             this.btnCellAdded3.UseVisualStyleBackColor = true;
-            this.btnCellAdded3.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellAdded3.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnCellNoExist
             // 
             resources.ApplyResources(this.btnCellNoExist, "btnCellNoExist");
             this.btnCellNoExist.Name = "btnCellNoExist";
             this.btnCellNoExist.UseVisualStyleBackColor = true;
-            this.btnCellNoExist.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnCellNoExist.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontChanged2
             // 
             resources.ApplyResources(this.btnFontChanged2, "btnFontChanged2");
             this.btnFontChanged2.Name = "btnFontChanged2";
             this.btnFontChanged2.UseVisualStyleBackColor = true;
-            this.btnFontChanged2.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontChanged2.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontChanged3
             // 
             resources.ApplyResources(this.btnFontChanged3, "btnFontChanged3");
             this.btnFontChanged3.Name = "btnFontChanged3";
             this.btnFontChanged3.UseVisualStyleBackColor = true;
-            this.btnFontChanged3.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontChanged3.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontAdded1
             // 
             resources.ApplyResources(this.btnFontAdded1, "btnFontAdded1");
             this.btnFontAdded1.Name = "btnFontAdded1";
             this.btnFontAdded1.UseVisualStyleBackColor = true;
-            this.btnFontAdded1.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontAdded1.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontAdded2
             // 
             resources.ApplyResources(this.btnFontAdded2, "btnFontAdded2");
             this.btnFontAdded2.Name = "btnFontAdded2";
             this.btnFontAdded2.UseVisualStyleBackColor = true;
-            this.btnFontAdded2.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontAdded2.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontAdded3
             // 
             resources.ApplyResources(this.btnFontAdded3, "btnFontAdded3");
             this.btnFontAdded3.Name = "btnFontAdded3";
             this.btnFontAdded3.UseVisualStyleBackColor = true;
-            this.btnFontAdded3.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontAdded3.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // btnFontNoExist
             // 
             resources.ApplyResources(this.btnFontNoExist, "btnFontNoExist");
             this.btnFontNoExist.Name = "btnFontNoExist";
             this.btnFontNoExist.UseVisualStyleBackColor = true;
-            this.btnFontNoExist.Click += new System.EventHandler(this.btnCellChanged1_Click);
+            this.btnFontNoExist.Click += new System.EventHandler(this.colorButton_Click);
             // 
             // TabPage5
             // 

@@ -203,7 +203,7 @@ namespace ExcelDiff.Views
             this.txtNoExist.DataBindings.Add("BackColor", this.bs, "OptionColor.NoExist.Cell", true, DataSourceUpdateMode.OnPropertyChanged);
             this.txtNoExist.DataBindings.Add("ForeColor", this.bs, "OptionColor.NoExist.Font", true, DataSourceUpdateMode.OnPropertyChanged);
 
-            // btnCellChanged1_Click reads DataBindings[0] of the clicked button to find which
+            // colorButton_Click reads DataBindings[0] of the clicked button to find which
             // colour to edit. Each colour button must therefore keep this BackColor binding as its
             // first binding.
             this.btnCellChanged1.DataBindings.Add("BackColor", this.bs, "OptionColor.Change1.Cell", true, DataSourceUpdateMode.OnPropertyChanged);
@@ -323,19 +323,19 @@ namespace ExcelDiff.Views
         /// reach the colour property. For example, "OptionColor.Change1.Cell" resolves OptionColor,
         /// then Change1, and leaves prop = Cell on the Change1 object.
         /// </summary>
-        private void btnCellChanged1_Click(object sender, EventArgs e)
+        private void colorButton_Click(object sender, EventArgs e)
         {
             using (ColorDialog dialog = new ColorDialog())
             {
-                string targ = (sender as Button).DataBindings[0].BindingMemberInfo.BindingMember;
+                string bindingMember = (sender as Button).DataBindings[0].BindingMemberInfo.BindingMember;
                 PropertyInfo prop = null;
                 object dataSource = this.Model;
-                string[] propList = targ.Split(".");
+                string[] memberPath = bindingMember.Split(".");
 
                 // Every segment except the last is a step to the owning object. A three-segment
                 // path gives two steps. Each segment must name a public property, or GetProperty
                 // returns null and GetValue throws.
-                foreach (string p in propList.Take(propList.Count() - 1))
+                foreach (string p in memberPath.Take(memberPath.Count() - 1))
                 {
                     prop = dataSource.GetType().GetProperty(p);
                     dataSource = prop.GetValue(dataSource, null);
@@ -343,7 +343,7 @@ namespace ExcelDiff.Views
 
                 // The last segment names the property that receives the chosen colour. Its value
                 // must be a Color for the cast below.
-                prop = dataSource.GetType().GetProperty(propList.Last());
+                prop = dataSource.GetType().GetProperty(memberPath.Last());
 
                 // The dialog opens on the current colour, so OK without picking still writes the
                 // same value back.

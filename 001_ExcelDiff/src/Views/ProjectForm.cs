@@ -36,13 +36,13 @@ namespace ExcelDiff.Views
                     // the same instance does nothing.
                     if (bs.DataSource != null)
                     {
-                        (bs.DataSource as ProjectModel).PropertyChanged -= ProjectForm_PropertyChanged;
+                        (bs.DataSource as ProjectModel).PropertyChanged -= Model_PropertyChanged;
                         (bs.DataSource as ProjectModel).Pages.CollectionChanged -= Pages_CollectionChanged;
                     }
                     bs.DataSource = value;
                     if (bs.DataSource != null)
                     {
-                        (bs.DataSource as ProjectModel).PropertyChanged += ProjectForm_PropertyChanged;
+                        (bs.DataSource as ProjectModel).PropertyChanged += Model_PropertyChanged;
                         (bs.DataSource as ProjectModel).Pages.CollectionChanged += Pages_CollectionChanged;
                     }
                     OnModelChanged();
@@ -50,7 +50,7 @@ namespace ExcelDiff.Views
             }
         }
 
-        private void ProjectForm_PropertyChanged(object sender, PropertyChangedEventArgs e)
+        private void Model_PropertyChanged(object sender, PropertyChangedEventArgs e)
         {
 
             if (e.PropertyName == nameof(ProjectModel.IsExecuting))

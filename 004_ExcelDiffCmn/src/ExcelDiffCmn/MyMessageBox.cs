@@ -57,8 +57,8 @@ namespace ExcelDiffCmn
             }
             if (ex is AggregateException)
             {
-                AggregateException eggregateEx = (AggregateException)ex;
-                IEnumerable<Exception> exceptions=eggregateEx.Flatten().InnerExceptions;
+                AggregateException aggregateEx = (AggregateException)ex;
+                IEnumerable<Exception> exceptions=aggregateEx.Flatten().InnerExceptions;
                 // A cancellation anywhere in the flattened tree wins over any other error and is
                 // shown as information without being logged.
                 if(exceptions.OfType<OperationCanceledException>().Any())
@@ -69,7 +69,7 @@ namespace ExcelDiffCmn
                 // Only the first inner exception reaches the user, while the whole aggregate is
                 // logged.
                 MyMessageBox.ShowError("{0}", exceptions.First().GetOriginalException().Message);
-                logger.Error(eggregateEx);
+                logger.Error(aggregateEx);
                 return;
             }
             MyMessageBox.ShowError("{0}", ex.GetOriginalException().Message);

@@ -31,11 +31,11 @@ namespace ExcelDiff.Models.Base
         {
             // Every property change re-runs Validate, so errors stay current without callers
             // asking for it.
-            PropertyChanged += OpenModel_PropertyChanged;
+            PropertyChanged += PropertyChangedErrorInfoBase_PropertyChanged;
             Validate();
         }
 
-        private void OpenModel_PropertyChanged(object? sender, PropertyChangedEventArgs e)
+        private void PropertyChangedErrorInfoBase_PropertyChanged(object? sender, PropertyChangedEventArgs e)
         {
             Validate();
         }

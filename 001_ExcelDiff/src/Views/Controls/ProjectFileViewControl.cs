@@ -232,10 +232,10 @@ namespace ExcelDiff.Views.Controls {
                 using (new WaitCursor()) {
                     using (var frmList = new SelectListDialog()) {
                         frmList.Text = string.Format(Properties.Resources.msg_SelectArg1, EnumUtil.ToString(Model.AreaType));
-                        var man = ExcelManager.GetInstance();
+                        var excelManager = ExcelManager.GetInstance();
                         // "[Nothing]" is added after the real names so the user can clear the area
                         // choice.
-                        frmList.DataSource = man.GetAreaNames(Model.GetFileNameAbs(), Model.AreaType, true).Concat(new string[] { "[Nothing]" }).ToArray();
+                        frmList.DataSource = excelManager.GetAreaNames(Model.GetFileNameAbs(), Model.AreaType, true).Concat(new string[] { ProjectFileModel.cNothingAreaName }).ToArray();
                         frmList.SelectedItem = Model.AreaName;
                         if (frmList.ShowDialog(this) == DialogResult.OK) {
                             Model.AreaName = frmList.SelectedItem;
@@ -255,12 +255,12 @@ namespace ExcelDiff.Views.Controls {
         private void btnRange_Click(object sender, EventArgs e) {
             try {
                 using (new WaitCursor()) {
-                    var man = ExcelManager.GetInstance();
+                    var excelManager = ExcelManager.GetInstance();
                     string[] ret = null;
                     if (Model.RangeType == RangeType.Address) {
-                        ret = man.SelectRangeAddress(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
+                        ret = excelManager.SelectRangeAddress(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
                     } else if (Model.RangeType == RangeType.Value) {
-                        ret = man.SelectRangeValue(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
+                        ret = excelManager.SelectRangeValue(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName);
                     }
                     if (ret != null) {
                         // The result holds two entries, start and then end. It goes through the
@@ -282,8 +282,8 @@ namespace ExcelDiff.Views.Controls {
         private void btnTitleCol_Click(object sender, EventArgs e) {
             try {
                 using (new WaitCursor()) {
-                    var man = ExcelManager.GetInstance();
-                    string[] ret = man.SelectTitleColumn(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
+                    var excelManager = ExcelManager.GetInstance();
+                    string[] ret = excelManager.SelectTitleColumn(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
                     if (ret != null) {
                         Model.TitleColumn = ret[0];
                         // The title row is taken from the same selection only when it is checked
@@ -306,8 +306,8 @@ namespace ExcelDiff.Views.Controls {
         private void btnTitleRow_Click(object sender, EventArgs e) {
             try {
                 using (new WaitCursor()) {
-                    var man = ExcelManager.GetInstance();
-                    var ret = man.SelectTitleRow(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
+                    var excelManager = ExcelManager.GetInstance();
+                    var ret = excelManager.SelectTitleRow(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
                     if (ret != null) {
                         txtTitleRow.Text = ret;
                     }
@@ -359,8 +359,8 @@ namespace ExcelDiff.Views.Controls {
         private void btnIgnoreRange_Click(object sender, EventArgs e) {
             try {
                 using (new WaitCursor()) {
-                    var man = ExcelManager.GetInstance();
-                    var ret = man.SelectIgnoreRange(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
+                    var excelManager = ExcelManager.GetInstance();
+                    var ret = excelManager.SelectIgnoreRange(Model.GetFileNameAbs(), Model.AreaType, Model.AreaName, Model.RangeType, Model.RangeStart, Model.RangeEnd);
                     if (ret != null) {
                         txtIgnoreRange.Text = ret;
                     }

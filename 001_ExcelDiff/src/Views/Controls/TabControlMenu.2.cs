@@ -15,7 +15,7 @@ namespace ExcelDiff.Views.Controls
         public TabControlMenu()
         {
             this.DrawMode = TabDrawMode.OwnerDrawFixed;
-            this.DrawItem += new System.Windows.Forms.DrawItemEventHandler(this.tabControl1_DrawItem);
+            this.DrawItem += new System.Windows.Forms.DrawItemEventHandler(this.TabControlMenu_DrawItem);
         }
         public TabPageProject SelectedTabProject
         {
@@ -87,7 +87,7 @@ namespace ExcelDiff.Views.Controls
             return -1;
         }
 
-        private void tabControl1_DrawItem(Object sender, System.Windows.Forms.DrawItemEventArgs e)
+        private void TabControlMenu_DrawItem(Object sender, System.Windows.Forms.DrawItemEventArgs e)
         {
             // Tab pages of any other type are left entirely to this handler, so with
             // OwnerDrawFixed they get no background or text at all.
@@ -180,9 +180,9 @@ namespace ExcelDiff.Views.Controls
                     {
                         // The old model's handlers are removed before the swap, so a replaced
                         // model can no longer refresh this page.
-                        projectPageControl.Model.ProjectFile1.HasErrorChanged -= ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile2.HasErrorChanged -= ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile3.HasErrorChanged -= ProjectFile1_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile1.HasErrorChanged -= ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile2.HasErrorChanged -= ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile3.HasErrorChanged -= ProjectFile_HasErrorChanged;
                         projectPageControl.Model.PropertyChanged -= Model_PropertyChanged;
                     }
                     projectPageControl.Model = value;
@@ -190,9 +190,9 @@ namespace ExcelDiff.Views.Controls
                     {
                         // All three files share one handler, because any file's error state
                         // changes the tab colour.
-                        projectPageControl.Model.ProjectFile1.HasErrorChanged += ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile2.HasErrorChanged += ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile3.HasErrorChanged += ProjectFile1_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile1.HasErrorChanged += ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile2.HasErrorChanged += ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile3.HasErrorChanged += ProjectFile_HasErrorChanged;
                         projectPageControl.Model.PropertyChanged += Model_PropertyChanged;
                     }
                 }
@@ -231,7 +231,7 @@ namespace ExcelDiff.Views.Controls
             }
         }
 
-        private void ProjectFile1_HasErrorChanged(bool obj)
+        private void ProjectFile_HasErrorChanged(bool obj)
         {
             if (this.InvokeRequired)
             {

@@ -13,7 +13,7 @@ namespace ExcelDiff.Views.Controls
         public TabControlMenu()
         {
             this.DrawMode = TabDrawMode.OwnerDrawFixed;
-            this.DrawItem += new DrawItemEventHandler(tabControl1_DrawItem);
+            this.DrawItem += new DrawItemEventHandler(TabControlMenu_DrawItem);
         }
 
         public TabPageProject SelectedTabProject
@@ -90,7 +90,7 @@ namespace ExcelDiff.Views.Controls
         /// Header colours, in priority order: red for an error, blue for multi-selected, otherwise
         /// normal. An error hides the multi-select highlight.
         /// </summary>
-        private void tabControl1_DrawItem(object sender, DrawItemEventArgs e)
+        private void TabControlMenu_DrawItem(object sender, DrawItemEventArgs e)
         {
             TabPage page = this.TabPages[e.Index];
             TabPageProject pageProject = page as TabPageProject;

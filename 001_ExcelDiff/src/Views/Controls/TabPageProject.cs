@@ -23,9 +23,9 @@ namespace ExcelDiff.Views.Controls
                     this.Text = value.PageName;
                     if (projectPageControl.Model != null)
                     {
-                        projectPageControl.Model.ProjectFile1.HasErrorChanged -= ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile2.HasErrorChanged -= ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile3.HasErrorChanged -= ProjectFile1_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile1.HasErrorChanged -= ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile2.HasErrorChanged -= ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile3.HasErrorChanged -= ProjectFile_HasErrorChanged;
                         projectPageControl.Model.PropertyChanged -= Model_PropertyChanged;
                     }
 
@@ -33,9 +33,9 @@ namespace ExcelDiff.Views.Controls
 
                     if (value != null)
                     {
-                        projectPageControl.Model.ProjectFile1.HasErrorChanged += ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile2.HasErrorChanged += ProjectFile1_HasErrorChanged;
-                        projectPageControl.Model.ProjectFile3.HasErrorChanged += ProjectFile1_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile1.HasErrorChanged += ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile2.HasErrorChanged += ProjectFile_HasErrorChanged;
+                        projectPageControl.Model.ProjectFile3.HasErrorChanged += ProjectFile_HasErrorChanged;
                         projectPageControl.Model.PropertyChanged += Model_PropertyChanged;
                     }
                 }
@@ -90,7 +90,7 @@ namespace ExcelDiff.Views.Controls
         /// Handles HasErrorChanged for all three files. The parent is refreshed because the red
         /// header is drawn by TabControlMenu, not by this page.
         /// </summary>
-        private void ProjectFile1_HasErrorChanged(bool obj)
+        private void ProjectFile_HasErrorChanged(bool obj)
         {
             if (this.InvokeRequired)
             {
