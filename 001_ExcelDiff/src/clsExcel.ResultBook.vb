@@ -127,7 +127,6 @@ Partial Public Class clsExcel
     'フォームに設定された差分対象範囲をチェック
     Public Sub CheckTitle(ByRef diffRange As Object, ByRef selectRange As Object, ByVal titleTypeName As titleType)
 
-        'No.000061
         If titleTypeName = titleType.titleIsColumn Then
             '差分範囲の見出し行。
             Dim diffStartRow As Long = diffRange.Rows(1).row
@@ -142,7 +141,6 @@ Partial Public Class clsExcel
                 Throw New titleColumnRangeOutException(My.Resources.ERR_title_RageOut, New String() {My.Resources.const_Row})
             End If
         Else
-            'No.000061
             '差分範囲の見出し行。
             Dim diffStartColumn As Long = diffRange.Columns(1).Column
 
@@ -167,7 +165,6 @@ Partial Public Class clsExcel
         Return excelApl.range(address)
     End Function
 
-    '2011/03/20　クリティカルレビュー指摘事項　－　No.000055 ADD Start
 
     'Excel差分プラグインのselectedRange.rangeを閉じる
     Public Sub [ExcelDiffGetRange](ByVal fileName As String, ByVal sheetName As String, ByRef rangeType As eRangeType, ByRef startAddress As String, ByRef endAddress As String)
@@ -190,7 +187,6 @@ Partial Public Class clsExcel
         column = ""
     End Sub
 
-    '2011/03/20　クリティカルレビュー指摘事項　－　No.000055 ADD End
 
     'エクセル以外をエクセルを開く
     Public Function openFileExceptExcel(ByVal fileName As String) As String
