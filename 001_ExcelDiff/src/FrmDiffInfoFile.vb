@@ -542,10 +542,10 @@ Public Class FrmDiffInfoFile
             Dim rangeName As rangeStr        '範囲名
 
             Select Case cmbRange.SelectedIndex
-                Case 2
+                Case eRangeType.address
                     ' The area type is always sheetName here, whatever cmbArea shows.
                     rangeName = objExcel.RangeAddressSelect(cmbFile.Text, eAreaType.sheetName, cmbAreaName.Text)
-                Case 3
+                Case eRangeType.value
                     rangeName = objExcel.RangeValueSelect(cmbFile.Text, eAreaType.sheetName, cmbAreaName.Text)
                 Case Else
                     ' Reached only for index 0 or 1, where setEnableDisable disables the button.

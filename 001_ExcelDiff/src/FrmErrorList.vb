@@ -16,7 +16,7 @@ Public Class FrmErrorList
     Dim dt As New DataTable
     Dim Row As DataRow
 
-    Private Sub FrmWizardInfo_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FrmErrorList_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         System.Media.SystemSounds.Asterisk.Play()
     End Sub
 
@@ -24,7 +24,7 @@ Public Class FrmErrorList
         Me.Close()
     End Sub
 
-    Private Sub FrmWizardInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmErrorList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
 
         ' These resource captions are also the keys used to fill each row below, so the two must

@@ -336,7 +336,7 @@ Public Class FrmMainChild
                             objExcel.ExcelClose(item.diffInfo.fileName)
                         Next
                     Next
-                    If objOption.Pdf_SheetConst = 1 Then
+                    If objOption.Pdf_SheetConst = eSheetConst.resultSheet Then
                         clsUtl.DebugPrint(debugMode + 1, "シート構成の結果出力", sw2, clsUtl.enumStartStop.startMode)
                         If objExcel.CellSetSheetConst(sheetConst, resultExcelApl, excelBook, objOption.Pdf_ResultSheetLang) = True Then
                             sheetConstOutputFlag = True

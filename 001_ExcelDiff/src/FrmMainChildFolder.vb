@@ -238,7 +238,7 @@ Public Class FrmMainChildFolder
     Public Sub ExecuteDiff()
 
         ' Compares the selected rows in all-pages mode and then closes this window.
-        ShowFrmMainChild(True)
+        runBatchDiff(True)
 
     End Sub
 
@@ -316,9 +316,9 @@ Public Class FrmMainChildFolder
         If e.KeyCode = Keys.Enter Then
             ' Holding Ctrl selects all-pages mode; the same rule applies to double-click.
             If (Control.ModifierKeys And Keys.Control) = Keys.Control Then
-                ShowFrmMainChild(True)
+                runBatchDiff(True)
             Else
-                ShowFrmMainChild(False)
+                runBatchDiff(False)
             End If
         End If
     End Sub
@@ -326,9 +326,9 @@ Public Class FrmMainChildFolder
 
     Private Sub ListView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseDoubleClick
         If (Control.ModifierKeys And Keys.Control) = Keys.Control Then
-            ShowFrmMainChild(True)
+            runBatchDiff(True)
         Else
-            ShowFrmMainChild(False)
+            runBatchDiff(False)
         End If
     End Sub
 
@@ -427,11 +427,11 @@ Public Class FrmMainChildFolder
     End Sub
 
     Private Sub 全ページを比較ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 全ページを比較ToolStripMenuItem.Click
-        ShowFrmMainChild(True)
+        runBatchDiff(True)
     End Sub
 
     Private Sub 比較プロジェクトを開くToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 比較プロジェクトを開くToolStripMenuItem.Click
-        ShowFrmMainChild()
+        runBatchDiff()
     End Sub
 
     Private Sub 関連付けで開くファイル1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 関連付けで開くファイル1ToolStripMenuItem.Click, 関連付けで開くファイル2ToolStripMenuItem.Click
@@ -553,7 +553,7 @@ Public Class FrmMainChildFolder
     End Sub
 
     '選択されているファイルの比較表示を行う
-    Private Sub ShowFrmMainChild(Optional ByVal diffMode As Boolean = False)
+    Private Sub runBatchDiff(Optional ByVal diffMode As Boolean = False)
 
         ' The previous cursor is put back after the batch diff call returns.
         Dim preCursor As Cursor = Cursor.Current

@@ -39,7 +39,7 @@ Public Class FrmOpen
         cmbFile(0) = cmbFile1
         cmbFile(1) = cmbFile2
         ' A missing history is replaced by an empty collection. fileHistory holds these same
-        ' settings collections, so edits made in CmbOk_Click change the saved history.
+        ' settings collections, so edits made in btnOk_Click change the saved history.
         If My.Settings.cmbFile1_items Is Nothing Then
             My.Settings.cmbFile1_items = New System.Collections.Specialized.StringCollection()
         End If
@@ -144,10 +144,10 @@ Public Class FrmOpen
         End If
         ' The dialog reopens until the user picks an existing file, picks the current folder, or
         ' cancels.
-        Using fileBrowserDialog1 As New OpenFileDialog
+        Using openDialog As New OpenFileDialog
             Do
                 'ダイアログに表示する初期のファイル名（フルパス）を指定
-                fileBrowserDialog1.CheckFileExists = False
+                openDialog.CheckFileExists = False
 
                 'ディレクトリの設定
                 InitDir = ""
@@ -164,24 +164,24 @@ Public Class FrmOpen
                         InitDir = cmbFile(index).Text
                     End If
                 End If
-                fileBrowserDialog1.InitialDirectory = InitDir
+                openDialog.InitialDirectory = InitDir
 
                 'ダイアログ表示
-                fileBrowserDialog1.Filter = cmbFilter.Text & "|" & cmbFilter.Text & _
+                openDialog.Filter = cmbFilter.Text & "|" & cmbFilter.Text & _
                                             "|" & My.Resources.FilterAllFiles
-                fileBrowserDialog1.FilterIndex = 1
+                openDialog.FilterIndex = 1
 
                 '「このフォルダ選択」ボタン表示設定
-                fileBrowserDialog1.FileName = "This Folder Select"
-                If fileBrowserDialog1.ShowDialog() = DialogResult.Cancel Then
+                openDialog.FileName = "This Folder Select"
+                If openDialog.ShowDialog() = DialogResult.Cancel Then
                     Exit Do
                 End If
 
                 '「このフォルダ選択」ボタンが押された場合
-                tempFileName = My.Computer.FileSystem.GetName(fileBrowserDialog1.FileName)
+                tempFileName = My.Computer.FileSystem.GetName(openDialog.FileName)
                 If tempFileName = "This Folder Select" Then
                     Try
-                        cmbFile(index).Text = My.Computer.FileSystem.GetParentPath(fileBrowserDialog1.FileName)
+                        cmbFile(index).Text = My.Computer.FileSystem.GetParentPath(openDialog.FileName)
                         Exit Do
                     Catch ex As Exception
                         MsgBox(ex.Message, MsgBoxStyle.Exclamation)
@@ -190,11 +190,11 @@ Public Class FrmOpen
                 End If
 
                 ' A typed name that does not exist shows a message and the dialog reopens.
-                If My.Computer.FileSystem.FileExists(fileBrowserDialog1.FileName) Then
-                    cmbFile(index).Text = fileBrowserDialog1.FileName
+                If My.Computer.FileSystem.FileExists(openDialog.FileName) Then
+                    cmbFile(index).Text = openDialog.FileName
                     Exit Do
                 Else
-                    MsgBox(clsMsg.GetErrText(My.Resources.ERR_fileNotExist, fileBrowserDialog1.FileName), MsgBoxStyle.Exclamation)
+                    MsgBox(clsMsg.GetErrText(My.Resources.ERR_fileNotExist, openDialog.FileName), MsgBoxStyle.Exclamation)
                 End If
             Loop
         End Using
@@ -223,7 +223,7 @@ Public Class FrmOpen
             e.Effect = DragDropEffects.None
         End If
     End Sub
-    Private Sub CmbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Clears any block left by a failed check so that Cancel actually closes the form.
         closeCancel = False
         Me.Close()
@@ -234,7 +234,7 @@ Public Class FrmOpen
         cancelFlag = True
     End Sub
 
-    Private Sub CmbOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         ClearErrorProvider()
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 

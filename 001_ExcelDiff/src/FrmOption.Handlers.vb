@@ -17,7 +17,7 @@ Partial Public Class FrmOption
 
 		ColorDialog1.Color = CType(sender.BackColor, Color)
 		If ColorDialog1.ShowDialog <> DialogResult.Cancel Then
-			sender.BackColor = CType(ColorDialog1.Color, Color)
+			sender.BackColor = ColorDialog1.Color
 			' Both arrays are refreshed from both buttons, not just the clicked one. This relies
 			' on the buttons already showing the current row's colours, which the
 			' CurrentCellChanged handler keeps true.
@@ -116,7 +116,7 @@ Partial Public Class FrmOption
 			End If
 			objf.ShowNewFolderButton = True
 			' On cancel the folder text is left unchanged.
-			If objf.ShowDialog(CType(Me, IWin32Window)) = _
+			If objf.ShowDialog(Me) = _
 			DialogResult.OK Then
 				TxtResultFolder.Text = objf.SelectedPath
 			End If
@@ -132,16 +132,13 @@ Partial Public Class FrmOption
 	Private Sub cmbResultFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) _
 	Handles cmbResultFormat.SelectedIndexChanged, cmbResultFileName.SelectedIndexChanged
 
-		Dim obj As clsExcel
-		obj = FrmMainParent.objExcel
-
-		' Workbooks below version 5 cannot take format index 2, so the format is put back to 1.
+		' Excel below 2007 cannot take the xlsm format, so the format is put back to xls.
 		' Setting it raises this event again, which then passes the check.
-		If CInt(obj.GetVersion()) < 5 Then
+		If FrmMainParent.objExcel.GetVersion() < eExcel.Excel2007 Then
 			'Excel2003以下は、xls形式のみ [ 2010/09/01 ]
-			If Me.cmbResultFormat.SelectedIndex = 2 Then
+			If Me.cmbResultFormat.SelectedIndex = eResultFormat.xlsm Then
 				MsgBox(My.Resources.msg_ExcelVerIsOld)
-				Me.cmbResultFormat.SelectedIndex = 1
+				Me.cmbResultFormat.SelectedIndex = eResultFormat.xls
 			End If
 		End If
 

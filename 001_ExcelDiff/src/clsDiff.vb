@@ -99,7 +99,7 @@ Public Class clsDiff
         For i = 0 To 1
             file(i) = diff.diffResult(i).targetStringOpt
             '選択列
-            For Each no As String In diff.diffResult(i).diffInfo.titleLong.row.Split(CType(",", Char))
+            For Each no As String In diff.diffResult(i).diffInfo.titleLong.row.Split(","c)
                 ' Entries of 0 are skipped. A list of only 0 leaves findTitle empty and the
                 ' untitled path runs.
                 If CDbl(no) <> 0 Then
@@ -131,7 +131,7 @@ Public Class clsDiff
         maxRows = ((diffRef(0).Length - 1) * 2) + 10
         ' SetResultFormat changes the shared option object, so a switch made here also applies to
         ' the column check below.
-        If objOption.Pdf_ResultFormat = 0 AndAlso maxRows > 65536 Then
+        If objOption.Pdf_ResultFormat = eResultFormat.Auto AndAlso maxRows > 65536 Then
             objOption.SetResultFormat(eResultFormat.xlsm)
         End If
         If objOption.GetResultFormat = eResultFormat.xls Then
@@ -158,7 +158,7 @@ Public Class clsDiff
             file(i) = reverseArray2(file(i))
 
             '選択列
-            For Each no As String In diff.diffResult(i).diffInfo.titleLong.column.Split(CType(",", Char))
+            For Each no As String In diff.diffResult(i).diffInfo.titleLong.column.Split(","c)
                 If CDbl(no) <> 0 Then
                     '回転表示したデータと回転前の処理対象エリアを比べ両者が合致している列を探す
                     targetRow = no - diff.diffResult(i).targetObject(1, 1).row
@@ -185,7 +185,7 @@ Public Class clsDiff
         ' Aligned column count plus one, from index 0. Example: 255 aligned columns give 256,
         ' which the xls limit still allows.
         maxRows = (diffRef(0).Length - 1) + 1
-        If objOption.Pdf_ResultFormat = 0 AndAlso maxRows > 256 Then
+        If objOption.Pdf_ResultFormat = eResultFormat.Auto AndAlso maxRows > 256 Then
             objOption.SetResultFormat(eResultFormat.xlsm)
         End If
         If objOption.GetResultFormat = eResultFormat.xls Then
@@ -248,7 +248,7 @@ Public Class clsDiff
         ' With the ignore-add/move option, refs are already filled position by position. The
         ' method then reports a change (False) rather than no change.
         If initRefMemory(file, ref, direction) Then
-            refProg.UpdateProgress(CDbl(12.5))
+            refProg.UpdateProgress(12.5)
             NoChangeFlag = False
             Return NoChangeFlag
         End If
@@ -294,7 +294,7 @@ Public Class clsDiff
             dList(i) = New DiffList_ArrayList(strTemp(i))
         Next
 
-        difEngine.ProcessDiff(CType(dList(0), IDiffList), CType(dList(1), IDiffList), DiffEngineLevel.SlowPerfect)
+        difEngine.ProcessDiff(dList(0), dList(1), DiffEngineLevel.SlowPerfect)
         clsUtl.DebugPrint(debugLevel, "ファイル比較", sw, clsUtl.enumStartStop.endMode)
         '比較結果
         clsUtl.DebugPrint(debugLevel, "一致率計算", sw, clsUtl.enumStartStop.startMode)
@@ -363,11 +363,11 @@ Public Class clsDiff
         ReDim AgreeData(drawCounts0(0).Count * drawCounts0(1).Count)
         AgreeDataNum = 0
         If drawCounts0(0).Count = 0 And drawCounts0(1).Count = 0 Then
-            refProg.UpdateProgress(CDbl(12.5))
+            refProg.UpdateProgress(12.5)
         End If
         For Each FiRowNum In drawCounts0(0) 'file1
             For Each FiColumnNum In drawCounts0(1) 'file2
-                refProg.UpdateProgress(CDbl(12.5 / (drawCounts0(0).Count * drawCounts0(1).Count)))
+                refProg.UpdateProgress(12.5 / (drawCounts0(0).Count * drawCounts0(1).Count))
                 agreeRatio = getAgreeRatio(file, New Integer() {FiRowNum, FiColumnNum}, nameValueCount)
 
                 ' The test is strict, so a score equal to Pdf_TxtAgreeRatio is rejected.
@@ -468,11 +468,11 @@ Public Class clsDiff
         initRefMemory(file, ref, direction)
 
         For j = 1 To UBound(file(0), 1)
-            refProg.UpdateProgress(CDbl(12.5 / UBound(file(0), 1)))
+            refProg.UpdateProgress(12.5 / UBound(file(0), 1))
             findTitle = ""
             ' A blank leading title cell adds no separator, so blank,b gives the key "b".
             ' getSameItemArray builds keys the same way, so lookups still agree.
-            For Each no As String In title(0).Split(CType(",", Char))
+            For Each no As String In title(0).Split(","c)
                 If String.IsNullOrEmpty(findTitle) Then
                     findTitle = file(0)(j, CInt(no))
                 Else
@@ -503,8 +503,8 @@ Public Class clsDiff
                 If Num(0) <> 0 Then
                     If Num(1) = 0 Then
                         For Each SerRowNum0 In drawNums(0)
-                            If ref(0)(CInt(Integer.Parse(SerRowNum0))) = -1 Then
-                                ref(0)(CInt(Integer.Parse(SerRowNum0))) = 0
+                            If ref(0)(Integer.Parse(SerRowNum0)) = -1 Then
+                                ref(0)(Integer.Parse(SerRowNum0)) = 0
                             End If
                         Next
                     Else
@@ -599,7 +599,7 @@ Public Class clsDiff
         Next
 
         For j = 1 To UBound(file(1), 1)
-            refProg.UpdateProgress(CDbl(12.5 / UBound(file(1), 1)))
+            refProg.UpdateProgress(12.5 / UBound(file(1), 1))
 
             If ref(1)(j) = 0 Then
                 ReDim Preserve diffRef(0)(UBound(diffRef(0)) + 1)
@@ -850,7 +850,7 @@ Public Class clsDiff
     ''' </summary>
     Private Function getAgreeRatio(ByRef file() As Array, num() As Integer, ByRef countDict() As typeCountDict) As Integer
         Dim progress As FrmProgress = My.Forms.FrmProgress
-        Dim NameValueDictionary() As Collections.Specialized.NameValueCollection
+        Dim sameItems() As Collections.Specialized.NameValueCollection
         Dim percentCalc As Double
         Dim members() As Integer
         Dim objList As ArrayList
@@ -859,42 +859,42 @@ Public Class clsDiff
         Dim MaxArray() As Double
         Dim arrLen As Integer
 
-        ReDim NameValueDictionary(1)
+        ReDim sameItems(1)
         ReDim MaxArray(1)
         percentCalc = 0
         ReDim members(1)
 
         For i As Integer = 0 To 1
-            NameValueDictionary(i) = getSameItemArray(file, i, enumDirection.y, num(i), countDict)
+            sameItems(i) = getSameItemArray(file, i, enumDirection.y, num(i), countDict)
         Next
 
         '同じ内容が複数あった場合の処理
         objList = New ArrayList()
-        For Each key1 In NameValueDictionary(1).AllKeys
+        For Each key1 In sameItems(1).AllKeys
             '実行中のプログラムに制御を戻します
             progress.IsAbort()
             If key1 <> BlankCellString Then
-                members(1) = members(1) + UBound(NameValueDictionary(1).GetValues(key1)) + 1
+                members(1) = members(1) + UBound(sameItems(1).GetValues(key1)) + 1
             Else
-                members(1) = members(1) + UBound(NameValueDictionary(1).GetValues(key1)) + 1
+                members(1) = members(1) + UBound(sameItems(1).GetValues(key1)) + 1
             End If
             objList.Add(key1)
         Next
 
-        For Each key2 In NameValueDictionary(0).AllKeys
+        For Each key2 In sameItems(0).AllKeys
             '実行中のプログラムに制御を戻します
             progress.IsAbort()
             If key2 <> BlankCellString Then
-                members(0) = members(0) + UBound(NameValueDictionary(0).GetValues(key2)) + 1
+                members(0) = members(0) + UBound(sameItems(0).GetValues(key2)) + 1
             Else
-                members(0) = members(0) + UBound(NameValueDictionary(0).GetValues(key2)) + 1
+                members(0) = members(0) + UBound(sameItems(0).GetValues(key2)) + 1
             End If
 
             If objList.Contains(key2) Then
 
 
-                MaxArray(0) = UBound(NameValueDictionary(0).GetValues(key2)) + 1
-                MaxArray(1) = UBound(NameValueDictionary(1).GetValues(key2)) + 1
+                MaxArray(0) = UBound(sameItems(0).GetValues(key2)) + 1
+                MaxArray(1) = UBound(sameItems(1).GetValues(key2)) + 1
 
                 If MaxArray(0) = MaxArray(1) Then
                     percentCalc = percentCalc + MaxArray(1)
@@ -932,12 +932,12 @@ Public Class clsDiff
         Dim targetColumn As String
         Dim nameValue As String
         Dim nameValueTitle As String
-        Dim NameValueDictionary As Collections.Specialized.NameValueCollection
+        Dim sameItems As Collections.Specialized.NameValueCollection
 
 
         ' A NameValueCollection made with the default constructor compares keys without regard to
         ' case, so lookups here treat "a" and "A" as one key whatever Pdf_IgnoreUpperLower says.
-        NameValueDictionary = New Collections.Specialized.NameValueCollection()
+        sameItems = New Collections.Specialized.NameValueCollection()
 
         If nums.Contains(",") = True Then
             If xyType = enumDirection.x Then
@@ -946,7 +946,7 @@ Public Class clsDiff
                     For i = 1 To UBound(file(fileNum), 1)
                         refProg.IsAbort()
                         nameValue = ""
-                        For Each no As String In nums.Split(CType(",", Char))
+                        For Each no As String In nums.Split(","c)
                             targetColumn = no
 
                             If String.IsNullOrEmpty(nameValue) Then
@@ -961,7 +961,7 @@ Public Class clsDiff
                         countDict(fileNum).x(0).Add(nameValue, CStr(i))
                     Next
                 End If
-                NameValueDictionary = countDict(fileNum).x(0)
+                sameItems = countDict(fileNum).x(0)
             Else
 
                 If countDict(fileNum).y(0) Is Nothing Then
@@ -971,7 +971,7 @@ Public Class clsDiff
                         refProg.IsAbort()
 
                         nameValueTitle = ""
-                        For Each no As String In nums.Split(CType(",", Char))
+                        For Each no As String In nums.Split(","c)
                             targetColumn = no
                             If String.IsNullOrEmpty(nameValueTitle) Then
                                 nameValueTitle = file(fileNum)(targetColumn, i)
@@ -986,7 +986,7 @@ Public Class clsDiff
                         countDict(fileNum).y(0).Add(nameValueTitle, CStr(i))
                     Next
                 End If
-                NameValueDictionary = countDict(fileNum).y(0)
+                sameItems = countDict(fileNum).y(0)
             End If
         Else
 
@@ -1005,7 +1005,7 @@ Public Class clsDiff
 
                     Next
                 End If
-                NameValueDictionary = countDict(fileNum).x(CInt(nums))
+                sameItems = countDict(fileNum).x(CInt(nums))
             Else
                 If countDict(fileNum).y(CInt(nums)) Is Nothing Then
                     countDict(fileNum).y(CInt(nums)) = New Collections.Specialized.NameValueCollection()
@@ -1019,10 +1019,10 @@ Public Class clsDiff
                         countDict(fileNum).y(CInt(nums)).Add(nameValueTitle, CStr(i))
                     Next
                 End If
-                NameValueDictionary = countDict(fileNum).y(CInt(nums))
+                sameItems = countDict(fileNum).y(CInt(nums))
             End If
         End If
-        Return NameValueDictionary
+        Return sameItems
     End Function
 
     Private Sub SortDiffIndex(ByRef d() As structTitleAgree, ByVal l As Object, ByVal r As Object)

@@ -32,7 +32,7 @@ Partial Public Class clsExcel
         ' sheet column colIndex + 1. Every element from 1 to colMax is rewritten for each row, so
         ' no value from an earlier row is carried over.
         Dim Target1ColString(colMax + 1) As String                       ' 出力する列文字列(一方の行)
-        Dim Target2RowString(colMax + 1) As String                       ' 出力する列文字列(他方の行)
+        Dim Target2ColString(colMax + 1) As String                       ' 出力する列文字列(他方の行)
         ' Elements 0 and rowMax + 1 are never set, so the joined text starts and ends with an
         ' empty line.
         Dim Target1RowString(rowMax + 1) As String                       ' 出力する行文字列
@@ -63,8 +63,8 @@ Partial Public Class clsExcel
         Dim hideCellVisible As Boolean                                   ' 非表示セルも表示する場合
         Dim isFlgAddChg1 As Boolean                                      ' 一方のセルが見つかった
         Dim isFlgAddChg2 As Boolean                                      ' 他方のセルが見つかった
-        Dim cellHref As String                                           ' 一方のセルのコメント置き場
-        Dim cellCol As String                                            ' 他方のセルのコメント置き場
+        Dim cell1Comment As String                                       ' 一方のセルのコメント置き場
+        Dim cell2Comment As String                                       ' 他方のセルのコメント置き場
         Dim cellPosition As structPropertyChange                         ' コメントセルのポジション
         Dim commentCollection As New System.Collections.ObjectModel.Collection(Of structPropertyChange)
 
@@ -154,10 +154,10 @@ Partial Public Class clsExcel
                                 cell2Val = ""
                                 cell2Opt = ""
                             End If
-                            Target2RowString(colIndex) = Chr(34) & cell2Val.Replace("""", """""") & Chr(34)
+                            Target2ColString(colIndex) = Chr(34) & cell2Val.Replace("""", """""") & Chr(34)
                         Else
                             isFlgAddChg2 = False
-                            Target2RowString(colIndex) = ""
+                            Target2ColString(colIndex) = ""
                         End If
 
                         If isFlgAddChg1 And isFlgAddChg2 Then
@@ -198,10 +198,10 @@ Partial Public Class clsExcel
                                 cell2Obj = sheetObjArr(1)(sheetRowArr(1)(rowIndex), sheetColArr(1)(colIndex))
                                 ' These are reset so that the texts of an earlier cell are never
                                 ' attached to this one.
-                                cellHref = ""
-                                cellCol = ""
+                                cell1Comment = ""
+                                cell2Comment = ""
 
-                                If diffCellProperty(cell1Obj, cell2Obj, cellSetIfEndFlgTemp, cellHref, cellCol) Then
+                                If diffCellProperty(cell1Obj, cell2Obj, cellSetIfEndFlgTemp, cell1Comment, cell2Comment) Then
 
                                     With resultExcelWks
                                         ' The first file's text goes on the upper cell of the pair
@@ -209,12 +209,12 @@ Partial Public Class clsExcel
                                         ' comments are only added after all passes have run.
                                         cellPosition.range = .Range(.Cells(sheetRowOffset + 2 * rowIndex - 1, colIndex + 1), _
                                                                     .Cells(sheetRowOffset + 2 * rowIndex - 1, colIndex + 1))
-                                        cellPosition.text = cellHref
+                                        cellPosition.text = cell1Comment
                                         commentCollection.Add(cellPosition)
 
                                         cellPosition.range = .Range(.Cells(sheetRowOffset + 2 * rowIndex, colIndex + 1), _
                                                                     .Cells(sheetRowOffset + 2 * rowIndex, colIndex + 1))
-                                        cellPosition.text = cellCol
+                                        cellPosition.text = cell2Comment
                                         commentCollection.Add(cellPosition)
 
                                         blncellSetAll = True
@@ -234,7 +234,7 @@ Partial Public Class clsExcel
 
                     Next colIndex
                     ' 1列まとめて2行を保存
-                    Target1RowString(rowIndex) = String.Join(vbTab, Target1ColString) & vbCr & String.Join(vbTab, Target2RowString)
+                    Target1RowString(rowIndex) = String.Join(vbTab, Target1ColString) & vbCr & String.Join(vbTab, Target2ColString)
                 Next rowIndex
                 Target1ToRowString = String.Join(vbCr, Target1RowString)
 

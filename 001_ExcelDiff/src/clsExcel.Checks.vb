@@ -377,7 +377,7 @@ Partial Public Class clsExcel
     ''' --------------------------
     '''   設計書記述の差分があればSheet全体に着色する
     ''' --------------------------
-    Private Sub setColorIfChanged(ByRef resultExcelApl As Object, ByRef excelBookTemp As Object, ByRef mPdf_SameSheet As eSameSheet, ByRef designFlag As Boolean, ByRef y_max As Integer, ByRef x_max As Integer, ByRef offset As Integer, ByRef marocName As String, ByRef myRange As Object, Optional ByVal arg1 As Object = Nothing)
+    Private Sub setColorIfChanged(ByRef resultExcelApl As Object, ByRef excelBookTemp As Object, ByRef mPdf_SameSheet As eSameSheet, ByRef designFlag As Boolean, ByRef y_max As Integer, ByRef x_max As Integer, ByRef offset As Integer, ByRef macroName As String, ByRef myRange As Object, Optional ByVal arg1 As Object = Nothing)
         '相違ない場合は処理を行わない
         If Not (myRange Is Nothing) Or (mPdf_SameSheet = eSameSheet.mergeCell) Then
             If designFlag = False Then
@@ -389,9 +389,9 @@ Partial Public Class clsExcel
             If myRange Is Nothing Then Exit Sub
             ' arg1 is passed only when given, so the macro may take one or two arguments.
             If arg1 Is Nothing Then
-                resultExcelApl.run("'" & excelBookTemp.name & "'!" & marocName, myRange)
+                resultExcelApl.run("'" & excelBookTemp.name & "'!" & macroName, myRange)
             Else
-                resultExcelApl.run("'" & excelBookTemp.name & "'!" & marocName, myRange, arg1)
+                resultExcelApl.run("'" & excelBookTemp.name & "'!" & macroName, myRange, arg1)
             End If
         End If
     End Sub

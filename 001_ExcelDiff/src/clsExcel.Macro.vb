@@ -18,7 +18,7 @@ Partial Public Class clsExcel
     ''備考        ：
     ''=======================================================
     Public Function extMacroExe(ByVal macroFileName As String _
-                              , ByVal macorName As String _
+                              , ByVal macroName As String _
                               , Optional ByVal arg1 As Object = Nothing _
                               , Optional ByVal arg2 As Object = Nothing _
                               , Optional ByVal arg3 As Object = Nothing _
@@ -82,9 +82,9 @@ Partial Public Class clsExcel
 
         '引数は２つまで渡す
         If arg2 Is Nothing Then
-            extMacroExe = excelApl.run(macBookName & "!" & macorName, arg1)
+            extMacroExe = excelApl.run(macBookName & "!" & macroName, arg1)
         Else
-            extMacroExe = excelApl.run(macBookName & "!" & macorName, arg1, arg2)
+            extMacroExe = excelApl.run(macBookName & "!" & macroName, arg1, arg2)
         End If
 
         If isMacro Then

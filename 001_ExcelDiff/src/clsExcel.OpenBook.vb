@@ -19,7 +19,7 @@ Partial Public Class clsExcel
         Dim arrayResultIndex As Integer
         Dim resultSheet As Object
         Dim stw As System.Diagnostics.Stopwatch
-        Dim PageMakeIndex As Object
+        Dim linkCell As Object
         Dim fileName As String
         Dim hyperLinks As Object
         Dim diffIndex As Long
@@ -67,10 +67,10 @@ Partial Public Class clsExcel
             arrayResultIndex = arrayResultIndex + 1
 
             'URLの設定
-            PageMakeIndex = resultSheet.cells(arrayResultIndex + 1, 3)
+            linkCell = resultSheet.cells(arrayResultIndex + 1, 3)
             hyperLinks = resultSheet.Hyperlinks
-            hyperLinks.Add(Anchor:=PageMakeIndex, address:=fileName, SubAddress:=sheetName & "!" & diff.diffResult(diffIndex).diffInfo.rangeName.startStr & ":" & diff.diffResult(diffIndex).diffInfo.rangeName.endStr, TextToDisplay:=arrayResult(arrayResultIndex - 1, 1))
-            ReleaseObj(PageMakeIndex)
+            hyperLinks.Add(Anchor:=linkCell, address:=fileName, SubAddress:=sheetName & "!" & diff.diffResult(diffIndex).diffInfo.rangeName.startStr & ":" & diff.diffResult(diffIndex).diffInfo.rangeName.endStr, TextToDisplay:=arrayResult(arrayResultIndex - 1, 1))
+            ReleaseObj(linkCell)
             ReleaseObj(hyperLinks)
 
             'タイトル行列の設定
@@ -265,7 +265,7 @@ Partial Public Class clsExcel
         With clsOptionList.GetInstance.CurrentObjOption
             If .Gen_ChkUpdateLinks = True Then
                 If .Gen_CmbReferToRemote = 0 Then
-                    If .Gen_CmbReferToExternal = 0 Then
+                    If .Gen_CmbReferToExternal = eLinkUpdateType.notUpdate Then
                         ' The values combine external = 1 and remote = 2: neither gives 0,
                         ' external only 1, remote only 2, both 3.
                         updateLinks = 0
@@ -273,7 +273,7 @@ Partial Public Class clsExcel
                         updateLinks = 1
                     End If
                 Else
-                    If .Gen_CmbReferToExternal = 0 Then
+                    If .Gen_CmbReferToExternal = eLinkUpdateType.notUpdate Then
                         updateLinks = 2
                     Else
                         updateLinks = 3

@@ -47,8 +47,8 @@ Partial Public Class clsExcel
         ' 前後の空白はトリムしない
         tfp.TrimWhiteSpace = False
 
-        Dim DataGridView As System.Collections.Specialized.StringCollection
-        DataGridView = New System.Collections.Specialized.StringCollection()
+        Dim csvRows As System.Collections.Specialized.StringCollection
+        csvRows = New System.Collections.Specialized.StringCollection()
 
         ' valueの中にダブルクオーテーションがある場合の対応
         Do Until tfp.EndOfData
@@ -79,11 +79,11 @@ Partial Public Class clsExcel
             ' Fields are joined with tabs and rows with vbCr, so the text can be pasted as a grid.
             ' Each value is quoted and its inner quotes doubled, so quotes inside a value are
             ' kept.
-            DataGridView.Add(String.Join(vbTab, linestr))
+            csvRows.Add(String.Join(vbTab, linestr))
         Loop
 
-        ReDim str_csv(DataGridView.Count)
-        DataGridView.CopyTo(str_csv, 0)
+        ReDim str_csv(csvRows.Count)
+        csvRows.CopyTo(str_csv, 0)
 
         ' The whole file goes into the first sheet, starting at cell A1.
         cellPaste(newBook.worksheets(1), String.Join(vbCr, str_csv), 1, 1)

@@ -528,38 +528,38 @@ Partial Public Class clsExcel
                 targetRange = targetRange.CurrentRegion
             End If
 
-            Dim babIndoAddress As String = targetRange.address
-            Dim babIndoAddress2() As String = Split(Replace(babIndoAddress, "$", ""), ":")
+            Dim address As String = targetRange.address
+            Dim addressParts() As String = Split(Replace(address, "$", ""), ":")
             ' An address without a colon has only one part. This covers an empty cancel result and
             ' a lone cell with no filled neighbours, and both are treated as a cancel.
-            If babIndoAddress2.Length <= 1 Then
+            If addressParts.Length <= 1 Then
                 'キャンセルされた場合は空が返ってくる
                 Throw New rangeCancelException("", Nothing)
             Else
 
-                If clsString.IsEnglishStr(babIndoAddress2(0)) And clsString.IsEnglishStr(babIndoAddress2(1)) Then
+                If clsString.IsEnglishStr(addressParts(0)) And clsString.IsEnglishStr(addressParts(1)) Then
 
                     'セルに値が入っていない範囲の対策として、A1から、Excelから教えてもらった最終行（最後に値が入っている行）までを取得
-                    Dim SE1 As String = babIndoAddress2(0) & "1" & ":" & babIndoAddress2(1)
+                    Dim prefix As String = addressParts(0) & "1" & ":" & addressParts(1)
                     ' When whole columns are selected, for example "A:C", the range becomes rows 1
                     ' to the last used row. With a last row of 120 this gives "A1:C120".
-                    babIndoAddress = SE1 & excelApl.cells.SpecialCells(11).ROW
+                    address = prefix & excelApl.cells.SpecialCells(11).ROW
 
-                ElseIf clsString.IsNumberStr(babIndoAddress2(0)) And clsString.IsNumberStr(babIndoAddress2(1)) Then
+                ElseIf clsString.IsNumberStr(addressParts(0)) And clsString.IsNumberStr(addressParts(1)) Then
 
                     'セルに値が入っていない範囲の対策として、A列から、Excelから教えてもらった最終列（最後に値が入っている列）までを取得
-                    Dim SE1 As String = "A" & babIndoAddress2(0) & ":"
+                    Dim prefix As String = "A" & addressParts(0) & ":"
                     ' When whole rows are selected, for example "3:7", the range runs from column
                     ' A to the last used column on the end row. With a last column of 5 this gives
                     ' "A3:$E$7".
-                    babIndoAddress = SE1 & excelApl.cells(babIndoAddress2(1), excelApl.cells.SpecialCells(11).Column).address
+                    address = prefix & excelApl.cells(addressParts(1), excelApl.cells.SpecialCells(11).Column).address
 
                 End If
 
             End If
 
-            resultRange.startStr = clsString.GetStartAddress(babIndoAddress)
-            resultRange.endStr = clsString.GetEndAddress(babIndoAddress)
+            resultRange.startStr = clsString.GetStartAddress(address)
+            resultRange.endStr = clsString.GetEndAddress(address)
 
         Finally
             ReleaseObj(targetRange)

@@ -156,8 +156,7 @@ Public Class clsOption
     ''' name.
     ''' </summary>
     Public Sub Write(ByVal fileName As String)
-        Dim obj As Object = CType(Me, Object)
-        clsXml.Write(obj, fileName)
+        clsXml.Write(Me, fileName)
         Me.OptionFileName = fileName
     End Sub
 

@@ -24,13 +24,13 @@ Public Class FrmBatchDiff
     'このフォームを開く
     Private Sub cmdOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpen.Click
         'このフォームを開く
-        ShowFrmMainChild()
+        runBatchDiff()
     End Sub
 
     '比較実行ボタン押下
     Private Sub cmdDiff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDiff.Click
         'このフォームを開く
-        ShowFrmMainChild(True)
+        runBatchDiff(True)
     End Sub
 
     'ドラッグ開始時の処理
@@ -141,7 +141,7 @@ Public Class FrmBatchDiff
     End Sub
 
     'このフォームを開く
-    Private Function ShowFrmMainChild(Optional ByVal diffMode As Boolean = False) As Boolean
+    Private Function runBatchDiff(Optional ByVal diffMode As Boolean = False) As Boolean
         Dim tf(1) As Object
         Dim TxtFileList(1) As TextBox
         Dim i_line As Long
