@@ -687,24 +687,24 @@ namespace NetOffice.ExcelApi
             var ws = xl.AddWorksheet(Path.GetFileNameWithoutExtension(path));
             int r = 1, c = 1;
             var field = new StringBuilder();
-            bool inQ = false, wasQ = false;
+            bool inQuotes = false, wasQuoted = false;
             void Put()
             {
                 var f = field.ToString();
                 if (f.Length > 0)
-                    Cell.Set(ws.Cell(r, c), !wasQ && double.TryParse(f, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out var d) ? (object)d : f);
-                field.Clear(); wasQ = false;
+                    Cell.Set(ws.Cell(r, c), !wasQuoted && double.TryParse(f, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out var d) ? (object)d : f);
+                field.Clear(); wasQuoted = false;
             }
             for (int i = 0; i < text.Length; i++)
             {
                 char ch = text[i];
-                if (inQ)
+                if (inQuotes)
                 {
                     if (ch != '"') field.Append(ch);
                     else if (i + 1 < text.Length && text[i + 1] == '"') { field.Append('"'); i++; }
-                    else inQ = false;
+                    else inQuotes = false;
                 }
-                else if (ch == '"' && field.Length == 0) inQ = wasQ = true;
+                else if (ch == '"' && field.Length == 0) inQuotes = wasQuoted = true;
                 else if (ch == ',') { Put(); c++; }
                 else if (ch == '\n') { Put(); r++; c = 1; }
                 else if (ch != '\r') field.Append(ch);

@@ -408,7 +408,7 @@ namespace NetOffice.ExcelApi
         {
             lock (Application.Sync)
             {
-                var c = FirstCell.HasComment ? FirstCell.GetComment() : FirstCell.CreateComment();
+                if (!FirstCell.HasComment) FirstCell.CreateComment();
                 var comment = new Comment(FirstCell);
                 if (Text != null) comment.Text(Text);
                 return comment;
