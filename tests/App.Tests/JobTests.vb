@@ -27,7 +27,6 @@ Public Class JobTests
             .Select(Function(c) CType(c(1), NetOffice.ExcelApi.Range).Address).ToArray()
     End Function
 
-    ''' <summary>My.Resources の文字列（App の Friend な My.Resources はテストからは名前では見えない）</summary>
     ''' <summary>起動時と同じく Excel の手伝いと標準オプションを用意する</summary>
     Friend Shared Function Standard() As clsOption
         If FrmMainParent.objExcel Is Nothing Then FrmMainParent.objExcel = New clsExcel()
@@ -36,6 +35,7 @@ Public Class JobTests
         Return list.CurrentObjOption
     End Function
 
+    ''' <summary>My.Resources の文字列（App の Friend な My.Resources はテストからは名前では見えない）</summary>
     Friend Shared Function Res(ByVal name As String) As String
         Return CStr(GetType(clsExcel).Assembly.GetType("My.Resources.Resources").GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing))
     End Function

@@ -22,8 +22,7 @@ Public Class StartTests
         Using frm As New FrmLicence
             Dim enabled As Boolean
             AddHandler frm.Shown, Sub()
-                                      Dim start As Button = CType(frm.Controls.Find("btnStart", True)(0), Button)
-                                      enabled = start.Enabled
+                                      enabled = frm.Controls.Find("btnStart", True)(0).Enabled
                                       CType(frm.Controls.Find(If(enabled, "btnStart", "btnExit"), True)(0), Button).PerformClick()
                                   End Sub
             RunCheckTrial = frm.CheckTrial()

@@ -6,7 +6,6 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Reflection;
-using System.Threading;
 using System.Windows.Forms;
 using Xunit;
 
@@ -56,7 +55,7 @@ namespace ExcelDiff.Tests
                 // Lines typed into Mono's text box end with LF; the program's own lists use CRLF.
                 var model = new BatchModel { FileString1 = string.Join("\n", lists[0]), FileString2 = string.Join("\r\n", lists[1]) };
                 var run = model.ExecDiff(main);
-                while (!run.IsCompleted) { Application.DoEvents(); Thread.Sleep(10); }
+                CompareTests.pump(run);
                 Assert.Equal(3, main.ProjectForms.Count());
                 Assert.Equal(new[] { "x1", "y1" }, Directory.GetFiles(Path.Combine(dir, "out")).Select(a => Path.GetFileName(a).Split('_')[0]).OrderBy(a => a));
             }

@@ -112,7 +112,7 @@ namespace ExcelDiff.Tests
                     if (box == null) return;
                     timer.Stop();
                     box.Controls.OfType<TextBox>().First().Text = "Fruit";
-                    ((Button)box.AcceptButton).PerformClick();
+                    box.AcceptButton.PerformClick();
                 };
                 timer.Start();
                 field<ToolStripMenuItem>(form, "menuRename").PerformClick();
@@ -154,12 +154,12 @@ namespace ExcelDiff.Tests
                 Assert.Equal(new object[] { "ID", "1", "1", "2", null, "3", "3", null, "4" },
                     new[] { "B13", "B15", "B16", "B17", "B18", "B19", "B20", "B21", "B22" }.Select(v).ToArray());
                 Assert.Equal(new object[] { "30", "35", "date" }, new[] { "D19", "D20", "C22" }.Select(v).ToArray());
-                var col = option.OptionColor;
+                var colours = option.OptionColor;
                 Assert.Equal(ole(Color.Orange), fill("D19"));
-                Assert.Equal(ole(col.Change2.Cell), fill("D20"));
-                Assert.Equal(ole(col.Add1.Cell), fill("C17"));
-                Assert.Equal(ole(col.NoExist.Cell), fill("C18"));
-                Assert.Equal(ole(col.Add2.Cell), fill("C22"));
+                Assert.Equal(ole(colours.Change2.Cell), fill("D20"));
+                Assert.Equal(ole(colours.Add1.Cell), fill("C17"));
+                Assert.Equal(ole(colours.NoExist.Cell), fill("C18"));
+                Assert.Equal(ole(colours.Add2.Cell), fill("C22"));
                 Assert.Equal(ole(Color.White), fill("C19"));
                 Assert.Equal(ole(Color.Orange), Convert.ToInt32(ws.Tab.Color));
             }
@@ -181,11 +181,11 @@ namespace ExcelDiff.Tests
                 // Data from row 17, three lines (files 1, 2, 3) per row triple.
                 Assert.Equal(new[] { "Name", "Name", "Name", "apple", "apple", "apricot", "banana", "", "banana", "cherry", "cherry", "cherry", "", "date", "" },
                     Enumerable.Range(17, 15).Select(r => v(r, 3)).ToArray());
-                var col = option.OptionColor;
+                var colours = option.OptionColor;
                 // Only file 3 differs from the others in row 1; banana is missing in file 2.
-                Assert.Equal(new[] { ole(Color.White), ole(col.Change2.Cell), ole(col.Change3.Cell) }, new[] { fill(20, 3), fill(21, 3), fill(22, 3) });
-                Assert.Equal(new[] { ole(col.Add1.Cell), ole(col.NoExist.Cell), ole(col.Add3.Cell) }, new[] { fill(23, 3), fill(24, 3), fill(25, 3) });
-                Assert.Equal(ole(col.Add2.Cell), fill(30, 3));
+                Assert.Equal(new[] { ole(Color.White), ole(colours.Change2.Cell), ole(colours.Change3.Cell) }, new[] { fill(20, 3), fill(21, 3), fill(22, 3) });
+                Assert.Equal(new[] { ole(colours.Add1.Cell), ole(colours.NoExist.Cell), ole(colours.Add3.Cell) }, new[] { fill(23, 3), fill(24, 3), fill(25, 3) });
+                Assert.Equal(ole(colours.Add2.Cell), fill(30, 3));
             }
         }
 

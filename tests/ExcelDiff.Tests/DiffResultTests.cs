@@ -89,16 +89,15 @@ namespace ExcelDiff.Tests
                 page.Diff(new ProgressDiffInfo(null, null, null), 15);
                 return page;
             }
-            string[] pairs(RefData[] refs) => refs.Skip(1).Select(r => r.ToString()).ToArray();
 
             // Row 2 deleted and row 9 added: matched, the rows would pair as 1-1, 2-2, 3-0, 4-3, 0-4.
             var rows = diff("rows", new object[,] { { "id", "v" }, { "1", "x" }, { "2", "y" }, { "3", "z" } },
                 new object[,] { { "id", "v" }, { "1", "x" }, { "3", "z" }, { "9", "n" } }, new OptionModel { IgnoreAddMoveRow = true });
-            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0", "4, 4, 0" }, pairs(rows.refY));
+            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0", "4, 4, 0" }, MatchingTests.text(rows.refY));
             // Column v deleted and column w added.
             var columns = diff("columns", new object[,] { { "id", "v", "u" }, { "1", "x", "p" } },
                 new object[,] { { "id", "u", "w" }, { "1", "p", "m" } }, new OptionModel { IgnoreAddMoveColumn = true });
-            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0" }, pairs(columns.refX));
+            Assert.Equal(new[] { "1, 1, 0", "2, 2, 0", "3, 3, 0" }, MatchingTests.text(columns.refX));
         }
 
         [Fact]

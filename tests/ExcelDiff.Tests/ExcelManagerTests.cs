@@ -20,7 +20,7 @@ namespace ExcelDiff.Tests
     {
         private readonly string dir = Path.Combine(Path.GetTempPath(), "ExcelManagerTests_" + Guid.NewGuid().ToString("N"));
         private readonly string book;
-        private readonly ExcelManager man = ExcelManager.GetInstance();
+        private readonly ExcelManager manager = ExcelManager.GetInstance();
 
         public ExcelManagerTests()
         {
@@ -31,7 +31,7 @@ namespace ExcelDiff.Tests
 
         public void Dispose()
         {
-            man.Close(new[] { book });
+            manager.Close(new[] { book });
             Directory.Delete(dir, true);
         }
 
@@ -61,17 +61,17 @@ namespace ExcelDiff.Tests
             try
             {
                 option.SkipHideSheet = false;
-                Assert.Equal(new[] { "S1", "Hidden", "S3" }, man.GetWorksheetNames(book, true));
+                Assert.Equal(new[] { "S1", "Hidden", "S3" }, manager.GetWorksheetNames(book, true));
                 option.SkipHideSheet = true;
-                Assert.Equal(new[] { "S1", "S3" }, man.GetWorksheetNames(book, true));
-                Assert.Equal(new[] { "S1", "Hidden", "S3" }, man.GetWorksheetNames(book, false));
+                Assert.Equal(new[] { "S1", "S3" }, manager.GetWorksheetNames(book, true));
+                Assert.Equal(new[] { "S1", "Hidden", "S3" }, manager.GetWorksheetNames(book, false));
             }
             finally
             {
                 option.SkipHideSheet = old;
             }
             // The sheet-scoped name "S1!Local" is left out.
-            Assert.Equal(new[] { "MyName" }, man.GetAreaNames(book, AreaType.CellName, true));
+            Assert.Equal(new[] { "MyName" }, manager.GetAreaNames(book, AreaType.CellName, true));
         }
 
         [Fact]
@@ -81,63 +81,63 @@ namespace ExcelDiff.Tests
             File.WriteAllText(csv, "a,b\r\n1,2\r\n");
             try
             {
-                Assert.Equal(new[] { "data" }, man.GetAreaNames(csv, AreaType.SheetName, true));
-                var range = man.GetRange(csv, AreaType.SheetName, "data", RangeType.All, null, null, true);
+                Assert.Equal(new[] { "data" }, manager.GetAreaNames(csv, AreaType.SheetName, true));
+                var range = manager.GetRange(csv, AreaType.SheetName, "data", RangeType.All, null, null, true);
                 Assert.Equal("$A$1:$B$2", range.Address);
                 Assert.Equal("b", Convert.ToString(((object[,])range.Value)[1, 2]));
             }
             finally
             {
-                man.Close(new[] { csv });
+                manager.Close(new[] { csv });
             }
         }
 
         [Fact]
         public void RangeByUsedRangeAddressValueAndName()
         {
-            Assert.Equal("$A$1:$D$5", man.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true).Address);
+            Assert.Equal("$A$1:$D$5", manager.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true).Address);
             // A single cell is widened with the cell below, so Value stays a two-dimensional array.
-            var one = man.GetRange(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "B2", true);
+            var one = manager.GetRange(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "B2", true);
             Assert.Equal("$B$2:$B$3", one.Address);
             Assert.Equal("x", ((object[,])one.Value)[1, 1]);
             // The range runs from the row below the start value to the row above the end value.
-            Assert.Equal("$C$3:$C$4", man.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "start", "end", true).Address);
-            Assert.Equal("$B$2:$D$5", man.GetRange(book, AreaType.CellName, "MyName", RangeType.All, null, null, true).Address);
+            Assert.Equal("$C$3:$C$4", manager.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "start", "end", true).Address);
+            Assert.Equal("$B$2:$D$5", manager.GetRange(book, AreaType.CellName, "MyName", RangeType.All, null, null, true).Address);
 
-            var used = man.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true);
-            Assert.Equal("$C$1:$C$5", man.Intersect(used, man.GetRangeAddress(book, AreaType.SheetName, "S1", "C:C")).Address);
-            Assert.Null(man.Intersect(used, man.GetRangeAddress(book, AreaType.SheetName, "S1", "Z:Z")));
+            var used = manager.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true);
+            Assert.Equal("$C$1:$C$5", manager.Intersect(used, manager.GetRangeAddress(book, AreaType.SheetName, "S1", "C:C")).Address);
+            Assert.Null(manager.Intersect(used, manager.GetRangeAddress(book, AreaType.SheetName, "S1", "Z:Z")));
         }
 
         [Fact]
         public void MissingSheetOrValueIsReported()
         {
-            Assert.Throws<ApplicationException>(() => man.GetRange(book, AreaType.SheetName, "NoSheet", RangeType.All, null, null, true));
-            Assert.Throws<ApplicationException>(() => man.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "no such value", "end", true));
-            Assert.Throws<ApplicationException>(() => man.GetWorksheetNames(Path.Combine(dir, "missing.xlsx"), true));
+            Assert.Throws<ApplicationException>(() => manager.GetRange(book, AreaType.SheetName, "NoSheet", RangeType.All, null, null, true));
+            Assert.Throws<ApplicationException>(() => manager.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "no such value", "end", true));
+            Assert.Throws<ApplicationException>(() => manager.GetWorksheetNames(Path.Combine(dir, "missing.xlsx"), true));
         }
 
         [Fact]
         public void ValueWrittenColouredAndSavedIsReadBackAndSourceStaysUnchanged()
         {
             var saved = Path.Combine(dir, "saved.xlsx");
-            var cell = man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2");
+            var cell = manager.GetRangeAddress(book, AreaType.SheetName, "S1", "B2");
             cell.Value = "new";
             cell.Interior.Color = 255; // red, as an Excel colour number
             (cell.Worksheet.Parent as Workbook).SaveAs(saved);
             try
             {
-                var back = man.GetRangeAddress(saved, AreaType.SheetName, "S1", "B2");
+                var back = manager.GetRangeAddress(saved, AreaType.SheetName, "S1", "B2");
                 Assert.Equal("new", back.Value);
                 Assert.Equal(255, Convert.ToInt32(back.Interior.Color));
             }
             finally
             {
-                man.Close(new[] { saved });
+                manager.Close(new[] { saved });
             }
             // Books are opened from a copy, so the source file keeps its value.
-            man.Close(new[] { book });
-            Assert.Equal("x", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+            manager.Close(new[] { book });
+            Assert.Equal("x", manager.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
         }
 
         /// <summary>
@@ -166,7 +166,7 @@ namespace ExcelDiff.Tests
                         return;
                     }
                     form.Controls.OfType<TextBox>().First().Text = text;
-                    ((Button)form.AcceptButton).PerformClick();
+                    form.AcceptButton.PerformClick();
                 }));
             }
         });
@@ -176,21 +176,21 @@ namespace ExcelDiff.Tests
         {
             var answered = answer("A1", "B1:C1", "2:3", "E1", null);
             // A single cell stands for the filled region around it.
-            Assert.Equal(new[] { "A1", "C2" }, man.SelectRangeAddress(book, AreaType.SheetName, "S1"));
-            Assert.Equal(new[] { "B,C", "1" }, man.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.All, null, null));
-            Assert.Equal("2,3", man.SelectTitleRow(book, AreaType.SheetName, "S1", RangeType.All, null, null));
-            Assert.Throws<ApplicationException>(() => man.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "C3"));
-            Assert.Null(man.SelectIgnoreRange(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            Assert.Equal(new[] { "A1", "C2" }, manager.SelectRangeAddress(book, AreaType.SheetName, "S1"));
+            Assert.Equal(new[] { "B,C", "1" }, manager.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            Assert.Equal("2,3", manager.SelectTitleRow(book, AreaType.SheetName, "S1", RangeType.All, null, null));
+            Assert.Throws<ApplicationException>(() => manager.SelectTitleColumn(book, AreaType.SheetName, "S1", RangeType.Address, "B2", "C3"));
+            Assert.Null(manager.SelectIgnoreRange(book, AreaType.SheetName, "S1", RangeType.All, null, null));
             answered.Wait();
         }
 
         [Fact]
         public void ChangedFileIsOpenedAgain()
         {
-            Assert.Equal("x", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+            Assert.Equal("x", manager.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
             writeBook("y");
             File.SetLastWriteTimeUtc(book, DateTime.UtcNow.AddMinutes(1));
-            Assert.Equal("y", man.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
+            Assert.Equal("y", manager.GetRangeAddress(book, AreaType.SheetName, "S1", "B2").Value);
         }
     }
 }

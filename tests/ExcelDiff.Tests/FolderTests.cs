@@ -5,8 +5,6 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Reflection;
-using System.Threading;
-using System.Threading.Tasks;
 using System.Windows.Forms;
 using Xunit;
 
@@ -45,14 +43,6 @@ namespace ExcelDiff.Tests
             File.WriteAllText(path, text);
         }
 
-        private static T pump<T>(Task<T> task)
-        {
-            while (!task.IsCompleted) { Application.DoEvents(); Thread.Sleep(10); }
-            return task.GetAwaiter().GetResult();
-        }
-
-        private static ListView list(FolderForm form) => (ListView)typeof(FolderForm).GetField("listView1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
-
         /// <summary>Opens the two folders as the open form's OK does; returns the rows as "folder/name:state".</summary>
         private string[] open(MainForm main, bool subFolders, bool skipHidden)
         {
@@ -61,8 +51,9 @@ namespace ExcelDiff.Tests
             model.SetTargetName(1, Path.Combine(dir, "2"));
             model.SetTargetName(2, "");
             model.Validate();
-            var form = (FolderForm)pump(model.ExeShowForm(main));
-            return list(form).Items.Cast<ListViewItem>().Select(a => (FileDiffModel)a.Tag)
+            var show = model.ExeShowForm(main);
+            CompareTests.pump(show);
+            return CompareTests.field<ListView>((FolderForm)show.Result, "listView1").Items.Cast<ListViewItem>().Select(a => (FileDiffModel)a.Tag)
                 .Select(a => Path.Combine(a.FolderName, a.FileName) + ":" + a.FileDiffType).OrderBy(a => a, StringComparer.Ordinal).ToArray();
         }
 
@@ -82,7 +73,7 @@ namespace ExcelDiff.Tests
         {
             using (var main = new MainForm()) {
                 open(main, true, true);
-                var rows = list(main.FolderForms.Single());
+                var rows = CompareTests.field<ListView>(main.FolderForms.Single(), "listView1");
                 Assert.All(rows.Items.Cast<ListViewItem>(), a => Assert.Equal((int)((FileDiffModel)a.Tag).FileDiffType, a.ImageIndex));
 
                 _ = rows.Handle; // Mono's list view sorts only once it has its window.

@@ -12,7 +12,7 @@ namespace ExcelDiff.Tests
     {
         private static Func<IEnumerable<string>> rows(params string[] values) => () => new string[] { null }.Concat(values);
 
-        private static string[] text(RefData[] refs) => refs.Skip(1).Select(a => a.ToString()).ToArray();
+        internal static string[] text(RefData[] refs) => refs.Skip(1).Select(a => a.ToString()).ToArray();
 
         [Fact]
         public void TwoWayMatchingPairsEqualRowsAndLeavesAnInsertedRowAlone()

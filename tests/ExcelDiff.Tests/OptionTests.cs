@@ -49,7 +49,7 @@ namespace ExcelDiff.Tests
                 if (form == null) continue;
                 form.Invoke((Action)(() => {
                     OptionListModelTests.all(form).First(c => c is TextBox || c is ComboBox box && box.DropDownStyle == ComboBoxStyle.DropDown).Text = text;
-                    ((Button)form.AcceptButton ?? OptionListModelTests.all(form).OfType<Button>().First(b => b.Text.Contains("Save") || b.Text.Contains("Open"))).PerformClick();
+                    (form.AcceptButton ?? OptionListModelTests.all(form).OfType<Button>().First(b => b.Text.Contains("Save") || b.Text.Contains("Open"))).PerformClick();
                 }));
                 return;
             }

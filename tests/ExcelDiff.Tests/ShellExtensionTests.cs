@@ -36,7 +36,7 @@ namespace ExcelDiff.Tests
             Directory.Delete(dir, true);
         }
 
-        static string T(string name) => texts.GetString("ContextMenuExtension" + name);
+        static string MenuText(string name) => texts.GetString("ContextMenuExtension" + name);
 
         /// <summary>Right-clicks the files: the extension and the items of its ExcelDiff submenu.</summary>
         static (ContextMenuExtension ext, ToolStripItem[] items) RightClick(params string[] files)
@@ -66,7 +66,7 @@ namespace ExcelDiff.Tests
         {
             var (ext, items) = RightClick("/w/a.xlsx");
 
-            Assert.Equal(new[] { T("Select1"), T("Diff") }, items.Select(i => i.Text));
+            Assert.Equal(new[] { MenuText("Select1"), MenuText("Diff") }, items.Select(i => i.Text));
             ext.InvokeCommand(items[1]);
             Assert.Equal(new[] { "/P", "/w/a.xlsx" }, Launched());
         }
@@ -74,24 +74,24 @@ namespace ExcelDiff.Tests
         [Fact]
         public void OnePicked_OffersReselect1Select2AndDiff_DiffLaunchesBothAndEmptiesTheSlots()
         {
-            Click(T("Select1"), "/w/a b.xlsx");
+            Click(MenuText("Select1"), "/w/a b.xlsx");
             var (ext, items) = RightClick("/w/c.csv");
 
-            Assert.Equal(new[] { T("ReSelect1"), T("Select2"), T("Diff") }, items.Select(i => i.Text));
+            Assert.Equal(new[] { MenuText("ReSelect1"), MenuText("Select2"), MenuText("Diff") }, items.Select(i => i.Text));
             ext.InvokeCommand(items[2]);
             Assert.Equal(new[] { "/P", "/w/a b.xlsx", "/w/c.csv" }, Launched());
-            Assert.Equal(T("Select1"), RightClick("/w/d.xls").items[0].Text);
+            Assert.Equal(MenuText("Select1"), RightClick("/w/d.xls").items[0].Text);
         }
 
         [Fact]
         public void TwoPicked_OffersBothReselectsAndDiff_DiffLaunchesThree()
         {
-            Click(T("Select1"), "/w/a.xlsx");
-            Click(T("Select2"), "/w/b.xlsx");
-            Click(T("ReSelect1"), "/w/a2.xlsx");
+            Click(MenuText("Select1"), "/w/a.xlsx");
+            Click(MenuText("Select2"), "/w/b.xlsx");
+            Click(MenuText("ReSelect1"), "/w/a2.xlsx");
             var (ext, items) = RightClick("/w/c.xlsx");
 
-            Assert.Equal(new[] { T("ReSelect1"), T("ReSelect2"), T("Diff") }, items.Select(i => i.Text));
+            Assert.Equal(new[] { MenuText("ReSelect1"), MenuText("ReSelect2"), MenuText("Diff") }, items.Select(i => i.Text));
             ext.InvokeCommand(items[2]);
             Assert.Equal(new[] { "/P", "/w/a2.xlsx", "/w/b.xlsx", "/w/c.xlsx" }, Launched());
         }
@@ -99,10 +99,10 @@ namespace ExcelDiff.Tests
         [Fact]
         public void MultiSelection_OffersDiffOnly_FillsFreeSlotsAfterAPickAndDropsTheRest()
         {
-            Click(T("Select1"), "/w/x.xlsx");
+            Click(MenuText("Select1"), "/w/x.xlsx");
             var (ext, items) = RightClick("/w/a.xlsx", "/w/b.xlsx", "/w/c.xlsx");
 
-            Assert.Equal(new[] { T("Diff") }, items.Select(i => i.Text));
+            Assert.Equal(new[] { MenuText("Diff") }, items.Select(i => i.Text));
             ext.InvokeCommand(items[0]);
             Assert.Equal(new[] { "/P", "/w/x.xlsx", "/w/a.xlsx", "/w/b.xlsx" }, Launched());
         }
