@@ -64,7 +64,8 @@ namespace ExcelDiff.Tests
                 var sets = CompareTests.field<ListBox>(dlg, "listBox1");
                 answer("Nightly");
                 dlg.btnAdd.PerformClick();
-                Application.DoEvents();
+                // The list box selects the new set through a posted call, which can arrive after one DoEvents.
+                for (int i = 0; i < 200 && sets.SelectedItem != list.CurrentItem; i++) { Application.DoEvents(); Thread.Sleep(10); }
                 Assert.Equal("Nightly", ((OptionModel)sets.SelectedItem).Name);
 
                 // The check box writes into the shown set, and shows each set's own value.
