@@ -22,7 +22,7 @@ namespace ExcelDiff
             notShow,       // 強制的に最新版がある場合でもメッセージを表示しない
         }
 
-        public const string cLisenceV2 = "http://url.product.example/ExcelDiff/contact/licenseV2.html";
+        public const string cLisenceV2 = "http://www.product.example/ExcelDiff/contact/licenseV2.html";
 
         private static string baseUrl => Settings.Default.UpdateBaseUrl;
         public static void UpdateAccess(eMsgFlag msgFlag)
