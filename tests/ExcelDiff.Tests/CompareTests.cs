@@ -64,7 +64,7 @@ namespace ExcelDiff.Tests
             task.GetAwaiter().GetResult();
         }
 
-        private static ProjectModel read(params string[] files)
+        internal static ProjectModel read(params string[] files)
         {
             var project = new ProjectModel();
             pump(project.ReadAsync(files, new ProgressInfo(null, null, new Progress<bool>())));

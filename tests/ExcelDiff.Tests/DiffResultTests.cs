@@ -59,9 +59,8 @@ namespace ExcelDiff.Tests
         {
             var excel = new Application();
             var option = OptionListModel.GetInstance().CurrentItem;
-            var project = new ProjectModel();
-            project.ReadAsync(new[] { book(excel, "h1.xlsx", new object[,] { { "a", "b" }, { "1", "2" } }),
-                book(excel, "h2.xlsx", new object[,] { { "1", "2", "3" } }), "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+            var project = CompareTests.read(book(excel, "h1.xlsx", new object[,] { { "a", "b" }, { "1", "2" } }),
+                book(excel, "h2.xlsx", new object[,] { { "1", "2", "3" } }), "");
             project.ResultFileName = Path.Combine(dir, "h.xlsm");
             project.ResultFileOpenOption = false;
             option.VisibleHideCell = false;
@@ -104,10 +103,8 @@ namespace ExcelDiff.Tests
         public void TheIgnoreRangeNamesSheetCellsAlsoWhereTheAreaStartsBelowA1()
         {
             var excel = new Application();
-            var project = new ProjectModel();
-            project.ReadAsync(new[] {
-                book(excel, "i1.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "x" } }),
-                book(excel, "i2.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "y" } }), "" }, new ProgressInfo(null, null, new Progress<bool>())).Wait();
+            var project = CompareTests.read(book(excel, "i1.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "x" } }),
+                book(excel, "i2.xlsx", new object[,] { { "t", "t" }, { "id", "v" }, { "1", "y" } }), "");
             // The area is A2:B3; only B3 differs, and B3 is ignored.
             foreach (var file in project.Pages.Single().GetProjectPageFiles().Take(2))
             {
