@@ -54,6 +54,10 @@ Public Class FrmMainChild
     ''' </summary>
     Private insertStartX As Integer
     ''' <summary>
+    ''' Cursor last created for a tab drag.
+    ''' </summary>
+    Private dragCursor As System.Windows.Forms.Cursor
+    ''' <summary>
     ''' Tag values as of the last repaint. refreshTabControl compares against this so the
     ''' owner-drawn tabs are repainted only when a Tag changes.
     ''' </summary>
@@ -266,15 +270,24 @@ Public Class FrmMainChild
                             ' Exit Do here leaves the whole retry loop and stops every later tab.
                             ' Both Finally blocks still run, so the pages done so far are saved in
                             ' the result book.
-                            If checkPageName(diff(Cnt).tabName, TabControl1.TabPages.Item(diff(Cnt).tabIndex)) = False Then Exit Do
-                            If Me.findFrmDiffInfo2(diff(Cnt).tabName).GetDiffData(diff(Cnt)) = False Then Exit Do
+                            If checkPageName(diff(Cnt).tabName, TabControl1.TabPages.Item(diff(Cnt).tabIndex)) = False Then
+                                closeSourceBooks(diff, Cnt)
+                                Exit Do
+                            End If
+                            If Me.findFrmDiffInfo2(diff(Cnt).tabName).GetDiffData(diff(Cnt)) = False Then
+                                closeSourceBooks(diff, Cnt)
+                                Exit Do
+                            End If
 
                             If objOption.Mcr_chkMacroExeStart = True Then
                                 ' The start macro receives both source worksheets.
                                 objExcel.extMacroExe(objOption.Mcr_txtMacroExeStart, "ExcelDiff_DiffStart", diff(Cnt).diffResult(0).targetObject.Worksheet, diff(Cnt).diffResult(1).targetObject.Worksheet)
                                 ' The data is read again after the macro has run against the live
                                 ' worksheets, so the comparison sees what the macro left there.
-                                If Me.findFrmDiffInfo2(diff(Cnt).tabName).GetDiffData(diff(Cnt)) = False Then Exit Do
+                                If Me.findFrmDiffInfo2(diff(Cnt).tabName).GetDiffData(diff(Cnt)) = False Then
+                                    closeSourceBooks(diff, Cnt)
+                                    Exit Do
+                                End If
                             End If
 
                             clsUtl.DebugPrint(debugMode + 1, "オブジェクトを取得", sw2, clsUtl.enumStartStop.endMode)
@@ -331,11 +344,7 @@ Public Class FrmMainChild
                     Next ' For Cnt
                     ' The source workbooks are closed only after all pages are done, because
                     ' several tabs may use the same file.
-                    For Each itemDiff As clsDiff.typeDiffResult In diff
-                        For Each item As clsDiff.typeDiffResultSub In itemDiff.diffResult
-                            objExcel.ExcelClose(item.diffInfo.fileName)
-                        Next
-                    Next
+                    closeSourceBooks(diff, diff.Length - 1)
                     If objOption.Pdf_SheetConst = eSheetConst.resultSheet Then
                         clsUtl.DebugPrint(debugMode + 1, "シート構成の結果出力", sw2, clsUtl.enumStartStop.startMode)
                         If objExcel.CellSetSheetConst(sheetConst, resultExcelApl, excelBook, objOption.Pdf_ResultSheetLang) = True Then
@@ -436,6 +445,14 @@ Public Class FrmMainChild
 
         Return functionReturnValue
     End Function
+
+    Private Sub closeSourceBooks(ByVal diff() As clsDiff.typeDiffResult, ByVal lastIndex As Integer)
+        For i As Integer = 0 To lastIndex
+            For Each item As clsDiff.typeDiffResultSub In diff(i).diffResult
+                objExcel.ExcelClose(item.diffInfo.fileName)
+            Next
+        Next
+    End Sub
 
     Public Sub ClearErrorProvider()
         For i As Integer = 0 To Me.TabControl1.TabCount - 1
@@ -857,6 +874,9 @@ Public Class FrmMainChild
                         If ret = MsgBoxResult.Yes Then
                             '上書きモードなし
                             Me.SaveAs()
+                            If Me.fileStatus <> eFileStatus.savedFile Then
+                                e.Cancel = True
+                            End If
                         ElseIf ret = MsgBoxResult.Cancel Then
                             e.Cancel = True
                         End If
@@ -864,6 +884,8 @@ Public Class FrmMainChild
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -1003,11 +1025,11 @@ Public Class FrmMainChild
             brushBack = Brushes.Blue
             brushTextFore = Brushes.White
         Else
-            brushBack = New SolidBrush(System.Drawing.SystemColors.Control)
+            brushBack = SystemBrushes.Control
             If e.State = DrawItemState.Selected Then
                 'アクティブなので表示を変える
                 rectTab = New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
-                brushTextFore = New SolidBrush(System.Drawing.SystemColors.ControlText)
+                brushTextFore = SystemBrushes.ControlText
             Else
                 rectTab = New RectangleF(e.Bounds.X, e.Bounds.Y + 2, e.Bounds.Width, e.Bounds.Height)
                 brushTextFore = Brushes.Gray
@@ -1022,6 +1044,7 @@ Public Class FrmMainChild
         e.Graphics.FillRectangle(brushBack, e.Bounds)
         '文字を描く
         e.Graphics.DrawString(tab.Text, e.Font, brushTextFore, rectTab, sf)
+        sf.Dispose()
         If tab.Tag = CStr(tabMode.insertRightSelect) Or tab.Tag = CStr(tabMode.insertLeftSelect) Then
             Dim pn As New Pen(Color.Red)
             pn.Width = 2
@@ -1032,6 +1055,7 @@ Public Class FrmMainChild
             Else
                 e.Graphics.DrawLine(pn, r.Right - 4, r.Top, r.Right - 4, r.Bottom)
             End If
+            pn.Dispose()
         End If
     End Sub
 
@@ -1133,9 +1157,13 @@ Public Class FrmMainChild
                     Dim asm As System.Reflection.Assembly
                     'リソースを読み込むアセンブリの取得
                     asm = System.Reflection.Assembly.GetExecutingAssembly()
-                    Me.TabControl1.Cursor = New System.Windows.Forms.Cursor( _
-                                    asm.GetManifestResourceStream( _
-                                               asm.GetName().Name + "." + cursorFile + ".ico"))
+                    Dim oldCursor As System.Windows.Forms.Cursor = dragCursor
+                    Using cursorStream As IO.Stream = asm.GetManifestResourceStream( _
+                                               asm.GetName().Name + "." + cursorFile + ".ico")
+                        dragCursor = New System.Windows.Forms.Cursor(cursorStream)
+                    End Using
+                    Me.TabControl1.Cursor = dragCursor
+                    If oldCursor IsNot Nothing Then oldCursor.Dispose()
                 Else
                     Me.TabControl1.Cursor = Cursors.Default
                 End If
@@ -1297,11 +1325,11 @@ Public Class FrmMainChild
             targetName = srcPageName.Substring(0, count1)
             Long.TryParse(startString, start)
             If start = 0 Then
-                targetName = srcPageName
+                targetName = srcPageName.TrimEnd
                 start = 1
             End If
         Else
-            targetName = srcPageName
+            targetName = srcPageName.TrimEnd
             start = 1
         End If
         Do While True
