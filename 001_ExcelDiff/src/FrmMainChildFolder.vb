@@ -613,9 +613,10 @@ Public Class FrmMainChildFolder
 
             Dim file As String
             ' Each ";"-separated pattern is trimmed and searched on its own. A three-character
-            ' extension pattern such as "*.xls" also matches ".xlsx", so overlapping patterns can
-            ' return the same file twice.
+            ' extension pattern such as "*.xls" also matches ".xlsx", so a file that an earlier
+            ' pattern returned is skipped.
             For Each file In System.IO.Directory.GetFiles(stRootPath, extensions(i).Trim)
+                If alFiles.Contains(file) Then Continue For
                 ' When Hidden is True, files with the Hidden attribute are left out; when False,
                 ' every match is kept.
                 If mHidden = True Then
