@@ -125,6 +125,7 @@ Public Class FrmOpen
     Private Sub FrmOpen_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '結果を設定
         e.Cancel = closeCancel
+        closeCancel = False
         'Form Size
         My.Settings.FrmOpen_size = Me.Size
     End Sub
