@@ -159,6 +159,7 @@ Partial Public Class clsExcel
 
                 tmpName = System.IO.Path.GetTempFileName
                 If clsExt.IsCsv(fileName) = True Then
+                    Call deleteFile(tmpName)
                     ' The .csv extension makes Excel parse the copy as CSV instead of a .tmp file.
                     tmpName = System.IO.Path.GetDirectoryName(tmpName) & "\" & System.IO.Path.GetFileNameWithoutExtension(tmpName) & ".csv"
                 End If
@@ -180,6 +181,7 @@ Partial Public Class clsExcel
 
                     tmpName = System.IO.Path.GetTempFileName
                     If clsExt.IsCsv(fileName) = True Then
+                        Call deleteFile(tmpName)
                         tmpName = System.IO.Path.GetDirectoryName(tmpName) & "\" & System.IO.Path.GetFileNameWithoutExtension(tmpName) & ".csv"
                     End If
                     Call deleteFile(tmpName)
@@ -200,6 +202,7 @@ Partial Public Class clsExcel
 
                     tmpName = System.IO.Path.GetTempFileName
                     If clsExt.IsCsv(fileName) = True Then
+                        Call deleteFile(tmpName)
                         tmpName = System.IO.Path.GetDirectoryName(tmpName) & "\" & System.IO.Path.GetFileNameWithoutExtension(tmpName) & ".csv"
                     End If
                     Call deleteFile(tmpName)
