@@ -676,13 +676,13 @@ namespace ExcelDiff
         }
 
         /// <summary>
-        /// 値のセルを探し、offsetRow行ずらしたアドレスを返す。A1の値はずらさずA1。
+        /// 値のセルを探し、offsetRow行ずらしたアドレスを返す。A1の値を先に見る。
         /// </summary>
         private string findAddressFromValue(Worksheet ws, string value, int offsetRow)
         {
             if (Convert.ToString(ws.Cells[1, 1].Value) == value)
             {
-                return "A1";
+                return ws.Cells[1, 1].Offset(offsetRow, 0).Address.Replace("$", "");
             }
             // 値(-4163)で、完全一致(1)、列方向(2)に、大文字小文字を区別せず探す
             var found = ws.Cells.Find(What: value, LookIn: -4163, LookAt: 1, SearchOrder: 2, MatchCase: false);

@@ -236,10 +236,10 @@ Partial Public Class clsExcel
         End If
         With Me.excelBook(fileName).ActiveSheet
             Try
-                ' A1 is checked first so it wins over other matches. It is returned without the
-                ' row offset. Error values in A1 make the comparison raise, which is ignored.
+                ' A1 is checked first so it wins over other matches. It gets the same row offset
+                ' as other matches. Error values in A1 make the comparison raise, which is ignored.
                 If .cells(1, 1).value = value Then
-                    Return "A1"
+                    Return .cells(1, 1).offset(offsetCnt, 0).Address
                 End If
             Catch ex As Exception
 
