@@ -96,7 +96,7 @@ Namespace ExcelDiff
 
             ' The source is read from its file, not taken from Dic, so the copy holds the last
             ' state written to disk.
-            Dim objOption As clsOption = read(optionFolder & fromItemName & ".xml")
+            Dim objOption As clsOption = read(Dic.Item(fromItemName).OptionFileName)
             objOption.Write(optionFolder & toItemName & ".xml")
             Dic.Add(toItemName, objOption)
 
@@ -115,9 +115,9 @@ Namespace ExcelDiff
                 Return False
             End If
 
-            Dic.Remove(orgItemName)
-
             Rename(optionFolder & orgItemName & ".xml", optionFolder & toItemName & ".xml")
+
+            Dic.Remove(orgItemName)
 
             ' The option is re-read from its new path, so its OptionFileName follows the rename.
             Dim objOption As clsOption = read(optionFolder & toItemName & ".xml")
@@ -150,7 +150,7 @@ Namespace ExcelDiff
             '重複チェック
             For Each ofile As String In My.Computer.FileSystem.GetFiles(optionFolder, FileIO.SearchOption.SearchTopLevelOnly, "*.xml")
                 name = System.IO.Path.GetFileNameWithoutExtension(ofile)
-                If name = optionFilename Then
+                If String.Equals(name, optionFilename, StringComparison.OrdinalIgnoreCase) Then
                     MsgBox(My.Resources.msg_sameName, MsgBoxStyle.Exclamation)
                     Exit Function
                 End If
