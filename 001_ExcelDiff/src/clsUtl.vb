@@ -35,6 +35,8 @@ Namespace ExcelDiff
              ByVal cbFileInfo As Integer, _
              ByVal uFlags As Integer) As IntPtr
 
+        Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
         ''' <summary>アイコンサイズを変えたい時は、すべて変わるので注意！</summary>
         Public Enum enumIconSize
             large
@@ -119,7 +121,8 @@ Namespace ExcelDiff
             'アイコンが取得できたか調べる
             If Not hImg.Equals(IntPtr.Zero) Then
                 'アイコンを取得する
-                icon = System.Drawing.Icon.FromHandle(shfi.hIcon)
+                icon = CType(System.Drawing.Icon.FromHandle(shfi.hIcon).Clone(), System.Drawing.Icon)
+                DestroyIcon(shfi.hIcon)
             End If
 
             Return icon
@@ -159,7 +162,7 @@ Namespace ExcelDiff
             If My.Computer.FileSystem.FileExists(fileName) Then
                 Dim data As Byte()
                 Dim fs As System.IO.FileStream
-                Dim tmpFN As String
+                Dim tmpFN As String = Nothing
                 Try
                     fs = New System.IO.FileStream(fileName, _
                       System.IO.FileMode.Open, _
@@ -178,6 +181,9 @@ Namespace ExcelDiff
 
                 data = md5Obj.ComputeHash(fs)
                 fs.Close()
+                If tmpFN IsNot Nothing Then
+                    System.IO.File.Delete(tmpFN)
+                End If
                 For Each s In data
                     ' Hex adds no leading zero, so byte 5 gives "5", not "05". The result length
                     ' varies, so compare it only with values built the same way.
@@ -205,7 +211,7 @@ Namespace ExcelDiff
                 progBar.Visible = True
                 progBar.Minimum = 1
                 progBar.Maximum = fileList(0).Count
-                progBar.Value = 1
+                progBar.Value = progBar.Minimum
             End If
 
             If textBox IsNot Nothing Then
@@ -243,6 +249,7 @@ Namespace ExcelDiff
                     If retCnt = 0 Then
                         frmChild.Dispose()
                         frmChild = Nothing
+                        errFm.Dispose()
                         GoTo BigDiffNext
                     Else
                         If noErrCnt <> 0 Then
@@ -254,6 +261,7 @@ Namespace ExcelDiff
                             End If
 
                         End If
+                        errFm.Dispose()
 
                         frmChild.Show()
                         Windows.Forms.Application.DoEvents()
