@@ -126,6 +126,43 @@ Public Class JobTests
         Assert.False(File.Exists(result))
     End Sub
 
+    ' 名前の確認で止まったページの前に開いた元のブックも閉じる
+    <Fact>
+    Public Sub APageThatFailsItsNameCheck_StopsTheCompareAndClosesTheSourceBooks()
+        Standard()
+        Dim a As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=1", "TEMPSHEET!A1=1")
+        Dim b As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=2", "TEMPSHEET!A1=1")
+        Dim texts As New List(Of String)
+        Using child As New FrmMainChild, errors As New FrmErrorList, answer As Timer = Answering(texts)
+            child.SetDiffData(Nothing, errors, 0, a, b)
+            child.ExecuteDiff(eTabType.allTab, clsExcel.CreateExcelApl(), Path.GetTempFileName() & ".xlsm")
+            Dim open As Object = GetType(clsExcel).GetField("excelBook", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(FrmMainParent.objExcel)
+            Assert.False(open.ContainsKey(a))
+        End Using
+        Assert.Equal({clsMsg.GetErrText(Res("msg_reservedName"), "TEMPSHEET")}, texts)
+    End Sub
+
+    ' ページのコピーの名前は、ページ名（タブの末尾の空白を除く）に番号を付ける
+    <Fact>
+    Public Sub PageCopy_NumbersTheCopyAfterThePageName()
+        Standard()
+        Dim a As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=1")
+        Using child As New FrmMainChild, errors As New FrmErrorList
+            child.SetDiffData(Nothing, errors, 0, a, a)
+            child.PageCommand(ePageCommand.pageCopy)
+            Assert.Equal({"Data ", "Data(1) "}, child.TabControl1.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        End Using
+    End Sub
+
+    ' 値で指定した範囲は開始の見出しの次の行から始まる（見出しが A1 にあっても）
+    <Fact>
+    Public Sub ValueRange_StartsBelowItsStartLabelAlsoInA1()
+        Standard()
+        Dim a As String = Book(Path.GetTempFileName() & ".xlsx", "Data!A1=Start;A2=x;A3=y;B4=End")
+        Dim area As New rangeStr With {.startStr = "Start", .endStr = "End"}
+        Assert.Equal("$A$2:$B$3", New clsExcel().GetRange(a, eAreaType.sheetName, "Data", eRangeType.value, area).Address)
+    End Sub
+
     ' .xls は ADODB の速い読み方でシート名を取る（後始末で COM でない物を ReleaseComObject しないこと）
     <Fact>
     Public Sub SheetNamesOfXls_AreReadThroughAdodb()
@@ -213,6 +250,11 @@ Public Class JobTests
             click.Invoke(frm, {frm.ListView1, New ColumnClickEventArgs(7)})
             Assert.Equal("only1.xlsx", frm.ListView1.Items(0).Text)
         End Using
+        ' 重なるパターンに合うファイルも 1 行だけ
+        Using frm As New FrmMainChildFolder With {.Filter = "*.xlsx;*.xls*"}
+            frm.SetDiffData(New ToolStripProgressBar, False, d1 & "\", d2 & "\")
+            Assert.Equal(4, frm.ListView1.Items.Count)
+        End Using
     End Sub
 
     ' 一括比較の一覧は 1 行 1 ファイル（Mono の TextBox の改行は LF だけ）：行数が違えば実行できない
@@ -236,6 +278,8 @@ Public Class JobTests
         list.Dic(name).Pdf_SameSheet = eSameSheet.onlyMergeCell
         list.AllOptionWrite()
         Assert.True(list.CopyOption(name, name & "c"))
+        ' 標準オプションの名前（ファイルは option.xml）からもコピーできる
+        Assert.True(list.CopyOption(Res("file_OptionStandard"), name & "s") And list.DeleteOption(name & "s"))
         Assert.True(list.RenameOption(name & "c", name & "r"))
         Assert.False(list.Dic.ContainsKey(name & "c"))
         Dim exported As String = Path.GetTempFileName()

@@ -102,6 +102,7 @@ namespace ExcelDiff.Tests
             Assert.Equal("x", ((object[,])one.Value)[1, 1]);
             // The range runs from the row below the start value to the row above the end value.
             Assert.Equal("$C$3:$C$4", manager.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "start", "end", true).Address);
+            Assert.Equal("$A$2:$C$4", manager.GetRange(book, AreaType.SheetName, "S1", RangeType.Value, "key", "end", true).Address);
             Assert.Equal("$B$2:$D$5", manager.GetRange(book, AreaType.CellName, "MyName", RangeType.All, null, null, true).Address);
 
             var used = manager.GetRange(book, AreaType.SheetName, "S1", RangeType.All, null, null, true);
