@@ -257,7 +257,6 @@ Namespace ExcelDiff
                             Dim pdf_SheetConst As eSheetConst = CType(clsOptionList.GetInstance.CurrentObjOption.Pdf_SheetConst, eSheetConst)
                             If pdf_SheetConst = eSheetConst.showMessage Then
                                 errFm.ShowDialog()
-                                errFm.Dispose()
                             End If
 
                         End If
