@@ -521,16 +521,16 @@ Public Class FrmMainChildFolder
             End If
         Next item
 
-        Dim f2 As FrmOpen
-        f2 = New FrmOpen
+        Dim openForm As FrmOpen
+        openForm = New FrmOpen
 
         Try
-            f2.cmbFile1.Text = path(0)
-            f2.cmbFile2.Text = path(1)
-            f2.ShowDialog(Me)
+            openForm.cmbFile1.Text = path(0)
+            openForm.cmbFile2.Text = path(1)
+            openForm.ShowDialog(Me)
         Finally
-            If Not f2 Is Nothing Then
-                f2.Dispose()
+            If Not openForm Is Nothing Then
+                openForm.Dispose()
             End If
         End Try
     End Sub
