@@ -47,6 +47,9 @@ namespace ExcelDiff.Tests
             Assert.Equal(new object[] { "Sheet1", "a.xlsx", AreaType.CellName, "Area", RangeType.Value, "from", "to" },
                 new object[] { read.Pages[0].PageName, file1.FileName, file1.AreaType, file1.AreaName, file1.RangeType, file1.RangeStart, file1.RangeEnd });
             Assert.Equal("A,C", read.Pages[0].ProjectFile2.TitleColumn);
+            // An edit to a page read back marks the project as changed.
+            read.Pages[0].ProjectFile2.TitleColumn = "B";
+            Assert.Equal(FileStatus.Updated, read.Status);
 
             var other = Path.Combine(dir, "q.edf");
             read.Write(other);

@@ -151,9 +151,9 @@ namespace ExcelDiff.Models
             {
                 this.Pages.Insert(index, pageModel);
             }
-            // Every page added here gets a handler, and RemovePageModel detaches it. Pages placed
-            // in the collection directly or by deserialization do not get one, so their edits do
-            // not change Status.
+            // Every page added here gets a handler, and RemovePageModel detaches it. Read gives
+            // one to each deserialized page; a page placed in the collection directly gets none,
+            // so its edits do not change Status.
             pageModel.PropertyChanged += ProjectPageModel_PropertyChanged;
         }
         public void RemovePageModel(int index)
@@ -469,6 +469,7 @@ namespace ExcelDiff.Models
                     var project = serializer.Deserialize(stream) as ProjectModel;
                     project.FileName = fileName;
                     project.Pages.ToList().ForEach(a => a.GetProjectPageFiles().ToList().ForEach(b => b.Validate()));
+                    project.Pages.ToList().ForEach(a => a.PropertyChanged += project.ProjectPageModel_PropertyChanged);
                     project.Status = FileStatus.Saved;
                     return project;
                 }
