@@ -59,7 +59,8 @@ namespace ExcelDiff.Tests
         public void OptionSet_AddedFlaggedRenamedExportedImported_InTheDialog()
         {
             var export = Path.Combine(dir, "weekly.xml");
-            using (var dlg = new OptionDialog()) {
+            OptionDialog closed;
+            using (var dlg = closed = new OptionDialog()) {
                 dlg.Show();
                 var sets = CompareTests.field<ListBox>(dlg, "listBox1");
                 answer("Nightly");
@@ -90,6 +91,8 @@ namespace ExcelDiff.Tests
             list.ReLoad();
             Assert.True(list.List.Single(a => a.Name == "Hourly").OptionString.IgnoreUpperLower);
             Assert.DoesNotContain(list.List, a => a.Name == "Nightly");
+            // The closed dialog no longer follows the list's selection.
+            Assert.NotSame(list.CurrentItem, closed.Model);
         }
     }
 }

@@ -6,6 +6,12 @@ namespace ExcelDiff.Views
 
         protected override void Dispose(bool disposing)
         {
+            if (disposing)
+            {
+                // The shared option list and its sets outlive the dialog: their handlers are removed.
+                this.optionList.PropertyChanged -= this.optionList_PropertyChanged;
+                this.Model = null;
+            }
             if (disposing && (components != null))
             {
                 components.Dispose();
