@@ -50,37 +50,46 @@ Partial Public Class clsExcel
         Dim csvRows As System.Collections.Specialized.StringCollection
         csvRows = New System.Collections.Specialized.StringCollection()
 
-        ' valueの中にダブルクオーテーションがある場合の対応
-        Do Until tfp.EndOfData
+        Try
+            ' valueの中にダブルクオーテーションがある場合の対応
+            Do Until tfp.EndOfData
 
-            lines = New System.Collections.Specialized.StringCollection()
+                lines = New System.Collections.Specialized.StringCollection()
 
-            Dim arrLine() As String
-            Dim i2 As Long
-            arrLine = tfp.ReadFields()
+                Dim arrLine() As String
+                Dim i2 As Long
+                arrLine = tfp.ReadFields()
 
-            For i2 = 0 To UBound(arrLine)
+                For i2 = 0 To UBound(arrLine)
 
-                ' 値がない場合は空文字とする
-                If String.IsNullOrEmpty(arrLine(i2)) Then
-                    arrLine(i2) = ""
-                End If
+                    ' 値がない場合は空文字とする
+                    If String.IsNullOrEmpty(arrLine(i2)) Then
+                        arrLine(i2) = ""
+                    End If
 
-                ' 値をダブルクオーテーションで囲み、値の中のダブルクオーテーションはエスケープする
-                lines.Add("""" & arrLine(i2).Replace("""", """""") & """")
+                    ' 値をダブルクオーテーションで囲み、値の中のダブルクオーテーションはエスケープする
+                    lines.Add("""" & arrLine(i2).Replace("""", """""") & """")
 
-            Next
+                Next
 
-            ' タブ区切りで1行にまとめる
-            ReDim linestr(lines.Count)
-            ' The array is one element longer than the field count, so the joined row ends with an
-            ' extra tab.
-            lines.CopyTo(linestr, 0)
-            ' Fields are joined with tabs and rows with vbCr, so the text can be pasted as a grid.
-            ' Each value is quoted and its inner quotes doubled, so quotes inside a value are
-            ' kept.
-            csvRows.Add(String.Join(vbTab, linestr))
-        Loop
+                ' タブ区切りで1行にまとめる
+                ReDim linestr(lines.Count)
+                ' The array is one element longer than the field count, so the joined row ends with an
+                ' extra tab.
+                lines.CopyTo(linestr, 0)
+                ' Fields are joined with tabs and rows with vbCr, so the text can be pasted as a grid.
+                ' Each value is quoted and its inner quotes doubled, so quotes inside a value are
+                ' kept.
+                csvRows.Add(String.Join(vbTab, linestr))
+            Loop
+        Catch
+            ' A line the parser can't read stops the open: the new book is closed as well.
+            newBook.Close(False)
+            ReleaseObj(newBook)
+            Throw
+        Finally
+            tfp.Close()
+        End Try
 
         ReDim str_csv(csvRows.Count)
         csvRows.CopyTo(str_csv, 0)

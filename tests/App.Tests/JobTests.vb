@@ -163,6 +163,29 @@ Public Class JobTests
         Assert.Equal("$A$2:$B$3", New clsExcel().GetRange(a, eAreaType.sheetName, "Data", eRangeType.value, area).Address)
     End Sub
 
+    ' CSV の高速読み込み：読み終えたファイルは手放し、読めない行があれば作ったブックも閉じる
+    <Fact>
+    Public Sub FastCsvReading_ReleasesTheFileAndClosesTheBookOfAnUnreadableFile()
+        Dim opt As clsOption = Standard()
+        opt.Gen_ChkHighSpeedCsvReading = True
+        Dim good As String = Path.GetTempFileName() & ".csv"
+        File.WriteAllText(good, "id,name" & vbCrLf & "1,""a""""b""")
+        Dim bad As String = Path.GetTempFileName() & ".csv"
+        File.WriteAllText(bad, "id,""x""y")
+        Dim excel As New clsExcel()
+        Try
+            Assert.Equal("a""b", excel.GetRange(good, eAreaType.sheetName, "good", eRangeType.all, New rangeStr).Cells(2, 2).Value)
+            Using File.Open(good, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+            Dim books As Object = GetType(clsExcel).GetField("excelApl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(excel).Workbooks
+            Dim count As Integer = books.Count
+            Assert.ThrowsAny(Of Exception)(Sub() excel.GetRange(bad, eAreaType.sheetName, "bad", eRangeType.all, New rangeStr))
+            Assert.Equal(count, books.Count)
+        Finally
+            opt.Gen_ChkHighSpeedCsvReading = False
+        End Try
+    End Sub
+
     ' .xls は ADODB の速い読み方でシート名を取る（後始末で COM でない物を ReleaseComObject しないこと）
     <Fact>
     Public Sub SheetNamesOfXls_AreReadThroughAdodb()
