@@ -24,7 +24,7 @@ Public Class FrmError
             ws.Close()
 
             Dim req As WebClient = New WebClient
-            req.Credentials = New NetworkCredential("ftp-user", "YOUR_FTP_PASSWORD")
+            req.Credentials = New NetworkCredential(My.Settings.ErrorUploadUser, My.Settings.ErrorUploadPassword)
 
             req.UploadFile(My.Settings.ErrorUploadUrl & fileName, filePath)
             ' The local file is deleted only after the upload returns; any failure above is

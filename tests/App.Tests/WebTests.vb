@@ -21,13 +21,13 @@ Public Class WebTests
         End Using
     End Sub
 
-    ' エラー報告（FrmError の OK）が FTP サーバー（127.0.0.1 の pyftpdlib）に届き、手元のファイルは消えること
+    ' エラー報告（FrmError の OK）が設定のアカウントで FTP サーバー（127.0.0.1 の pyftpdlib）に届き、手元のファイルは消えること
     <Fact>
     Public Sub ErrorReport_IsUploadedAndTheLocalFileDeleted()
         Dim port As Integer = FreePort()
         Dim received As String = Path.Combine(Path.GetTempPath(), "ftp" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(received)
-        Dim ftp As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -w -d ""{received}"" -u ftp-user -P YOUR_FTP_PASSWORD") With {
+        Dim ftp As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", $"-m pyftpdlib -i 127.0.0.1 -p {port} -w -d ""{received}"" -u reporter -P report-pass") With {
             .UseShellExecute = False, .RedirectStandardError = True})
         Try
             For i As Integer = 1 To 50
@@ -42,6 +42,8 @@ Public Class WebTests
             Dim settings As Configuration.ApplicationSettingsBase =
                 GetType(clsLicense).Assembly.GetType("My.MySettings").GetProperty("Default").GetValue(Nothing)
             settings("ErrorUploadUrl") = "ftp://127.0.0.1:" & port & "/"
+            settings("ErrorUploadUser") = "reporter"
+            settings("ErrorUploadPassword") = "report-pass"
             Using form As New FrmError()
                 form.txtErrorDetail.Text = "report body"
                 ' OK ボタンの Click ハンドラー（フォームを表示せずに呼ぶ）

@@ -202,6 +202,20 @@ Namespace My
                 Return CType(Me("ErrorUploadUrl"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property ErrorUploadUser() As String
+            Get
+                Return CType(Me("ErrorUploadUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property ErrorUploadPassword() As String
+            Get
+                Return CType(Me("ErrorUploadPassword"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
